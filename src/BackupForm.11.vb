@@ -335,13 +335,13 @@ CheckDevices:
                     For Each device In Devices
                         ' The tooltip always holds the serial, even when the cell shows a device
                         ' name.
-                        DeviceSelectForm.DGV1.Rows.Add() : DeviceSelectForm.DGV1(0, DeviceSelectForm.DGV1.Rows.Count - 1).ToolTipText = device.Serial
+                        DeviceSelectForm.DeviceGrid.Rows.Add() : DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).ToolTipText = device.Serial
                         If My.Settings.showDeviceName Then
                             Dim f = CStr(GetDeviceName(device.Serial))
                             ' Falls back to the serial when no name comes back.
-                            If f = "" Then DeviceSelectForm.DGV1(0, DeviceSelectForm.DGV1.Rows.Count - 1).Value = device.Serial Else DeviceSelectForm.DGV1(0, DeviceSelectForm.DGV1.Rows.Count - 1).Value = f
+                            If f = "" Then DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = device.Serial Else DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = f
                         Else
-                            DeviceSelectForm.DGV1(0, DeviceSelectForm.DGV1.Rows.Count - 1).Value = device.Serial
+                            DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = device.Serial
                         End If
                         Application.DoEvents()
                     Next

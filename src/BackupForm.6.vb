@@ -5,7 +5,6 @@ Imports System.Text.RegularExpressions
 Partial Public Class BackupForm
     Inherits System.Windows.Forms.Form
 
-    Dim _backupTempPath$
     Dim _elapsedSeconds%
 
     ''' <summary>

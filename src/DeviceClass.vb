@@ -154,17 +154,17 @@ Public Class DeviceClass
                 senderForm.Tag = ""
                 My.Forms.DeviceSelectForm.Close()
                 For Each dev As device In DeviceList
-                    My.Forms.DeviceSelectForm.DGV1.Rows.Add()
-                    My.Forms.DeviceSelectForm.DGV1.Item(0, My.Forms.DeviceSelectForm.DGV1.Rows.Count - 1).ToolTipText = dev.Serial
+                    My.Forms.DeviceSelectForm.DeviceGrid.Rows.Add()
+                    My.Forms.DeviceSelectForm.DeviceGrid.Item(0, My.Forms.DeviceSelectForm.DeviceGrid.Rows.Count - 1).ToolTipText = dev.Serial
                     If My.Settings.showDeviceName Then
                         Dim devName As String = GetDeviceName(dev.Serial)
                         If devName = "" Then
-                            My.Forms.DeviceSelectForm.DGV1.Item(0, My.Forms.DeviceSelectForm.DGV1.Rows.Count - 1).Value = dev.Serial
+                            My.Forms.DeviceSelectForm.DeviceGrid.Item(0, My.Forms.DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = dev.Serial
                         Else
-                            My.Forms.DeviceSelectForm.DGV1.Item(0, My.Forms.DeviceSelectForm.DGV1.Rows.Count - 1).Value = devName
+                            My.Forms.DeviceSelectForm.DeviceGrid.Item(0, My.Forms.DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = devName
                         End If
                     Else
-                        My.Forms.DeviceSelectForm.DGV1.Item(0, My.Forms.DeviceSelectForm.DGV1.Rows.Count - 1).Value = dev.Serial
+                        My.Forms.DeviceSelectForm.DeviceGrid.Item(0, My.Forms.DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = dev.Serial
                     End If
                 Next
                 My.Forms.DeviceSelectForm.ShowDialog()

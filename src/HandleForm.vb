@@ -42,12 +42,12 @@ Public Class HandleForm
             End If
         Next
         If ExitMonitor = True Then
-            ' Opened from MonitorForm, so that form is hidden and its VisibleThread is shown
+            ' Opened from MonitorForm, so that form is hidden and its tray icon Notif is shown
             ' instead of closing StartForm.
             If addressSender = MonitorForm.Name Then
                 MonitorForm.Opacity = 0
                 MonitorForm.Visible = False
-                MonitorForm.VisibleThread.Visible = True
+                MonitorForm.Notif.Visible = True
             Else
                 StartForm.Close()
             End If

@@ -62,14 +62,14 @@ lb:     For i = 1 To 3
                 ' The picker opens only when the remembered serial is not among the devices found.
                 If Not devices.Contains(device) Then
                     For Each device In devices
-                        DeviceSelectForm.DGV1.Rows.Add()
+                        DeviceSelectForm.DeviceGrid.Rows.Add()
                         ' The tooltip keeps the serial even when the cell shows a device name.
-                        DeviceSelectForm.DGV1(0, DeviceSelectForm.DGV1.Rows.Count - 1).ToolTipText = device.Serial
+                        DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).ToolTipText = device.Serial
                         If My.Settings.showDeviceName Then
                             Dim næh As String = GetDeviceName(device.Serial)
-                            If næh = "" Then DeviceSelectForm.DGV1(0, DeviceSelectForm.DGV1.Rows.Count - 1).Value = device.Serial Else DeviceSelectForm.DGV1(0, DeviceSelectForm.DGV1.Rows.Count - 1).Value = næh
+                            If næh = "" Then DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = device.Serial Else DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = næh
                         Else
-                            DeviceSelectForm.DGV1(0, DeviceSelectForm.DGV1.Rows.Count - 1).Value = device.Serial
+                            DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = device.Serial
                         End If
 
                         Application.DoEvents()

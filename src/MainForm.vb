@@ -89,7 +89,7 @@ Public Class MainForm
         On Error Resume Next
 
         ' A Tag of "Restart" means a language change, import or reset has armed
-        ' StartForm.RestartTimer. In that case all shutdown and tray handling is skipped.
+        ' StartForm.Timer1. In that case all shutdown and tray handling is skipped.
         If LanguageToolStripMenuItem.Tag <> "Restart" Then
             Dim flag As Boolean = True
             For Each openForms As Form In My.Application.OpenForms
@@ -109,10 +109,10 @@ Public Class MainForm
                 If My.Settings.Monitoring = True Then
                     MonitorForm.Opacity = 0
                     MonitorForm.Visible = False
-                    MonitorForm.NotifyIcon.Visible = True
-                    MonitorForm.NotifyIcon.BalloonTipTitle = "APK Organize"
-                    MonitorForm.NotifyIcon.BalloonTipText = Translator("MonitoringVar", "Monitoring") & " " & My.Settings.MonitoringDirectory
-                    MonitorForm.NotifyIcon.ShowBalloonTip(300)
+                    MonitorForm.Notif.Visible = True
+                    MonitorForm.Notif.BalloonTipTitle = "APK Organize"
+                    MonitorForm.Notif.BalloonTipText = Translator("MonitoringVar", "Monitoring") & " " & My.Settings.MonitoringDirectory
+                    MonitorForm.Notif.ShowBalloonTip(300)
                 Else
                     StartForm.Close()
                 End If
@@ -468,7 +468,7 @@ Public Class MainForm
         My.Settings.Language = e.ClickedItem.Tag.ToString
         My.Settings.Save()
         LanguageToolStripMenuItem.Tag = "Restart"
-        StartForm.RestartTimer.Enabled = True
+        StartForm.Timer1.Enabled = True
     End Sub
 
     ''' <summary>
@@ -506,7 +506,7 @@ Public Class MainForm
     Private Sub CheckForUpdateToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CheckForUpdateToolStripMenuItem.Click
         ' Does nothing while the background update check on StartForm is running. The network
         ' check runs before any download.
-        If Not StartForm.UpdateWorker.IsBusy Then
+        If Not StartForm.BackgroundWorker1.IsBusy Then
             If My.Computer.Network.Ping("dropbox.com") = True Then
                 Dim Currentversion As String = My.Application.Info.Version.ToString.Remove(My.Application.Info.Version.ToString.Length - 2)
                 Dim Nowversion As String = Currentversion
@@ -667,7 +667,7 @@ Public Class MainForm
                 Next
                 My.Settings.Save()
                 LanguageToolStripMenuItem.Tag = "Restart"
-                StartForm.RestartTimer.Enabled = True
+                StartForm.Timer1.Enabled = True
             Else
 
             End If
@@ -693,7 +693,7 @@ Public Class MainForm
         Catch ex As Exception
         End Try
         LanguageToolStripMenuItem.Tag = "Restart"
-        StartForm.RestartTimer.Enabled = True
+        StartForm.Timer1.Enabled = True
     End Sub
 
     Private Sub MainForm_MouseDown(sender As Object, e As MouseEventArgs) Handles MyBase.MouseDown

@@ -318,10 +318,10 @@ Portable:
                 ElseIf My.Application.CommandLineArgs(0) = "-mn" Then
                     If My.Settings.Monitoring = True Then
                         MonActive()
-                        MonitorForm.ShortcutMenu.Visible = True
-                        MonitorForm.ShortcutMenu.BalloonTipTitle = "APK Organize"
-                        MonitorForm.ShortcutMenu.BalloonTipText = "Monitoring " & My.Settings.MonitoringDirectory
-                        MonitorForm.ShortcutMenu.ShowBalloonTip(300)
+                        MonitorForm.Notif.Visible = True
+                        MonitorForm.Notif.BalloonTipTitle = "APK Organize"
+                        MonitorForm.Notif.BalloonTipText = "Monitoring " & My.Settings.MonitoringDirectory
+                        MonitorForm.Notif.ShowBalloonTip(300)
                     Else
                         If RTL.Checked = True Then
                             MainForm.RightToLeft = Windows.Forms.RightToLeft.Yes

@@ -1,6 +1,6 @@
 Imports ApkOrganize
-Namespace Global.Launcher
-Friend Class StartupApplication
+Namespace My
+Partial Friend Class MyApplication
     Inherits Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
 
     Dim InstallFormOpen As Boolean
@@ -10,20 +10,6 @@ Friend Class StartupApplication
     Dim MainFormOpen As Boolean
     Dim BackupFormOpen As Boolean
     Dim HandleFormOpen As Boolean
-
-    ''' <summary>
-    ''' The rendering default has to be set before any window is created. This is why it runs before
-    ''' Run.
-    ''' </summary>
-    Friend Shared Sub Main(ByVal Args As String())
-        Try
-            System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(UseCompatibleTextRendering)
-        Finally
-        End Try
-        ' With single-instance mode, a later launch hands its arguments to the running copy
-        ' through StartupNextInstance and then exits.
-        My.Application.Run(Args)
-    End Sub
 
     Private Sub MyApp_StartupNextInstance(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupNextInstanceEventArgs) Handles Me.StartupNextInstance
         Dim FormNotOpen As Boolean = False
@@ -95,7 +81,7 @@ Friend Class StartupApplication
                     My.Forms.MonitorForm.DataGridView1.Rows.Add(MainName)
                 End If
 
-                My.Forms.MonitorForm.MonitorPanel.Visible = False
+                My.Forms.MonitorForm.Notif.Visible = False
 
                 Return
             Else
@@ -125,9 +111,9 @@ Friend Class StartupApplication
                             My.Forms.InstallForm.DataGridView1.Item(1, My.Forms.InstallForm.DataGridView1.Rows.Count - 1).ToolTipText = e.CommandLine(0).Replace("|installA", "")
                             My.Forms.InstallForm.DataGridView1.Item(1, My.Forms.InstallForm.DataGridView1.Rows.Count - 1).Value = IO.Path.GetFileNameWithoutExtension(e.CommandLine(0).Replace("|installA", ""))
                         End If
-                        ' All rows are selected only while the start form's StartButton is
+                        ' All rows are selected only while the start form's IsFirstRun timer is
                         ' enabled.
-                        If My.Forms.StartForm.StartButton.Enabled = True Then My.Forms.InstallForm.DataGridView1.SelectAll()
+                        If My.Forms.StartForm.IsFirstRun.Enabled = True Then My.Forms.InstallForm.DataGridView1.SelectAll()
                     End If
                 Else
                     If e.CommandLine(0).EndsWith("|install") Then
@@ -145,7 +131,7 @@ Friend Class StartupApplication
                                 My.Forms.InstallForm.DataGridView1.Item(1, My.Forms.InstallForm.DataGridView1.Rows.Count - 1).ToolTipText = e.CommandLine(0).Replace("|install", "")
                                 My.Forms.InstallForm.DataGridView1.Item(1, My.Forms.InstallForm.DataGridView1.Rows.Count - 1).Value = IO.Path.GetFileNameWithoutExtension(e.CommandLine(0).Replace("|install", ""))
                             End If
-                            If My.Forms.StartForm.StartButton.Enabled = True Then My.Forms.InstallForm.DataGridView1.SelectAll()
+                            If My.Forms.StartForm.IsFirstRun.Enabled = True Then My.Forms.InstallForm.DataGridView1.SelectAll()
                         End If
                     Else
                         If e.CommandLine(0).EndsWith("|renameA") Then
@@ -154,7 +140,7 @@ Friend Class StartupApplication
                                 My.Forms.RenameForm.DataGridView1.Rows.Add()
                                 My.Forms.RenameForm.DataGridView1.Item(0, My.Forms.RenameForm.DataGridView1.Rows.Count - 1).ToolTipText = e.CommandLine(0).Replace("|renameA", "")
                                 My.Forms.RenameForm.DataGridView1.Item(0, My.Forms.RenameForm.DataGridView1.Rows.Count - 1).Value = IO.Path.GetFileNameWithoutExtension(e.CommandLine(0).Replace("|renameA", ""))
-                                If My.Forms.StartForm.StartButton.Enabled = True Then My.Forms.RenameForm.DataGridView1.SelectAll()
+                                If My.Forms.StartForm.IsFirstRun.Enabled = True Then My.Forms.RenameForm.DataGridView1.SelectAll()
                             End If
                         Else
                             If e.CommandLine(0).EndsWith("|rename") Then
@@ -163,7 +149,7 @@ Friend Class StartupApplication
                                     My.Forms.RenameForm.DataGridView1.Rows.Add()
                                     My.Forms.RenameForm.DataGridView1.Item(0, My.Forms.RenameForm.DataGridView1.Rows.Count - 1).ToolTipText = e.CommandLine(0).Replace("|rename", "")
                                     My.Forms.RenameForm.DataGridView1.Item(0, My.Forms.RenameForm.DataGridView1.Rows.Count - 1).Value = IO.Path.GetFileNameWithoutExtension(e.CommandLine(0).Replace("|rename", ""))
-                                    If My.Forms.StartForm.StartButton.Enabled = True Then My.Forms.RenameForm.DataGridView1.SelectAll()
+                                    If My.Forms.StartForm.IsFirstRun.Enabled = True Then My.Forms.RenameForm.DataGridView1.SelectAll()
                                 End If
                             Else
                                 If e.CommandLine(0).EndsWith("|compareA") Then
@@ -174,7 +160,7 @@ Friend Class StartupApplication
                                         ' the full path as install and rename rows do.
                                         My.Forms.CompareForm.DataGridView1.Item(0, My.Forms.CompareForm.DataGridView1.Rows.Count - 1).Value = IO.Path.GetFileNameWithoutExtension(e.CommandLine(0).Replace("|compareA", ""))
                                         My.Forms.CompareForm.DataGridView1.Item(0, My.Forms.CompareForm.DataGridView1.Rows.Count - 1).ToolTipText = IO.Path.GetDirectoryName(e.CommandLine(0).Replace("|compareA", ""))
-                                        If My.Forms.StartForm.StartButton.Enabled = True Then My.Forms.CompareForm.DataGridView1.SelectAll()
+                                        If My.Forms.StartForm.IsFirstRun.Enabled = True Then My.Forms.CompareForm.DataGridView1.SelectAll()
                                     End If
                                 Else
                                     ' A bare .apk path goes to the first open form in this order:
@@ -198,19 +184,19 @@ Friend Class StartupApplication
                                                     My.Forms.InstallForm.DataGridView1.Item(1, My.Forms.InstallForm.DataGridView1.Rows.Count - 1).ToolTipText = e.CommandLine(0)
                                                     My.Forms.InstallForm.DataGridView1.Item(1, My.Forms.InstallForm.DataGridView1.Rows.Count - 1).Value = IO.Path.GetFileNameWithoutExtension(e.CommandLine(0))
                                                 End If
-                                                If My.Forms.StartForm.StartButton.Enabled = True Then My.Forms.InstallForm.DataGridView1.SelectAll()
+                                                If My.Forms.StartForm.IsFirstRun.Enabled = True Then My.Forms.InstallForm.DataGridView1.SelectAll()
                                             Else
                                                 If RenameFormOpen = True Then
                                                     My.Forms.RenameForm.DataGridView1.Rows.Add()
                                                     My.Forms.RenameForm.DataGridView1.Item(0, My.Forms.RenameForm.DataGridView1.Rows.Count - 1).ToolTipText = e.CommandLine(0).ToString()
                                                     My.Forms.RenameForm.DataGridView1.Item(0, My.Forms.RenameForm.DataGridView1.Rows.Count - 1).Value = IO.Path.GetFileNameWithoutExtension(e.CommandLine(0).ToString())
-                                                    If My.Forms.StartForm.StartButton.Enabled = True Then My.Forms.RenameForm.DataGridView1.SelectAll()
+                                                    If My.Forms.StartForm.IsFirstRun.Enabled = True Then My.Forms.RenameForm.DataGridView1.SelectAll()
                                                 Else
                                                     If CompareFormOpen = True Then
                                                         My.Forms.CompareForm.DataGridView1.Rows.Add()
                                                         My.Forms.CompareForm.DataGridView1.Item(0, My.Forms.CompareForm.DataGridView1.Rows.Count - 1).Value = IO.Path.GetFileNameWithoutExtension(e.CommandLine(0).ToString())
                                                         My.Forms.CompareForm.DataGridView1.Item(0, My.Forms.CompareForm.DataGridView1.Rows.Count - 1).ToolTipText = IO.Path.GetDirectoryName(e.CommandLine(0).ToString())
-                                                        If My.Forms.StartForm.StartButton.Enabled = True Then My.Forms.CompareForm.DataGridView1.SelectAll()
+                                                        If My.Forms.StartForm.IsFirstRun.Enabled = True Then My.Forms.CompareForm.DataGridView1.SelectAll()
                                                     Else
                                                         If BackupFormOpen = True Then
                                                             Dim Content As String = apkOrganize.RenameClass.Rename(e.CommandLine(0)).ToString()
@@ -315,7 +301,7 @@ Friend Class StartupApplication
                 My.Forms.MonitorForm.TargetForm = MainName
                 My.Forms.MonitorForm.DataGridView1.Rows.Add(MainName)
             End If
-            My.Forms.MonitorForm.MonitorPanel.Visible = False
+            My.Forms.MonitorForm.Notif.Visible = False
 
         Catch ex As Exception : End Try
     End Sub
