@@ -6,11 +6,11 @@ Public Class AboutForm
         Dim XMLREADER As New Xml.XmlDocument
         ' The language folder sits on the Windows drive: the first two characters of Windir, e.g.
         ' "C:", followed by the fixed ProgramData path.
-        If My.Settings.Language <> Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\Languages\" & My.Settings.Language & ".xml") Then
+        If My.Settings.Language <> Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml") Then
             ' If loading fails, the document has no root element, so every lookup below throws, is
             ' caught, and the designer text stays.
             Try
-                XMLREADER.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\Languages\" & My.Settings.Language & ".xml")
+                XMLREADER.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml")
             Catch ex As Exception
 
             End Try

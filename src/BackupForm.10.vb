@@ -4,6 +4,8 @@ Imports System.IO
 Imports System.Text
 Imports System.Text.RegularExpressions
 Imports ExtensionMethods
+Imports apkOrganize.DeviceClass
+Imports apkOrganize.LocationSizeClass
 Partial Public Class BackupForm
     Inherits Form
 
@@ -12,7 +14,7 @@ Partial Public Class BackupForm
         ' Starts only when none of the three workers is busy. Clicks during a run are ignored.
         If Not AutoConnect.IsBusy = True And Not Backup.IsBusy = True And Not Restore.IsBusy = True Then
             AutoConnectToolStripMenuItem.Image = Nothing
-            AutoConnectToolStripMenuItem.Text = Lang("ConnectingVar", "Connecting...")
+            AutoConnectToolStripMenuItem.Text = LangV("ConnectingVar", "Connecting...")
             AutoConnect.RunWorkerAsync()
         End If
     End Sub
@@ -26,7 +28,7 @@ Partial Public Class BackupForm
     ''' DataGridView1.Tag ("Finish", "MuchDevice" or "DeviceNotFound") for Backup_RunWorkerCompleted
     ''' to report.
     ''' </summary>
-    Private Sub RunExportWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunExportWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles FIleCreationBG.DoWork
 
         Dim pToA As New Process
         pToA.StartInfo.CreateNoWindow = True
@@ -48,7 +50,7 @@ Partial Public Class BackupForm
         Dim NumberofDevices As Single = 0
         Dim skip As Boolean
         If DataGridView1.Rows.Count > 0 Then
-            Invoke(_connectionUpdater, Lang("ConnectingVar", "Connecting..."), "Connecting...")
+            Invoke(_connectionUpdater, LangV("ConnectingVar", "Connecting..."), "Connecting...")
             If deviceSerial = "" Then
                 'Start Check ADB
                 pToA.Close()
@@ -87,9 +89,9 @@ Partial Public Class BackupForm
                 ' A serial containing ":" is an address:port pair, which is how Wi-Fi devices are
                 ' listed.
                 If (InStr((Device), ":", CompareMethod.Text) > 0) Then
-                    Invoke(_connectionUpdater, "connected", Lang("WifiConnectedVar", "Connected via Wi-Fi"))
+                    Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
                 Else
-                    Invoke(_connectionUpdater, "connected", Lang("USBConnectedVar", "Connected via USB"))
+                    Invoke(_connectionUpdater, "connected", LangV("USBConnectedVar", "Connected via USB"))
                 End If
 
             End If
@@ -127,8 +129,8 @@ Partial Public Class BackupForm
                     'End Check ADB
                     If Device.EndsWith("device") Then
                         skip = False
-                        Invoke(_statusUpdater, SN, Lang("ExtractStatusVar", "Exporting"))
-                        Invoke(_dataGridUpdater, 2, SN, Lang("ExtractingVar", "Exporting..."))
+                        Invoke(_statusUpdater, SN, LangV("ExtractStatusVar", "Exporting"))
+                        Invoke(_dataGridUpdater, 2, SN, LangV("ExtractingVar", "Exporting..."))
                         ' A leftover temp file is removed so a stale copy is never moved as this
                         ' app's file. A failed delete is ignored.
                         If My.Computer.FileSystem.FileExists(_backupTempFilePath) Then
@@ -221,11 +223,11 @@ Partial Public Class BackupForm
                         End If
 
                         If Not skip = True Then
-                            Invoke(_dataGridUpdater, 2, SN, Lang("SuccessVar", "Success"))
+                            Invoke(_dataGridUpdater, 2, SN, LangV("SuccessVar", "Success"))
                         End If
 1:
                         If skip = True Then
-                            Invoke(_dataGridUpdater, 2, SN, Lang("FailureVar", "Failure"))
+                            Invoke(_dataGridUpdater, 2, SN, LangV("FailureVar", "Failure"))
                         End If
                     Else
                         'Start Error
@@ -234,14 +236,14 @@ Partial Public Class BackupForm
                         ' Leaving the loop here skips the "Finish" tag, so the completion handler
                         ' reports a missing device instead.
                         DataGridView1.Tag = "DeviceNotFound"
-                        Invoke(_dataGridUpdater, 2, SN, Lang("FailureVar", "Failure!"))
+                        Invoke(_dataGridUpdater, 2, SN, LangV("FailureVar", "Failure!"))
                         Exit Sub
                         'End Error
                     End If
                 End If
                 ' A row still showing the in-progress text gets its status cleared, so no row is
                 ' left marked as exporting.
-                If DataGridView1.Rows(SN).Cells(2).Value = Lang("ExtractingVar", "Exporting...") Then
+                If DataGridView1.Rows(SN).Cells(2).Value = LangV("ExtractingVar", "Exporting...") Then
                     Invoke(_dataGridUpdater, 2, SN, "")
                     Invoke(_statusUpdater, SN, "")
                 End If
@@ -256,7 +258,7 @@ CheckDeviceCount:
             DataGridView1.Tag = "MuchDevice"
         End If
     End Sub
-    Private Sub Backup_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub Backup_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles FIleCreationBG.RunWorkerCompleted
 
         ' The form may have been closed while the worker ran, so the controls are only updated
         ' while it is visible.
@@ -279,15 +281,15 @@ CheckDeviceCount:
             DataGridView1.Enabled = True
             ADBToolStripMenuItem.Enabled = True
             If DataGridView1.Tag = "Finish" Then
-                ShowMessage(Text, Lang("FinishMSG", "Finish"))
+                ShowMessage(Text, LangV("FinishMSG", "Finish"))
             ElseIf DataGridView1.Tag = "MuchDevice" Then
                 DataGridView1.Tag = Nothing
                 Invoke(_connectionUpdater, "moreDevice", "moreDevice")
                 Me.Tag = Nothing
                 ADBWirelessToolStripMenuItem.Tag = Nothing
-                ShowMessage(Text, Lang("MuchDeviceVar", "More than one device connected !"))
+                ShowMessage(Text, LangV("MuchDeviceVar", "More than one device connected !"))
             ElseIf DataGridView1.Tag = "DeviceNotFound" Then
-                ShowMessage(Text, Lang("DeviceNotFoundVar", "Device not found !") & vbNewLine & Lang("ConnectPhoneVar", "Please connect your device"))
+                ShowMessage(Text, LangV("DeviceNotFoundVar", "Device not found !") & vbNewLine & LangV("ConnectPhoneVar", "Please connect your device"))
             End If
             ' The tag is cleared in every case so the next run starts with no stale outcome.
             DataGridView1.Tag = Nothing
@@ -340,7 +342,7 @@ CheckDeviceCount:
                 End With
             End If
         Next
-        LogForm.Text = Lang("LogTitleApps", "List of Apps")
+        LogForm.Text = LangV("LogTitleApps", "List of Apps")
 
         LogForm.logText.SelectionStart = 0
         LogForm.logText.SelectionLength = 0
@@ -355,8 +357,8 @@ CheckDeviceCount:
     ''' </summary>
     Public Function getName(ByVal name As String) As Object
         For i As Integer = 0 To name.Length - 5
-            If name.Item(i) = " " Then
-                If name.Item(i + 1) = "v" And IsNumeric(name.Item(i + 2)) Then
+            If name.Chars(i) = " " Then
+                If name.Chars(i + 1) = "v" And IsNumeric(name.Chars(i + 2)) Then
                     Return Mid(name, 1, i)
                 End If
             End If

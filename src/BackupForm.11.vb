@@ -39,20 +39,20 @@ Partial Public Class BackupForm
         ' auto-connect is running.
         If AutoConnect.IsBusy Then
             If Not RunToolStripMenuItem.Tag = "1" Then
-                ShowMessage(Me.Text, LangLoad("WaitConnect", "Please wait"))
+                ShowMessage(Me.Text, LangV("WaitConnect", "Please wait"))
             End If
             Exit Sub
         Else
             ' A busy main worker also means a silent exit, so a second run never starts.
-            If GetMainWorker().IsBusy Then Exit Sub
+            If rootAutoWorker.IsBusy Then Exit Sub
         End If
 
         If EnsureDeviceConnected(True) = False Then Exit Sub
 
         ' The status is set before the worker starts so the UI shows the root request immediately.
-        Invoke(_rootUpdater, "ROOT", LangLoad("CheckingRoot", "Requesting ROOT...")) : AutoConnectToolStripMenuItem.Image = ApkOrganize.AppResources.ConnectingImage()
+        Invoke(_rootUpdater, "ROOT", LangV("CheckingRoot", "Requesting ROOT...")) : AutoConnectToolStripMenuItem.Image = ApkOrganize.AppResources.ConnectingImage()
 
-        GetMainWorker().RunWorkerAsync()
+        rootAutoWorker.RunWorkerAsync()
     End Sub
 
     Private Sub OnAutoRootChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoToolStripMenuItem.Click
@@ -71,7 +71,7 @@ Partial Public Class BackupForm
         WirelessForm.ShowDialog(Me)
     End Sub
 
-    Private Sub OnGridMiddleButtonToggle(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnGridMiddleButtonToggle(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
 
         If e.Button = System.Windows.Forms.MouseButtons.Middle Then
             If e.X >= DataGridView1.Left And e.X <= DataGridView1.Left + DataGridView1.Width Then
@@ -90,7 +90,7 @@ Partial Public Class BackupForm
     End Sub
 
 
-    Private Sub ScrollGridByWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ScrollGridByWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         If e.X >= DataGridView1.Left And e.X <= DataGridView1.Left + DataGridView1.Width Then
             If e.Y >= DataGridView1.Top And e.Y <= DataGridView1.Top + DataGridView1.Height Then
                 If Not DataGridView1.Enabled Then
@@ -259,7 +259,7 @@ Partial Public Class BackupForm
         While Not sOut.EndOfStream
             Dim ln As String = sOut.ReadLine()
             If ln.Contains("No such file") Then
-                Invoke(_rootUpdater, "Error", LangLoad("RootFailed", "ROOT Failed")) : HasError = True
+                Invoke(_rootUpdater, "Error", LangV("RootFailed", "ROOT Failed")) : HasError = True
                 Exit While
             ElseIf ln.EndsWith("exit") Then
 
@@ -269,7 +269,7 @@ Partial Public Class BackupForm
         ' The "exit" written above makes cmd terminate, so this wait returns once the adb call has
         ' finished.
         ProcessADB.WaitForExit()
-        If Not HasError Then Invoke(_rootUpdater, "ROOT", LangLoad("RunningAsROOT", "Running as ROOT"))
+        If Not HasError Then Invoke(_rootUpdater, "ROOT", LangV("RunningAsROOT", "Running as ROOT"))
         ' True unless a "No such file" line was seen.
         Return Not HasError
 
@@ -315,7 +315,7 @@ CheckDevices:
                 Retry = True
                 GoTo CheckDevices
             Else
-                ShowMessage(Me.Text, LangLoad("DeviceNotFoundVar", "Device not found !") & vbNewLine & LangLoad("ConnectPhoneVar", "Please connect your device"))
+                ShowMessage(Me.Text, LangV("DeviceNotFoundVar", "Device not found !") & vbNewLine & LangV("ConnectPhoneVar", "Please connect your device"))
                 Invoke(_connectionUpdater, "disconnect", "disconnect") : Return False
             End If
 
@@ -348,7 +348,7 @@ CheckDevices:
                     DeviceSelectForm.ShowDialog()
                     ' The picker is expected to set deviceSerial. An empty serial after it closes
                     ' means nothing was chosen.
-                    If deviceSerial = "" Then ShowMessage(Me.Text, LangLoad("DeviceNotFoundVar", "Device not found !") & vbNewLine & LangLoad("ConnectPhoneVar", "Please connect your device")) : Invoke(_connectionUpdater, "disconnect", "disconnect") : Return False
+                    If deviceSerial = "" Then ShowMessage(Me.Text, LangV("DeviceNotFoundVar", "Device not found !") & vbNewLine & LangV("ConnectPhoneVar", "Please connect your device")) : Invoke(_connectionUpdater, "disconnect", "disconnect") : Return False
                 End If
             End If
         Else
@@ -361,9 +361,9 @@ CheckDevices:
             Invoke(_connectionUpdater, "disconnect", "disconnect")
         Else
             If deviceSerial.Contains(":") Then
-                Invoke(_connectionUpdater, "connected", LangLoad("WifiConnectedVar", "Connected via Wi-Fi"))
+                Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
             Else
-                Invoke(_connectionUpdater, "connected", LangLoad("USBConnectedVar", "Connected via USB"))
+                Invoke(_connectionUpdater, "connected", LangV("USBConnectedVar", "Connected via USB"))
             End If
 
         End If

@@ -32,10 +32,10 @@ Partial Public Class BackupForm
             TotalCount = 0
             _processedCount = 0
 
-            _hiddenTextBox.Text += LocalizeText("StartVar", "Started in") & " " _
+            _hiddenTextBox.Text += LangV("StartVar", "Started in") & " " _
             & "[" & TimeString & "]" & vbNewLine
 
-            Me.Invoke(_connectionUpdater, {LocalizeText("ConnectingVar", "Connecting..."), "Connecting..."})
+            Me.Invoke(_connectionUpdater, {LangV("ConnectingVar", "Connecting..."), "Connecting..."})
 
             Dim NODEVICE As Single = 0 'counter
             Dim deviceLine As String = "Not Found"
@@ -77,9 +77,9 @@ Partial Public Class BackupForm
             If deviceLine.EndsWith("device") Then
                 ' Wi-Fi serials take the host:port form. USB serials contain no colon.
                 If InStr(deviceLine, ":", CompareMethod.Text) > 0 Then
-                    Me.Invoke(_connectionUpdater, {"connected", LocalizeText("WifiConnectedVar", "Connected via Wi-Fi")})
+                    Me.Invoke(_connectionUpdater, {"connected", LangV("WifiConnectedVar", "Connected via Wi-Fi")})
                 Else
-                    Me.Invoke(_connectionUpdater, {"connected", LocalizeText("USBConnectedVar", "Connected via USB")})
+                    Me.Invoke(_connectionUpdater, {"connected", LangV("USBConnectedVar", "Connected via USB")})
                 End If
             End If
 
@@ -95,7 +95,7 @@ Partial Public Class BackupForm
                 Try
                     ' The temp folder and file are cleared before every row. A failure, for
                     ' example because nothing exists yet, is ignored here and checked again later.
-                    My.Computer.FileSystem.DeleteDirectory(APkTmp, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                    My.Computer.FileSystem.DeleteDirectory(extractStore, FileIO.DeleteDirectoryOption.DeleteAllContents)
                     My.Computer.FileSystem.DeleteFile(_backupTempFilePath)
                 Catch ex As Exception
                 End Try
@@ -143,9 +143,9 @@ again:
                             End If
                             If deviceLine.EndsWith("device") Then
 
-                                Me.Invoke(_statusUpdater, {row, LocalizeText("BackingupStatusVar", "Backing up")})
-                                Me.Invoke(_dataGridUpdater, {2, row, LocalizeText("BackingupVar", "Backing up...")})
-                                _hiddenTextBox.Text += "< " & vbNewLine & "[" & TimeString & "]" & " " & LocalizeText("BackingupStatusVar", "Backing up") & " " & DataGridView1.Item(0, row).Value & vbNewLine
+                                Me.Invoke(_statusUpdater, {row, LangV("BackingupStatusVar", "Backing up")})
+                                Me.Invoke(_dataGridUpdater, {2, row, LangV("BackingupVar", "Backing up...")})
+                                _hiddenTextBox.Text += "< " & vbNewLine & "[" & TimeString & "]" & " " & LangV("BackingupStatusVar", "Backing up") & " " & DataGridView1.Item(0, row).Value & vbNewLine
 
                                 _elapsedSeconds = 0
 
@@ -179,12 +179,12 @@ again:
                                 If founded = True Then
                                     ' Leftovers from an earlier row must be gone before the pull.
                                     ' A failure here aborts only this row.
-                                    If My.Computer.FileSystem.DirectoryExists(APkTmp) = True Then
+                                    If My.Computer.FileSystem.DirectoryExists(extractStore) = True Then
                                         Try
-                                            My.Computer.FileSystem.DeleteDirectory(APkTmp, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                                            My.Computer.FileSystem.DeleteDirectory(extractStore, FileIO.DeleteDirectoryOption.DeleteAllContents)
                                         Catch ex As Exception
                                             dataFailure = True
-                                            _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("cantdeletetempfolderVar", "Can not delete temp folder !")
+                                            _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("cantdeletetempfolderVar", "Can not delete temp folder !")
                                             GoTo BackupEnd
                                         End Try
                                     End If
@@ -193,7 +193,7 @@ again:
                                             My.Computer.FileSystem.DeleteFile(_backupTempFilePath)
                                         Catch ex As Exception
                                             dataFailure = True
-                                            _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("cantdeletetempapkVar", "Can not delete temp apk !")
+                                            _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("cantdeletetempapkVar", "Can not delete temp apk !")
                                             GoTo BackupEnd
                                         End Try
                                     End If
@@ -229,15 +229,15 @@ again:
                                                     My.Computer.FileSystem.DeleteFile(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".apk")
                                                 Catch ex As Exception
                                                     dataFailure = True
-                                                    _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("cantdeleteVar", "Can not delete") & " " & My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".apk ! >" & vbNewLine
+                                                    _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("cantdeleteVar", "Can not delete") & " " & My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".apk ! >" & vbNewLine
                                                     GoTo BackupEnd
                                                 End Try
                                             End If
                                             Try
                                                 My.Computer.FileSystem.MoveFile(_backupTempFilePath, My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".apk", True)
-                                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("AppSuccessVar", "App : Success") & " " & vbNewLine
+                                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("AppSuccessVar", "App : Success") & " " & vbNewLine
                                             Catch ex As Exception
-                                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("AppFailureVar", "App : failure !") & " " & vbNewLine
+                                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("AppFailureVar", "App : failure !") & " " & vbNewLine
                                                 dataFailure = True
                                                 GoTo BackupEnd
                                             End Try
@@ -285,7 +285,8 @@ again:
                                         ADBp.Start()
                                         Dim Output2 As StreamReader = ADBp.StandardError
                                         Dim Input2 As StreamWriter = ADBp.StandardInput
-                                        Input2.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & Chr(34) & "/sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & Chr(34) & " " & Chr(34) & APkTmp & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & Chr(34))
+                                        My.Computer.FileSystem.CreateDirectory(extractStore)
+                                        Input2.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & Chr(34) & "/sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & Chr(34) & " " & Chr(34) & extractStore & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & Chr(34))
                                         Input2.WriteLine("exit")
                                         While Not Output2.EndOfStream
                                             Dim line As String = Output2.ReadLine()
@@ -300,21 +301,21 @@ again:
                                             End If
                                         End While
                                         ADBp.WaitForExit()
-                                        If My.Computer.FileSystem.FileExists(APkTmp & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar") Then
+                                        If My.Computer.FileSystem.FileExists(extractStore & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar") Then
                                             If My.Computer.FileSystem.FileExists(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar") Then
                                                 Try
                                                     My.Computer.FileSystem.DeleteFile(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar")
                                                 Catch ex As Exception
                                                     dataFailure = True
-                                                    _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("cantdeleteVar", "Can not delete") & " " & My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & " ! >" & vbNewLine
+                                                    _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("cantdeleteVar", "Can not delete") & " " & My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & " ! >" & vbNewLine
                                                     GoTo BackupEnd
                                                 End Try
                                             End If
                                             Try
-                                                My.Computer.FileSystem.MoveFile(APkTmp & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar", My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar", True)
-                                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("DataSuccessVar", "Data : Success") & " " & vbNewLine
+                                                My.Computer.FileSystem.MoveFile(extractStore & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar", My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar", True)
+                                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("DataSuccessVar", "Data : Success") & " " & vbNewLine
                                             Catch ex As Exception
-                                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("DataFailureVar", "Data : failure ! : Read help : Check your app data") & " " & vbNewLine
+                                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("DataFailureVar", "Data : failure ! : Read help : Check your app data") & " " & vbNewLine
                                                 dataFailure = True
                                                 GoTo BackupEnd
                                             End Try
@@ -333,7 +334,7 @@ again:
                                     End While
                                     ADBp.WaitForExit()
                                     If dataFailure = False Then
-                                        Me.Invoke(_dataGridUpdater, {2, row, LocalizeText("SuccessVar", "Success")})
+                                        Me.Invoke(_dataGridUpdater, {2, row, LangV("SuccessVar", "Success")})
                                         ' Written only when every requested part succeeded. Append
                                         ' is False, so the previous record is replaced.
                                         Dim swrsults As New System.IO.StreamWriter(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & "\APKOrganize.lib", False)
@@ -347,7 +348,7 @@ again:
 ' device staging cleanup and the .lib write.
 BackupEnd:
                                     If dataFailure = True Then
-                                        Me.Invoke(_dataGridUpdater, {2, row, LocalizeText("FailureVar", "Failure !")})
+                                        Me.Invoke(_dataGridUpdater, {2, row, LangV("FailureVar", "Failure !")})
                                     End If
                                     If My.Computer.FileSystem.DirectoryExists(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, row).ToolTipText.ToString) Then
                                         ' Column 1 first gets the backup folder's creation time. A
@@ -387,16 +388,16 @@ BackupEnd:
                                     ' Also reached when the name or serial check above fails. A
                                     ' failing grid update must not stop the remaining rows.
                                     Try
-                                        Me.Invoke(_dataGridUpdater, {2, row, LocalizeText("PackageNotInstalledVar", "Package is not installed !")})
+                                        Me.Invoke(_dataGridUpdater, {2, row, LangV("PackageNotInstalledVar", "Package is not installed !")})
                                     Catch ex As Exception
                                     End Try
-                                    _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("PackageNotInstalledVar", "Package is not installed !") & vbNewLine
+                                    _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("PackageNotInstalledVar", "Package is not installed !") & vbNewLine
                                 End If
                                 'Bakup end
                             Else
                                 Me.Invoke(_connectionUpdater, {"disconnect", "disconnect"})
-                                Me.Invoke(_dataGridUpdater, {2, row, LocalizeText("FailureVar", "Failure!")})
-                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("DeviceNotFoundVar", "Device not found !") & vbNewLine
+                                Me.Invoke(_dataGridUpdater, {2, row, LangV("FailureVar", "Failure!")})
+                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("DeviceNotFoundVar", "Device not found !") & vbNewLine
                                 _hiddenTextBox.Text = _hiddenTextBox.Text & ">" & vbNewLine
                                 DataGridView1.Tag = "DevoiceNotFound"
                                 ' Rows after a lost device are not attempted. The run then
@@ -425,8 +426,8 @@ BackupEnd:
                             If DataGridView1.Item(3, row).Value = "True" Or DataGridView1.Item(4, row).Value = "True" Then
                                 GoTo again 'startbackup process
                             Else
-                                Me.Invoke(_dataGridUpdater, {2, row, LocalizeText("AppOrDataVar", "APP or DATA ?")})
-                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LocalizeText("NothingSelectedVar", "Nothing selected !") & vbNewLine
+                                Me.Invoke(_dataGridUpdater, {2, row, LangV("AppOrDataVar", "APP or DATA ?")})
+                                _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("NothingSelectedVar", "Nothing selected !") & vbNewLine
                             End If
                         End If
                         ' Closes the row's log block opened with "< ".
@@ -435,11 +436,11 @@ BackupEnd:
                 End If
             Next
 
-            _hiddenTextBox.Text += LocalizeText("FinishVar", "Finished in") & " " & "[" & TimeString & "]" & vbCrLf & vbCrLf
+            _hiddenTextBox.Text += LangV("FinishVar", "Finished in") & " " & "[" & TimeString & "]" & vbCrLf & vbCrLf
 
             ' Stops the refresh timer only on a completed pass. The early exits above leave it
             ' running.
-            GetRefreshTimer().Enabled = False
+            backupRestoreTimer.Enabled = False
             DataGridView1.Tag = "Finish"
 
 CheckDeviceCount:

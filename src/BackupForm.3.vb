@@ -2,8 +2,6 @@ Imports System.ComponentModel
 Partial Public Class BackupForm
     Inherits System.Windows.Forms.Form
 
-    Dim bkpDataDir As String
-
     Private Sub OnBackupProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles Backup.ProgressChanged
     End Sub
     Private Sub OnBackupCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles Backup.RunWorkerCompleted
@@ -21,7 +19,7 @@ Partial Public Class BackupForm
             Catch ex As Exception
             End Try
         End If
-        backupBTN.Text = GetWord("BackupVar", "&Backup")
+        backupBTN.Text = LangV("BackupVar", "&Backup")
         Label1.Text = Nothing
         restoreBTN.Enabled = DataGridView1.Rows.Count > 0
         DataGridView1.Enabled = True
@@ -37,7 +35,7 @@ Partial Public Class BackupForm
         ' Both deletions share one Try, so if deleting the directory throws, the temp file is not
         ' deleted.
         Try
-            My.Computer.FileSystem.DeleteDirectory(bkpDataDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
+            My.Computer.FileSystem.DeleteDirectory(extractStore, FileIO.DeleteDirectoryOption.DeleteAllContents)
             My.Computer.FileSystem.DeleteFile(_backupTempFilePath)
         Catch ex As Exception
 
@@ -45,26 +43,26 @@ Partial Public Class BackupForm
 
 
         If DataGridView1.Tag = "DevoiceNotFound" Then
-            ShowMessage(Me.Text, GetWord("DeviceNotFoundVar", "Device not found !") & vbCrLf & GetWord("ConnectPhoneVar", "Please connect your device"))
+            ShowMessage(Me.Text, LangV("DeviceNotFoundVar", "Device not found !") & vbCrLf & LangV("ConnectPhoneVar", "Please connect your device"))
         ElseIf DataGridView1.Tag = "RootFailed" Then
-            ShowMessage(Me.Text, GetWord("RootFailedVar", "Root access failed !"))
+            ShowMessage(Me.Text, LangV("RootFailedVar", "Root access failed !"))
         ElseIf DataGridView1.Tag = "MuchDevice" Then
             DataGridView1.Tag = Nothing
             Invoke(_connectionUpdater, "moreDevice", "moreDevice")
             Tag = Nothing
             ADBWirelessToolStripMenuItem.Tag = Nothing
-            ShowMessage(Me.Text, GetWord("MuchDeviceVar", "More than one device connected !"))
+            ShowMessage(Me.Text, LangV("MuchDeviceVar", "More than one device connected !"))
         ElseIf DataGridView1.Tag = "Directory" Then
 
-            ShowMessage(Me.Text, GetWord("ChooseBackupDirectoryVar", "Please choose Backup Directory"))
+            ShowMessage(Me.Text, LangV("ChooseBackupDirectoryVar", "Please choose Backup Directory"))
 
         ElseIf DataGridView1.Tag = "Finish" Then
             ' Only selected rows are counted; a selected row with an empty status cell counts as
             ' neither success nor failure.
             For i As Integer = 0 To DataGridView1.SelectedRows.Count - 1
-                If DataGridView1.SelectedRows(i).Cells(2).Value = GetWord("SuccessVar", "Success") Then
+                If DataGridView1.SelectedRows(i).Cells(2).Value = LangV("SuccessVar", "Success") Then
                     Succeed += 1
-                ElseIf Not DataGridView1.SelectedRows(i).Cells(2).Value = GetWord("SuccessVar", "Success") And Not DataGridView1.SelectedRows(i).Cells(2).Value = Nothing Then
+                ElseIf Not DataGridView1.SelectedRows(i).Cells(2).Value = LangV("SuccessVar", "Success") And Not DataGridView1.SelectedRows(i).Cells(2).Value = Nothing Then
                     Failed += 1
                 End If
             Next
@@ -77,14 +75,14 @@ Partial Public Class BackupForm
             Dim d As Integer = r Mod 60
             m = r \ 60
             Dim AllTime As String = Nothing
-            If h > 0 Then AllTime += h.ToString & " " & GetWord("HourVar", "hour(s) and") & " "
-            If m > 0 Then AllTime += m.ToString & " " & GetWord("MinutreVar", "minute(s) and") & " "
-            If d > 0 Then AllTime += d.ToString & " " & GetWord("SecondsVar", "second(s)") & " "
+            If h > 0 Then AllTime += h.ToString & " " & LangV("HourVar", "hour(s) and") & " "
+            If m > 0 Then AllTime += m.ToString & " " & LangV("MinutreVar", "minute(s) and") & " "
+            If d > 0 Then AllTime += d.ToString & " " & LangV("SecondsVar", "second(s)") & " "
             ' This branch runs when every part is zero, for example when elapsed time is 0
             ' seconds.
-            If AllTime = Nothing Then AllTime = " " & GetWord("LessThanSecondVar", "less than 1 second")
+            If AllTime = Nothing Then AllTime = " " & LangV("LessThanSecondVar", "less than 1 second")
 
-            Dim msg As String = (Succeed + Failed).ToString & " " & GetWord("AppDataBackedupVar", "APK|Data Backed up in") & " " & AllTime & vbCrLf & GetWord("SuccessBackupsVar", "Success Backups :") & " " & Succeed.ToString & vbCrLf & GetWord("FailureBackupsVar", "Failure Backups :") & " " & Failed.ToString & vbCrLf & GetWord("ForMoreVar", "For more details please see log, Open it now ?")
+            Dim msg As String = (Succeed + Failed).ToString & " " & LangV("AppDataBackedupVar", "APK|Data Backed up in") & " " & AllTime & vbCrLf & LangV("SuccessBackupsVar", "Success Backups :") & " " & Succeed.ToString & vbCrLf & LangV("FailureBackupsVar", "Failure Backups :") & " " & Failed.ToString & vbCrLf & LangV("ForMoreVar", "For more details please see log, Open it now ?")
             Dim showFinishNow As Boolean = True
             ' The popup is suppressed when the form has focus, but Label1 still receives the
             ' counts below.
@@ -108,7 +106,7 @@ Partial Public Class BackupForm
                 My.Forms.NotificationForm.SenderForm = Me
                 My.Forms.NotificationForm.Show()
             End If
-            Label1.Text = GetWord("SuccessBackupsVar", "Success Backups :") & " " & Succeed.ToString & vbCrLf & GetWord("FailureBackupsVar", "Failure Backups :") & " " & Failed.ToString
+            Label1.Text = LangV("SuccessBackupsVar", "Success Backups :") & " " & Succeed.ToString & vbCrLf & LangV("FailureBackupsVar", "Failure Backups :") & " " & Failed.ToString
 
         End If
 
@@ -127,10 +125,10 @@ Partial Public Class BackupForm
 
 
     End Sub
-    Private Sub OnBackupFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnBackupFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         _cancelRequested = True
         ' The ADB server is killed only when a worker is still busy.
-        If AutoConnect.IsBusy = True Or Backup.IsBusy = True Or Restore.IsBusy = True Or GetMainWorker().IsBusy = True Or GetWorker().IsBusy = True Then
+        If AutoConnect.IsBusy = True Or Backup.IsBusy = True Or Restore.IsBusy = True Or rootAutoWorker.IsBusy = True Or FIleCreationBG.IsBusy = True Then
             KillAdbServer(Nothing, Nothing)
         End If
         Try

@@ -10,7 +10,7 @@ Partial Public Class BackupForm
     ''' the backup list, restores menu options and offers to resume an interrupted backup. Errors in
     ''' most steps are swallowed, so each step falls back to the designer's defaults.
     ''' </summary>
-    Private Sub OnBackupFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnBackupFormLoad(sender As Object, e As EventArgs) Handles Me.Load
         ' The designer size becomes the floor before the saved size is applied, so a smaller saved
         ' size cannot shrink the window below it.
         MinimumSize = Size
@@ -33,11 +33,11 @@ Partial Public Class BackupForm
 
         ' The path starts with the first two characters of Windir (the drive, such as "C:"). "And"
         ' evaluates both sides, so the file check runs even when no language is set.
-        If My.Settings.Language <> Nothing And My.Computer.FileSystem.FileExists(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ARA\apkOrganize\Languages\" & My.Settings.Language & ".xml") Then
+        If My.Settings.Language <> Nothing And My.Computer.FileSystem.FileExists(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml") Then
             Try
                 ' If loading fails, DocumentElement stays Nothing. Every lookup below then throws
                 ' inside its own Try, and all texts keep their designer values.
-                xnFile.Load(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ARA\apkOrganize\Languages\" & My.Settings.Language & ".xml")
+                xnFile.Load(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml")
 
             Catch ex As Exception
             End Try
@@ -314,12 +314,12 @@ Partial Public Class BackupForm
         End If
         ToolStripTextBox1.ForeColor = Color.Gray
         ' The gray text works as a placeholder inside the search box.
-        ToolStripTextBox1.Text = Me.Localisate("SearchVar", "Search Here")
+        ToolStripTextBox1.Text = Me.LangV("SearchVar", "Search here")
         AutoScrollToolStripMenuItem.Checked = My.Settings.AutoScroll
         If My.Settings.AutoConnect Then
             ' The label shows that a connection is in progress while AutoConnect runs in the
             ' background.
-            AutoConnectToolStripMenuItem.Text = Me.Localisate("ConnectingVar", "Connecting...")
+            AutoConnectToolStripMenuItem.Text = Me.LangV("ConnectingVar", "Connecting...")
             AutoConnect.RunWorkerAsync()
         End If
         ' Setting Left to the form width places the message just past the right edge at the start.
@@ -329,7 +329,7 @@ Partial Public Class BackupForm
             DayMessage.Text = Nothing
         Else
             DayMessage.Text = My.Settings.DayMessage
-            GetTickTimer().Enabled = True
+            dayScrollTimer.Enabled = True
         End If
         Try
             SkipLibFolderToolStripMenuItem.Checked = My.Settings.SkipLib
@@ -359,19 +359,19 @@ Partial Public Class BackupForm
         End Try
 
         ' Offers to continue a backup that was interrupted
-        If My.Computer.FileSystem.FileExists(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ARA\apkOrganize\Backup.temp") Then
+        If My.Computer.FileSystem.FileExists(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Backup.temp") Then
             ' Closing first avoids calling ShowDialog on a form that is already visible.
             My.Forms.MessageForm.Close()
             My.Forms.MessageForm.RightToLeft = Me.RightToLeft
             My.Forms.MessageForm.Text = Text
-            My.Forms.MessageForm.MessageBody.Text = Me.Localisate("discontinuedProject", "You had discontinued project, Do you want continue it ?")
+            My.Forms.MessageForm.MessageBody.Text = Me.LangV("discontinuedProject", "You had discontinued project, Do you want continue it ?")
             My.Forms.MessageForm.Tag = "1,Backup"
             My.Forms.MessageForm.ShowDialog(Me)
             ' The dialog's answer is read back from DataGridView1.Tag.
             If DataGridView1.Tag = "Yes" Then
                 ' Resuming replaces the scanned list with the unfinished entries.
                 DataGridView1.Rows.Clear()
-                Dim ReadListOfdiscontinued As New StreamReader(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ARA\apkOrganize\Backup.temp")
+                Dim ReadListOfdiscontinued As New StreamReader(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Backup.temp")
                 While Not ReadListOfdiscontinued.EndOfStream
                     ' Each line holds "<folder>,<display name>", and any extra fields are ignored.
                     Dim readline As String() = ReadListOfdiscontinued.ReadLine.Split(",")
@@ -439,7 +439,7 @@ Partial Public Class BackupForm
                 ' The file is deleted whichever answer was given, so the offer appears only once.
                 ' On the resume path the reader is closed first, so the file is no longer held
                 ' open.
-                My.Computer.FileSystem.DeleteFile(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ARA\apkOrganize\Backup.temp")
+                My.Computer.FileSystem.DeleteFile(Mid(Environ$("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Backup.temp")
             Catch ex As Exception
 
             End Try

@@ -32,10 +32,10 @@ Partial Public Class BackupForm
             ProcessADB.StartInfo.StandardOutputEncoding = Encoding.UTF8
             ProcessADB.StartInfo.UseShellExecute = False
 
-            _hiddenTextBox.Text += Lang("StartVar", "Started in") & " " & "[" & TimeString & "]" & vbNewLine
+            _hiddenTextBox.Text += LangV("StartVar", "Started in") & " " & "[" & TimeString & "]" & vbNewLine
             TotalCount = 0
             _processedCount = 0
-            Invoke(_connectionUpdater, Lang("ConnectingVar", "Connecting..."), "Connecting...")
+            Invoke(_connectionUpdater, LangV("ConnectingVar", "Connecting..."), "Connecting...")
 
             Dim strTemp As String = "Not Found"
             Dim ione As Single = 0
@@ -73,9 +73,9 @@ Partial Public Class BackupForm
                 ' A colon in the serial means a host:port network connection, shown as Wi-Fi;
                 ' otherwise USB is assumed.
                 If InStr(strTemp, ":", CompareMethod.Text) > 0 Then
-                    Invoke(_connectionUpdater, "connected", Lang("WifiConnectedVar", "Connected via Wi-Fi"))
+                    Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
                 Else
-                    Invoke(_connectionUpdater, "connected", Lang("USBConnectedVar", "Connected via USB"))
+                    Invoke(_connectionUpdater, "connected", LangV("USBConnectedVar", "Connected via USB"))
                 End If
             End If
             ' Data restore writes under /data/data and changes owners there, so the run ends with
@@ -152,12 +152,12 @@ CheckAppOrData:
                                 End If
 
                                 If strTemp.EndsWith("device") Then
-                                    Invoke(_statusUpdater, x, Lang("RestoringStatusVar", "Restoring"))
-                                    Invoke(_dataGridUpdater, 2, x, Lang("RestoringVar", "Restoring..."))
+                                    Invoke(_statusUpdater, x, LangV("RestoringStatusVar", "Restoring"))
+                                    Invoke(_dataGridUpdater, 2, x, LangV("RestoringVar", "Restoring..."))
                                     ' "< " opens this app's block in the log; a matching ">"
                                     ' closes it, written on the success path below or at
                                     ' FailedToExit on failure.
-                                    _hiddenTextBox.Text += "< " & vbNewLine & "[" + TimeString + "]" & " " & Lang("RestoringStatusVar", "Restoring") & " " & DataGridView1(0, x).Value & vbNewLine
+                                    _hiddenTextBox.Text += "< " & vbNewLine & "[" + TimeString + "]" & " " & LangV("RestoringStatusVar", "Restoring") & " " & DataGridView1(0, x).Value & vbNewLine
                                     _elapsedSeconds = 0
                                     If DataGridView1(3, x).Value = "True" Then
                                         ' The apk is copied to a fixed temp path and the install
@@ -167,7 +167,7 @@ CheckAppOrData:
                                                 My.Computer.FileSystem.CopyFile(My.Settings.BackupDirectory & "\" & DataGridView1(0, x).ToolTipText.ToString & "\" & DataGridView1(0, x).ToolTipText.ToString & ".apk", _backupTempFilePath, True)
                                             Catch ex As Exception
                                                 FailedApp = True
-                                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & Lang("CanNotMoveTempFolderVar", "Can not move apk to temp folder") & vbNewLine
+                                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("CanNotMoveTempFolderVar", "Can not move apk to temp folder") & vbNewLine
                                                 GoTo FailedToExit
                                             End Try
                                         Else
@@ -198,11 +198,11 @@ CheckAppOrData:
                                         ' No "Success" line counts as failure, including output
                                         ' that ends without any result line.
                                         If fliestr Is Nothing OrElse fliestr.StartsWith("Success") = False Then
-                                            _hiddenTextBox.Text += "[" + TimeString + "]" & " " & Lang("RestoreAppFailureInstall", "App : Failure ! : Can not install apk") & vbNewLine
+                                            _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("RestoreAppFailureInstall", "App : Failure ! : Can not install apk") & vbNewLine
                                             FailedApp = True
                                             GoTo FailedToExit
                                         Else
-                                            _hiddenTextBox.Text += "[" + TimeString + "]" & " " & Lang("RestoreAppSuccessInstall", "App : Success") & vbNewLine
+                                            _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("RestoreAppSuccessInstall", "App : Success") & vbNewLine
                                         End If
                                     End If
                                     If DataGridView1(4, x).Value = "True" Then
@@ -365,13 +365,13 @@ CheckAppOrData:
                                             ' When extraction fails, the permission step is
                                             ' skipped, because the data folder may be incomplete.
                                             If SuccessReturnedValue = False Then
-                                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & Lang("RestoreDataFilure", "Data : Failure !") & vbNewLine
-                                                Invoke(_dataGridUpdater, 2, x, Lang("FailureVar", "Failure!"))
+                                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("RestoreDataFilure", "Data : Failure !") & vbNewLine
+                                                Invoke(_dataGridUpdater, 2, x, LangV("FailureVar", "Failure!"))
                                                 FailedApp = True
                                                 GoTo FailedToExit
                                             End If
 
-                                            Invoke(_dataGridUpdater, 2, x, Lang("FixPermissions", "FixingPermissions"))
+                                            Invoke(_dataGridUpdater, 2, x, LangV("FixPermissions", "FixingPermissions"))
                                             ProcessADB.Close()
                                             ProcessADB.Start()
                                             Dim Stream_Voicermission As StreamReader = ProcessADB.StandardOutput
@@ -405,25 +405,25 @@ CheckAppOrData:
                                             Stream_Voicermission.ReadToEnd()
                                             ProcessADB.WaitForExit()
                                             If SuccessReturnedValue = True Then
-                                                Invoke(_dataGridUpdater, 2, x, Lang("SuccessVar", "Success"))
-                                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & Lang("RestoreDataSuccess", "Data : Success") & " " & vbNewLine
+                                                Invoke(_dataGridUpdater, 2, x, LangV("SuccessVar", "Success"))
+                                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("RestoreDataSuccess", "Data : Success") & " " & vbNewLine
                                             End If
                                         Else
-                                            Invoke(_dataGridUpdater, 2, x, Lang("PackageNotInstalledVar", "Package is not installed !"))
-                                            _hiddenTextBox.Text += "[[" + TimeString + "]" + "]" & " " & Lang("RestoreAppFailure", "App : Failure !") & " : " & Lang("PackageNotInstalledVar", "Package is not installed !") & vbNewLine
+                                            Invoke(_dataGridUpdater, 2, x, LangV("PackageNotInstalledVar", "Package is not installed !"))
+                                            _hiddenTextBox.Text += "[[" + TimeString + "]" + "]" & " " & LangV("RestoreAppFailure", "App : Failure !") & " : " & LangV("PackageNotInstalledVar", "Package is not installed !") & vbNewLine
                                         End If
                                     End If
                                 Else
                                     Invoke(_connectionUpdater, "disconnect", "disconnect")
-                                    Invoke(_dataGridUpdater, 2, x, Lang("FailureVar", "Failure!"))
-                                    _hiddenTextBox.Text += "[" + TimeString + "]" & " " & Lang("DeviceNotFoundVar", "Device not found !") & vbNewLine
+                                    Invoke(_dataGridUpdater, 2, x, LangV("FailureVar", "Failure!"))
+                                    _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("DeviceNotFoundVar", "Device not found !") & vbNewLine
                                     _hiddenTextBox.Text &= ">" & vbNewLine
-                                    DataGridView1.Tag = "DevoiceNotFound"
+                                    DataGridView1.Tag = "DeviceNotFound"
                                     Exit For
                                 End If
                             Else
-                                Invoke(_dataGridUpdater, 2, x, Lang("BackupNotFound", "Backup not found !"))
-                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & Lang("BackupNotFound", "Backup not found !") & vbNewLine
+                                Invoke(_dataGridUpdater, 2, x, LangV("BackupNotFound", "Backup not found !"))
+                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("BackupNotFound", "Backup not found !") & vbNewLine
                             End If
                         Else
                             ' Rows with neither flag set show the choice form for each row, unless
@@ -446,8 +446,8 @@ CheckAppOrData:
                             If DataGridView1(3, x).Value = "True" Or DataGridView1(4, x).Value = "True" Then
                                 GoTo CheckAppOrData
                             Else
-                                Invoke(_dataGridUpdater, 2, x, Lang("AppOrDataVar", "APP or DATA ?"))
-                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & Lang("NothingSelectedVar", "Nothing selected !") & vbNewLine
+                                Invoke(_dataGridUpdater, 2, x, LangV("AppOrDataVar", "APP or DATA ?"))
+                                _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("NothingSelectedVar", "Nothing selected !") & vbNewLine
                             End If
                         End If
                         _hiddenTextBox.Text &= ">" & vbNewLine
@@ -458,12 +458,12 @@ CheckAppOrData:
 ' skipped.
 FailedToExit:
                 If FailedApp = True Then
-                    Invoke(_dataGridUpdater, 2, x, Lang("FailureVar", "Failure !"))
+                    Invoke(_dataGridUpdater, 2, x, LangV("FailureVar", "Failure !"))
                     _hiddenTextBox.Text &= ">" & vbNewLine
                 End If
             Next
-            _hiddenTextBox.Text += Lang("FinishVar", "Finished in") & " " & "[" & TimeString & "]" & vbNewLine & vbNewLine
-            GetRefreshTimer().Enabled = False
+            _hiddenTextBox.Text += LangV("FinishVar", "Finished in") & " " & "[" & TimeString & "]" & vbNewLine & vbNewLine
+            backupRestoreTimer.Enabled = False
             DataGridView1.Tag = "Finish"
 ' Reached by the jumps when several devices are found, skipping the finish log line and the
 ' "Finish" tag; after a normal run the count is never above one here.

@@ -22,7 +22,7 @@ Partial Public Class BackupForm
 
                 End Try
             End If
-            restoreBTN.Text = GetLanguageText("RestoreVar", "&Restore")
+            restoreBTN.Text = LangV("RestoreVar", "&Restore")
             Label1.Text = Nothing
             ' Backup stays off while the list is empty.
             backupBTN.Enabled = DataGridView1.Rows.Count > 0
@@ -40,9 +40,9 @@ Partial Public Class BackupForm
 
             End Try
             If DataGridView1.Tag = "DeviceNotFound" Then
-                ShowMessage(Text, GetLanguageText("DeviceNotFoundVar", "Device not found !") & vbNewLine & GetLanguageText("ConnectPhoneVar", "Please connect your device"))
+                ShowMessage(Text, LangV("DeviceNotFoundVar", "Device not found !") & vbNewLine & LangV("ConnectPhoneVar", "Please connect your device"))
             ElseIf DataGridView1.Tag = "RootFailed" Then
-                ShowMessage(Text, GetLanguageText("RootFailedVar", "Root access failed !"))
+                ShowMessage(Text, LangV("RootFailedVar", "Root access failed !"))
             ElseIf DataGridView1.Tag = "MuchDevice" Then
                 DataGridView1.Tag = Nothing
                 ' With several devices attached, the connection display is reset and the form and
@@ -50,9 +50,9 @@ Partial Public Class BackupForm
                 Invoke(_connectionUpdater, "moreDevice", "moreDevice")
                 Me.Tag = Nothing
                 ADBWirelessToolStripMenuItem.Tag = Nothing
-                ShowMessage(Text, GetLanguageText("MuchDeviceVar", "More than one device connected !"))
+                ShowMessage(Text, LangV("MuchDeviceVar", "More than one device connected !"))
             ElseIf DataGridView1.Tag = "Directory" Then
-                ShowMessage(Text, GetLanguageText("ChooseBackupDirectoryVar", "Please choose Backup Directory"))
+                ShowMessage(Text, LangV("ChooseBackupDirectoryVar", "Please choose Backup Directory"))
             ElseIf DataGridView1.Tag = "Finish" Then
                 Dim sucs% = 0, fai% = 0
 
@@ -60,9 +60,9 @@ Partial Public Class BackupForm
                 ' counts as a success, any other non-empty status as a failure, and an empty cell
                 ' as neither.
                 For i = 0 To DataGridView1.SelectedRows.Count - 1
-                    If DataGridView1.SelectedRows(i).Cells(2).Value = GetLanguageText("SuccessVar", "Success") Then
+                    If DataGridView1.SelectedRows(i).Cells(2).Value = LangV("SuccessVar", "Success") Then
                         sucs += 1
-                    ElseIf Not DataGridView1.SelectedRows(i).Cells(2).Value = GetLanguageText("SuccessVar", "Success") And Not DataGridView1.SelectedRows(i).Cells(2).Value = Nothing Then
+                    ElseIf Not DataGridView1.SelectedRows(i).Cells(2).Value = LangV("SuccessVar", "Success") And Not DataGridView1.SelectedRows(i).Cells(2).Value = Nothing Then
                         fai += 1
                     End If
                 Next
@@ -73,23 +73,23 @@ Partial Public Class BackupForm
                 Dim hour% = timenum \ 3600, reminder% = timenum Mod 3600, min% = reminder \ 60, sec% = reminder Mod 60, timstr$ = Nothing
 
                 If hour > 0 Then
-                    timstr += hour.ToString & " " & GetLanguageText("HourVar", "hour(s) and") & " "
+                    timstr += hour.ToString & " " & LangV("HourVar", "hour(s) and") & " "
                 End If
 
                 If min > 0 Then
-                    timstr += min.ToString & " " & GetLanguageText("MinutreVar", "minute(s) and") & " "
+                    timstr += min.ToString & " " & LangV("MinutreVar", "minute(s) and") & " "
                 End If
 
                 If sec > 0 Then
-                    timstr += sec.ToString & " " & GetLanguageText("SecondsVar", "second(s)") & " "
+                    timstr += sec.ToString & " " & LangV("SecondsVar", "second(s)") & " "
                 End If
 
                 If timstr = Nothing Then
-                    timstr = " " & GetLanguageText("LessThanSecondVar", "less than 1 second")
+                    timstr = " " & LangV("LessThanSecondVar", "less than 1 second")
                 End If
 
                 ' The leading count is a numeric sum because + binds tighter than &.
-                Dim finishstr$ = sucs + fai & " " & GetLanguageText("AppDataRestoreVar", "APK|Data Restored in") & " " & timstr & vbNewLine & GetLanguageText("SuccessRestoresVar", "Success Restores :") & " " & sucs.ToString & vbNewLine & GetLanguageText("FailureRestoresVar", "Failure Restores : ") & " " & fai.ToString & vbNewLine & GetLanguageText("ForMoreVar", "For more details please see log, Open it now ?")
+                Dim finishstr$ = sucs + fai & " " & LangV("AppDataRestoreVar", "APK|Data Restored in") & " " & timstr & vbNewLine & LangV("SuccessRestoresVar", "Success Restores :") & " " & sucs.ToString & vbNewLine & LangV("FailureRestoresVar", "Failure Restores : ") & " " & fai.ToString & vbNewLine & LangV("ForMoreVar", "For more details please see log, Open it now ?")
                 Dim showfinishaccept As Boolean = True
 
                 ' With ShowFinishFocus set, no finish notice appears while this form holds focus.
@@ -116,7 +116,7 @@ Partial Public Class BackupForm
                     NotificationForm.Show()
                 End If
 
-                Label1.Text = GetLanguageText("SuccessRestoresVar", "Success Restores :") & " " & sucs.ToString & vbNewLine & GetLanguageText("FailureRestoresVar", "Failure Restores : ") & " " & fai.ToString
+                Label1.Text = LangV("SuccessRestoresVar", "Success Restores :") & " " & sucs.ToString & vbNewLine & LangV("FailureRestoresVar", "Failure Restores : ") & " " & fai.ToString
 
             End If
             ' Clearing the Tag keeps this outcome from being read again after the next run.
@@ -141,7 +141,7 @@ Partial Public Class BackupForm
 
     Private Sub LoadPackageList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetPackagesToolStripMenuItem.Click
         If AutoConnect.IsBusy = False Then
-            Label1.Text = GetLanguageText("WaitStatus", "Please wait...")
+            Label1.Text = LangV("WaitStatus", "Please wait...")
             Dim app As New Process
             app.StartInfo.CreateNoWindow = True
             app.StartInfo.FileName = Environ("Windir") & "\System32\cmd.exe"
@@ -156,9 +156,9 @@ Partial Public Class BackupForm
             If EnsureDeviceConnected(True) = True Then
                 ' A serial with a colon is treated as a Wi-Fi connection and anything else as USB.
                 If InStr(DeviceClass.deviceSerial, ":", CompareMethod.Text) > 0 Then
-                    Invoke(_connectionUpdater, "connected", GetLanguageText("WifiConnectedVar", "Connected via Wi-Fi"))
+                    Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
                 Else
-                    Invoke(_connectionUpdater, "connected", GetLanguageText("USBConnectedVar", "Connected via USB"))
+                    Invoke(_connectionUpdater, "connected", LangV("USBConnectedVar", "Connected via USB"))
                 End If
                 DataGridView1.Rows.Clear()
 
@@ -194,7 +194,7 @@ Partial Public Class BackupForm
                 End While
 
             Else
-                ShowMessage(Text, GetLanguageText("DeviceNotFoundVar", "Device not found !") & vbNewLine & GetLanguageText("ConnectPhoneVar", "Please connect your device"))
+                ShowMessage(Text, LangV("DeviceNotFoundVar", "Device not found !") & vbNewLine & LangV("ConnectPhoneVar", "Please connect your device"))
             End If
 
             For i = 0 To DataGridView1.Rows.Count - 1
@@ -246,7 +246,7 @@ Partial Public Class BackupForm
 
             Next
         Else
-            ShowMessage(Text, GetLanguageText("WaitConnect", "Please wait"))
+            ShowMessage(Text, LangV("WaitConnect", "Please wait"))
 
         End If
         Label1.Text = Nothing
@@ -255,7 +255,7 @@ Partial Public Class BackupForm
     Private Sub SearchBoxEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.GotFocus
         ' Both the placeholder text and the gray color must match, so a real search for the same
         ' words typed in black is not cleared.
-        If ToolStripTextBox1.Text = GetLanguageText("SearchVar", "Search here") And ToolStripTextBox1.ForeColor = Color.Gray Then
+        If ToolStripTextBox1.Text = LangV("SearchVar", "Search here") And ToolStripTextBox1.ForeColor = Color.Gray Then
             ToolStripTextBox1.ForeColor = Color.Black
             ToolStripTextBox1.Text = Nothing
         End If
@@ -306,7 +306,7 @@ Partial Public Class BackupForm
     Private Sub SearchBoxLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.LostFocus
         If ToolStripTextBox1.Text = Nothing Then
             ToolStripTextBox1.ForeColor = Color.Gray
-            ToolStripTextBox1.Text = GetLanguageText("SearchVar", "Search here")
+            ToolStripTextBox1.Text = LangV("SearchVar", "Search here")
         Else
             ToolStripTextBox1.ForeColor = Color.Black
         End If

@@ -12,8 +12,8 @@ Partial Public Class BackupForm
         MessageForm.RightToLeft = Me.RightToLeft
         MessageForm.Tag = "1,Backup"
         MessageForm.Text = Me.Text
-        MessageForm.MessageBody.Text = GetLanguageString("AreYouSureVar", "Are you sure ?") & vbCrLf &
-           GetLanguageString("DeletebackupsVar", "Deleting") & " " & Me.DataGridView1.SelectedRows.Count.ToString & " " & GetLanguageString("FoldersVar", "Backup(s)")
+        MessageForm.MessageBody.Text = LangV("AreYouSureVar", "Are you sure ?") & vbCrLf &
+           LangV("DeletebackupsVar", "Deleting") & " " & Me.DataGridView1.SelectedRows.Count.ToString & " " & LangV("FoldersVar", "Backup(s)")
         MessageForm.ShowDialog(Me)
         ' The dialog's answer is read from DataGridView1.Tag. It is reset afterwards so a later
         ' run cannot reuse an old "Yes".
@@ -30,7 +30,7 @@ Partial Public Class BackupForm
 
                 End If
             Next
-            ShowMessage(Me.Text, GetLanguageString("FinishMSG", "Finish"))
+            ShowMessage(Me.Text, LangV("FinishMSG", "Finish"))
             Me.DataGridView1.Rows.Clear()
             RefreshBackupList(Nothing, Nothing)
         End If
@@ -113,7 +113,7 @@ Partial Public Class BackupForm
     End Sub
 
     Private Sub ChooseExportFolder(sender As Object, e As EventArgs) Handles ExportAPKToolStripMenuItem.Click
-        If AutoConnect.IsBusy = False And GetMainWorker().IsBusy = False Then
+        If AutoConnect.IsBusy = False And rootAutoWorker.IsBusy = False Then
             ' Tag carries the chosen folder. It is cleared first so a cancelled dialog leaves
             ' Nothing.
             ExportAPKToolStripMenuItem.Tag = Nothing
@@ -122,7 +122,7 @@ Partial Public Class BackupForm
                 ' The device is checked only after a folder is chosen, and nothing is disabled if
                 ' it fails.
                 If EnsureDeviceConnected(True) = False Then Exit Sub
-                Me.Label1.Text = GetLanguageString("WaitStatus", "Please wait...")
+                Me.Label1.Text = LangV("WaitStatus", "Please wait...")
                 ExportAPKToolStripMenuItem.Tag = FileDialog.SelectedPath
                 backupBTN.Enabled = False
                 restoreBTN.Enabled = False
@@ -134,10 +134,10 @@ Partial Public Class BackupForm
                 ADBROOTToolStripMenuItem.Enabled = False
                 DataGridView1.Enabled = False
                 ADBToolStripMenuItem.Enabled = False
-                GetWorker().RunWorkerAsync()
+                FIleCreationBG.RunWorkerAsync()
             End If
         Else
-            ShowMessage(Me.Text, GetLanguageString("WaitConnect", "Please wait"))
+            ShowMessage(Me.Text, LangV("WaitConnect", "Please wait"))
         End If
 
     End Sub
@@ -201,9 +201,9 @@ Partial Public Class BackupForm
             ' A serial containing ":" is host:port, which means a network connection rather than
             ' USB.
             If InStr(Devices, ":", CompareMethod.Text) > 0 Then
-                Invoke(_connectionUpdater, "connected", GetLanguageString("WifiConnectedVar", "Connected via Wi-Fi"))
+                Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
             Else
-                Invoke(_connectionUpdater, "connected", GetLanguageString("USBConnectedVar", "Connected via USB"))
+                Invoke(_connectionUpdater, "connected", LangV("USBConnectedVar", "Connected via USB"))
             End If
         Else
             ' ConnectMode 1 connects to HostName and mode 2 to the address MacConnect derives from
@@ -221,7 +221,7 @@ Partial Public Class BackupForm
                     ' adb connect answers "connected to", "already connected to" or "unable to
                     ' connect". An echoed "exit" means no answer was matched.
                     If Read.StartsWith("already") Or Read.StartsWith("connected") Then
-                        Invoke(_connectionUpdater, "connected", GetLanguageString("WifiConnectedVar", "Connected via Wi-Fi"))
+                        Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
                         Exit While
                     End If
                     If Read.StartsWith("unable") Or Read.EndsWith("exit") Then
@@ -253,7 +253,7 @@ Partial Public Class BackupForm
                 While CMDo.EndOfStream = False
                     Read = CMDo.ReadLine()
                     If Read.StartsWith("already") Or Read.StartsWith("connected") Then
-                        Invoke(_connectionUpdater, "connected", GetLanguageString("WifiConnectedVar", "Connected via Wi-Fi"))
+                        Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
                         Exit While
                     End If
                     If Read.StartsWith("unable") Or Read.EndsWith("exit") Then
@@ -297,9 +297,9 @@ SkipConnect:
         Else
             If Devices.EndsWith("device") Then
                 If InStr(Devices, ":", CompareMethod.Text) > 0 Then
-                    Invoke(_connectionUpdater, "connected", GetLanguageString("WifiConnectedVar", "Connected via Wi-Fi"))
+                    Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
                 Else
-                    Invoke(_connectionUpdater, "connected", GetLanguageString("USBConnectedVar", "Connected via USB"))
+                    Invoke(_connectionUpdater, "connected", LangV("USBConnectedVar", "Connected via USB"))
                 End If
             Else
                 Invoke(_connectionUpdater, "disconnect", "disconnect")
@@ -316,7 +316,7 @@ SkipConnect:
             Else
                 Invoke(_buttonEnabler, False)
             End If
-            If AutoConnectToolStripMenuItem.Text = GetLanguageString("WifiConnectedVar", "Connected via Wi-Fi") Or AutoConnectToolStripMenuItem.Text = GetLanguageString("USBConnectedVar", "Connected via USB") Then
+            If AutoConnectToolStripMenuItem.Text = LangV("WifiConnectedVar", "Connected via Wi-Fi") Or AutoConnectToolStripMenuItem.Text = LangV("USBConnectedVar", "Connected via USB") Then
                 If My.Settings.ADBROOT Then
                     ' Tag "1" marks that the root refresh has already run, so later connect
                     ' completions do not repeat it.
@@ -329,7 +329,7 @@ SkipConnect:
         End If
     End Sub
 
-    Private Sub ScrollDayMessage(sender As Object, e As EventArgs)
+    Private Sub ScrollDayMessage(sender As Object, e As EventArgs) Handles dayScrollTimer.Tick
         ' Moves the text 5 pixels left per tick. Once it is fully off the left edge, it restarts
         ' at the right edge.
         If DayMessage.Left + DayMessage.Width > 0 Then
@@ -348,17 +348,17 @@ SkipConnect:
         End Try
         ' The button shows Cancel while a run is active. Clicking it then sets the flag and stops
         ' the adb server instead of starting another run.
-        If restoreBTN.Text = GetLanguageString("CancelBTN", "&Cancel") Then
+        If restoreBTN.Text = LangV("CancelBTN", "&Cancel") Then
             _cancelRequested = True
             KillAdbServer(Nothing, Nothing)
             Exit Sub
         End If
         ' Nothing starts while a connect or another job is still running.
-        If AutoConnect.IsBusy = False And GetMainWorker().IsBusy = False Then
+        If AutoConnect.IsBusy = False And rootAutoWorker.IsBusy = False Then
             If EnsureDeviceConnected(True) = False Then Exit Sub
             _applyToAll = False
             'Change Text Of Button
-            restoreBTN.Text = GetLanguageString("CancelBTN", "&Cancel")
+            restoreBTN.Text = LangV("CancelBTN", "&Cancel")
             _cancelRequested = False
             ' Scrolls so the first selected row is visible.
             For Picked As Integer = 0 To DataGridView1.Rows.Count - 1
@@ -367,7 +367,7 @@ SkipConnect:
                     Exit For
                 End If
             Next
-            Label1.Text = GetLanguageString("WaitStatus", "Please wait...")
+            Label1.Text = LangV("WaitStatus", "Please wait...")
             Dim FileFile As StreamWriter
             ' The drive comes from the first two characters of Windir, for example "C:" for
             ' "C:\Windows".
@@ -380,7 +380,7 @@ SkipConnect:
                 FileFile.WriteLine(Me.DataGridView1.Item(0, V).ToolTipText & "," & Me.DataGridView1.Item(0, V).Value)
             Next
             FileFile.Close()
-            GetRefreshTimer().Enabled = True
+            backupRestoreTimer.Enabled = True
             backupBTN.Enabled = False
             DataGridView1.Enabled = False
             PackagesToolStripMenuItem.Enabled = False
@@ -392,7 +392,7 @@ SkipConnect:
             ADBToolStripMenuItem.Enabled = False
             Restore.RunWorkerAsync()
         Else
-            ShowMessage(Me.Text, GetLanguageString("WaitConnect", "Please wait"))
+            ShowMessage(Me.Text, LangV("WaitConnect", "Please wait"))
         End If
     End Sub
 
@@ -407,15 +407,15 @@ SkipConnect:
         Catch ex As Exception
 
         End Try
-        If backupBTN.Text = GetLanguageString("CancelBTN", "&Cancel") Then
+        If backupBTN.Text = LangV("CancelBTN", "&Cancel") Then
             _cancelRequested = True
             KillAdbServer(Nothing, Nothing)
             Exit Sub
         End If
-        If AutoConnect.IsBusy = False And GetMainWorker().IsBusy = False Then
+        If AutoConnect.IsBusy = False And rootAutoWorker.IsBusy = False Then
             If EnsureDeviceConnected(True) = False Then Exit Sub
             _applyToAll = False
-            backupBTN.Text = GetLanguageString("CancelBTN", GetLanguageString("CancelBTN", "&Cancel"))
+            backupBTN.Text = LangV("CancelBTN", LangV("CancelBTN", "&Cancel"))
             _cancelRequested = False
             For Picked As Integer = 0 To DataGridView1.Rows.Count - 1
                 If DataGridView1.Item(0, Picked).Selected = True Then
@@ -423,7 +423,7 @@ SkipConnect:
                     Exit For
                 End If
             Next
-            Label1.Text = GetLanguageString("WaitStatus", "Please wait...")
+            Label1.Text = LangV("WaitStatus", "Please wait...")
             Dim FileFile As StreamWriter
             Dim rTempFile As String = Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Backup.temp"
             FileFile = New StreamWriter(rTempFile, False)
@@ -432,7 +432,7 @@ SkipConnect:
                 FileFile.WriteLine(Me.DataGridView1.Item(0, V).ToolTipText & "," & Me.DataGridView1.Item(0, V).Value)
             Next
             FileFile.Close()
-            GetRefreshTimer().Enabled = True
+            backupRestoreTimer.Enabled = True
             restoreBTN.Enabled = False
             DataGridView1.Enabled = False
             PackagesToolStripMenuItem.Enabled = False
@@ -444,7 +444,7 @@ SkipConnect:
             ADBToolStripMenuItem.Enabled = False
             Backup.RunWorkerAsync()
         Else
-            ShowMessage(Me.Text, GetLanguageString("WaitConnect", "Please wait"))
+            ShowMessage(Me.Text, LangV("WaitConnect", "Please wait"))
         End If
     End Sub
 End Class

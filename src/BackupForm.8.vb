@@ -110,7 +110,7 @@ Partial Public Class BackupForm
         If AutoConnect.IsBusy = False Then
             Dim errflag As Boolean = False
             If EnsureDeviceConnected(True) = True Then
-                Label1.Text = GetLocalizedString("WaitStatus", "Please wait...")
+                Label1.Text = LangV("WaitStatus", "Please wait...")
                 Try
                     ' Mid(Windir, 1, 2) keeps the drive, so "C:\Windows" gives
                     ' "C:\ProgramData\...". Old files are removed first so later FileExists checks
@@ -144,9 +144,9 @@ Partial Public Class BackupForm
                 ' A serial containing ":" is a host:port address, which is taken as a Wi-Fi
                 ' connection.
                 If InStr(DeviceClass.deviceSerial, ":", CompareMethod.Text) > 0 Then
-                    Invoke(_connectionUpdater, "connected", GetLocalizedString("WifiConnectedVar", "Connected via Wi-Fi"))
+                    Invoke(_connectionUpdater, "connected", LangV("WifiConnectedVar", "Connected via Wi-Fi"))
                 Else
-                    Invoke(_connectionUpdater, "connected", GetLocalizedString("USBConnectedVar", "Connected via USB"))
+                    Invoke(_connectionUpdater, "connected", LangV("USBConnectedVar", "Connected via USB"))
                 End If
                 Try
                     ' If the helper APK cannot be written, exit1 shows a failure and clears the
@@ -162,7 +162,7 @@ Partial Public Class BackupForm
                 sw = p.StandardInput
                 ' Clearing the device folder first stops an old Finish.txt from ending the poll
                 ' below at once.
-                sw.WriteLine("adb -s " + DeviceClass.deviceSerial + " shell rm -r ""/sdcard/Android/ZENMEVEL/apkOrganize""")
+                sw.WriteLine("adb -s " + DeviceClass.deviceSerial + " shell rm -r ""/sdcard/Android/ARA/apkOrganize""")
                 sw.WriteLine("exit")
                 While sr.EndOfStream = False
                     sr.ReadLine()
@@ -214,7 +214,7 @@ Partial Public Class BackupForm
                     ' Pull status lines are read from standard error here.
                     sr = p.StandardError
                     sw = p.StandardInput
-                    sw.WriteLine("adb -s " + DeviceClass.deviceSerial + " pull ""/sdcard/Android/ZENMEVEL/apkOrganize/Finish.txt"" """ + Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Finish.txt""")
+                    sw.WriteLine("adb -s " + DeviceClass.deviceSerial + " pull ""/sdcard/Android/ARA/apkOrganize/Finish.txt"" """ + Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Finish.txt""")
                     sw.WriteLine("exit")
                     While sr.EndOfStream = False
                         Dim line As String
@@ -262,7 +262,7 @@ pulled1:
                 p.Start()
                 sr = p.StandardOutput
                 sw = p.StandardInput
-                sw.WriteLine("adb -s " + DeviceClass.deviceSerial + " pull ""/sdcard/Android/ZENMEVEL/apkOrganize/APKOrganize.txt"" """ + Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt""")
+                sw.WriteLine("adb -s " + DeviceClass.deviceSerial + " pull ""/sdcard/Android/ARA/apkOrganize/APKOrganize.txt"" """ + Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt""")
                 sw.WriteLine("exit")
                 While sr.EndOfStream = False
                     sr.ReadLine()
@@ -273,7 +273,7 @@ pulled1:
                 sr = p.StandardOutput
                 sw = p.StandardInput
                 ' The device folder is removed after the list is pulled so nothing is left behind.
-                sw.WriteLine("adb -s " + DeviceClass.deviceSerial + " shell rm -r ""/sdcard/Android/ZENMEVEL/apkOrganize""")
+                sw.WriteLine("adb -s " + DeviceClass.deviceSerial + " shell rm -r ""/sdcard/Android/ARA/apkOrganize""")
                 sw.WriteLine("exit")
                 While sr.EndOfStream = False
                     sr.ReadLine()
@@ -331,15 +331,15 @@ pulled1:
                 ' Sorted again because names may have been replaced.
                 DataGridView1.Sort(DataGridView1.Columns.Item(0), System.ComponentModel.ListSortDirection.Ascending)
             Else
-                ShowMessage(Text, GetLocalizedString("DeviceNotFoundVar", "Device not found !") & vbCrLf & _
-                              GetLocalizedString("ConnectPhoneVar", "Please connect your device"))
+                ShowMessage(Text, LangV("DeviceNotFoundVar", "Device not found !") & vbCrLf & _
+                              LangV("ConnectPhoneVar", "Please connect your device"))
             End If
 ' Reached on success, on failure and when no device is found; only errflag decides whether the
 ' failure message appears.
 exit1:
 
             If errflag = True Then
-                ShowMessage(Text, GetLocalizedString("FailureVar", "Failed !"))
+                ShowMessage(Text, LangV("FailureVar", "Failed !"))
                 DataGridView1.Rows.Clear()
             End If
             Try
@@ -398,7 +398,7 @@ exit1:
 
             Next k
         Else
-            ShowMessage(Text, GetLocalizedString("WaitConnect", "Please wait"))
+            ShowMessage(Text, LangV("WaitConnect", "Please wait"))
         End If
         ' The status label is cleared on every path, including the busy case.
         Label1.Text = Nothing

@@ -189,7 +189,7 @@ Partial Public Class BackupForm
     End Sub
 
     'ROOT CHECK
-    Private Sub CheckRootAccess(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub CheckRootAccess(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles rootAutoWorker.DoWork
         On Error Resume Next
         ' Buttons stay disabled during the check; OnWorkCompleted enables them again only if the
         ' grid has rows.
@@ -232,7 +232,7 @@ Partial Public Class BackupForm
         End If
     End Sub
 
-    Private Sub OnWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles rootAutoWorker.RunWorkerCompleted
         On Error Resume Next
         ' Nothing is changed once the form is hidden, and auto-connect restarts only when the
         ' setting is on and its worker is idle.
@@ -351,7 +351,7 @@ Partial Public Class BackupForm
         InstalledToolStripMenuItem.Enabled = Value
     End Sub
 
-    Private Sub CountClick(sender As Object, e As EventArgs)
+    Private Sub CountClick(sender As Object, e As EventArgs) Handles backupRestoreTimer.Tick
         _elapsedSeconds += 1
     End Sub
 

@@ -42,13 +42,13 @@ Partial Class BackupForm
         Me.dataCheck = New System.Windows.Forms.DataGridViewCheckBoxColumn
         Me.InstallDate = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.DateSort = New System.Windows.Forms.DataGridViewTextBoxColumn
-        SetTickTimer(New System.Windows.Forms.Timer(Me._components))
+        Me.dayScrollTimer = New System.Windows.Forms.Timer(Me._components)
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
         Me.AutoConnectToolStripMenuItem = New System.Windows.Forms.ToolStripStatusLabel
         Me.RootStatus = New System.Windows.Forms.ToolStripStatusLabel
-        SetMainWorker(New System.ComponentModel.BackgroundWorker)
+        Me.rootAutoWorker = New System.ComponentModel.BackgroundWorker
         Me.doForAll = New System.Windows.Forms.CheckBox
-        SetRefreshTimer(New System.Windows.Forms.Timer(Me._components))
+        Me.backupRestoreTimer = New System.Windows.Forms.Timer(Me._components)
         Me.VarNames = New System.Windows.Forms.ListBox
         Me.LocalLanguage = New System.Windows.Forms.DataGridView
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn
@@ -95,7 +95,7 @@ Partial Class BackupForm
         Me.SearchToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.InstallUninstallToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripTextBox1 = New System.Windows.Forms.ToolStripTextBox
-        SetWorker(New System.ComponentModel.BackgroundWorker)
+        Me.FIleCreationBG = New System.ComponentModel.BackgroundWorker
         Me.OnlySharedPreferencesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ContextMenuStrip1.SuspendLayout()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -391,7 +391,7 @@ Partial Class BackupForm
         Me.doForAll.Text = "SelectBackupRestore"
         Me.doForAll.UseVisualStyleBackColor = True
         Me.doForAll.Visible = False
-        GetRefreshTimer().Interval = 1000
+        backupRestoreTimer.Interval = 1000
         '
         'VarNames
         '

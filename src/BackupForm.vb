@@ -20,17 +20,17 @@ Partial Public Class BackupForm
     ''' therefore sits on the system drive whatever the current directory is. If Windir is not set,
     ''' Environ returns an empty string and the path starts at the root of the current drive.
     ''' </summary>
-    Dim extractStore As String = Mid(Environ("Windir"), 1, 2) & "\ProgramData\Fabrikam\apkOrganize\Temp"
+    Dim extractStore As String = Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Temp"
     ''' <summary>
     ''' Uses the same drive prefix as the extract folder, so this temporary APK and the folder are
     ''' always on one drive.
     ''' </summary>
-    Dim _backupTempFilePath As String = Mid(Environ("Windir"), 1, 2) & "\ProgramData\Fabrikam\apkOrganize\temp1.apk"
+    Dim _backupTempFilePath As String = Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp1.apk"
     ''' <summary>
     ''' Uses the same drive prefix as the other temporary paths. Nothing here creates the folder, so
     ''' it has to exist before the first write.
     ''' </summary>
-    Dim _backupTempPath As String = Mid(Environ("Windir"), 1, 2) & "\ProgramData\Fabrikam\apkOrganize\tempXML.xml"
+    Dim _backupTempPath As String = Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\tempXML.xml"
     Dim TotalCount As Integer
     Dim _processedCount As Integer
     Dim _cancelRequested As Boolean

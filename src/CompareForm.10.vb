@@ -30,7 +30,7 @@ Partial Public Class CompareForm
     ''' <summary>
     ''' Copies each selected package to the folder kept in CopyToolStripMenuItem.Tag.
     ''' </summary>
-    Private Sub CopySelectedFiles2(ByVal e As Object, ByVal o As ComponentModel.DoWorkEventArgs)
+    Private Sub CopySelectedFiles2(ByVal e As Object, ByVal o As ComponentModel.DoWorkEventArgs) Handles manualCopyWorker.DoWork
         ' Any error on a row skips that statement and the loop goes on, so one failed file does
         ' not stop the batch.
         On Error Resume Next
@@ -63,7 +63,7 @@ Partial Public Class CompareForm
         Next
     End Sub
 
-    Private Sub OnCopyCompleted(ByVal e As Object, ByVal o As ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnCopyCompleted(ByVal e As Object, ByVal o As ComponentModel.RunWorkerCompletedEventArgs) Handles manualCopyWorker.RunWorkerCompleted
         If Me.Visible = True Then
             ' The grid's Tag collects text for categories that were not found. Empty means only
             ' the finish message is shown.
@@ -111,7 +111,7 @@ Partial Public Class CompareForm
     ''' Moves each selected package to the folder kept in MoveToolStripMenuItem.Tag, using the same
     ''' path rules as the copy.
     ''' </summary>
-    Private Sub MoveSelectedFiles2(ByVal e As Object, ByVal o As ComponentModel.DoWorkEventArgs)
+    Private Sub MoveSelectedFiles2(ByVal e As Object, ByVal o As ComponentModel.DoWorkEventArgs) Handles manualMoveWorker.DoWork
         On Error Resume Next
         Dim AA As Integer = 0
         For ai2 As Integer = 0 To Me.DataGridView1.Rows.Count - 1
@@ -136,7 +136,7 @@ Partial Public Class CompareForm
     ''' After a move, the grid is rebuilt. Unselected rows are kept, and a selected row is kept only
     ''' while its file still exists at the old path.
     ''' </summary>
-    Private Sub RemoveMissingFiles(ByVal e As Object, ByVal o As ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub RemoveMissingFiles(ByVal e As Object, ByVal o As ComponentModel.RunWorkerCompletedEventArgs) Handles manualMoveWorker.RunWorkerCompleted
         If Me.Visible = True Then
             If Me.DataGridView1.Tag = "" Then
                 ShowMessage(Me.Text, Translate("MsgFinish", "Finish"))
@@ -260,7 +260,7 @@ Partial Public Class CompareForm
         MoveBTN.Enabled = False
         BackBTN.Enabled = False
 
-        GetWorker().RunWorkerAsync()
+        categoryWorker.RunWorkerAsync()
     End Sub
 
     Private Sub OnPlaceholderClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click
@@ -271,7 +271,7 @@ Partial Public Class CompareForm
     ''' Looks up the store category of each selected package and writes it to column 2 through the
     ''' grid callback.
     ''' </summary>
-    Private Sub CheckSelectedCategories(ByVal e As Object, ByVal o As System.ComponentModel.DoWorkEventArgs)
+    Private Sub CheckSelectedCategories(ByVal e As Object, ByVal o As System.ComponentModel.DoWorkEventArgs) Handles categoryWorker.DoWork
         On Error Resume Next
         If Me.Visible Then
             Dim AA As Integer = 0
@@ -286,11 +286,11 @@ Partial Public Class CompareForm
                         Dim NewCatvalue As String = ""
                         ' A non-empty result is split on "|", and its third field is passed to
                         ' Search.
-                        Dim CheckingResult As String = SearchAppFromList(Me.DataGridView1.Item(0, ai2).ToolTipText & "\" & Me.DataGridView1.Item(0, ai2).Value & ".apk").ToString
+                        Dim CheckingResult As String = RenameClass.Rename(Me.DataGridView1.Item(0, ai2).ToolTipText & "\" & Me.DataGridView1.Item(0, ai2).Value & ".apk").ToString
                         If CheckingResult <> "" Then
                             Dim ARR As String() = CheckingResult.Split("|")
                             NewCatvalue = ARR(2)
-                            CatName = Search(NewCatvalue)
+                            CatName = CategoryClass.Search(NewCatvalue)
 
 
                         Else
@@ -316,7 +316,7 @@ Partial Public Class CompareForm
     ''' <summary>
     ''' Restores the controls disabled at scan start, then scrolls to the first selected row.
     ''' </summary>
-    Private Sub CheckSelected_completed(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub CheckSelected_completed(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles categoryWorker.RunWorkerCompleted
         ToolStripStatusLabel1.Text = ""
         ToolStripStatusLabel1.Visible = False
         CancelToolStripMenuItem.Visible = False
@@ -370,7 +370,7 @@ Partial Public Class CompareForm
     ''' coordinates are compared with the grid's Left and Top, so they must be in the parent's
     ''' coordinates.
     ''' </summary>
-    Private Sub OnGridMouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnGridMouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         If e.X >= DataGridView1.Left And e.X <= DataGridView1.Left + DataGridView1.Width Then
             If e.Y >= DataGridView1.Top And e.Y <= DataGridView1.Top + DataGridView1.Height Then
                 If DataGridView1.Enabled = False Then

@@ -24,16 +24,16 @@ Partial Public Class CompareForm
         Me.ClearToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
         Me.MoveToDownToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MoveToTopToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SetContextMenuStrip(New System.Windows.Forms.ContextMenuStrip(Me._components))
+        Me.contextMenuStrip2 = New System.Windows.Forms.ContextMenuStrip(Me._components)
         Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
         Me.OpenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SetRefreshTimer(New System.Windows.Forms.Timer(Me._components))
-        Me.SetCompareWorker(New System.ComponentModel.BackgroundWorker())
-        Me.SetApkScanWorker(New System.ComponentModel.BackgroundWorker())
-        Me.SetIconLoadWorker(New System.ComponentModel.BackgroundWorker())
-        Me.SetPackageSyncWorker(New System.ComponentModel.BackgroundWorker())
-        Me.SetFileMoveWorker(New System.ComponentModel.BackgroundWorker())
-        Me.SetArchiveWorker(New System.ComponentModel.BackgroundWorker())
+        Me.dayScroll = New System.Windows.Forms.Timer(Me._components)
+        Me.deleteWorker = New System.ComponentModel.BackgroundWorker()
+        Me.copyWorker = New System.ComponentModel.BackgroundWorker()
+        Me.moveWorker = New System.ComponentModel.BackgroundWorker()
+        Me.scanWorker = New System.ComponentModel.BackgroundWorker()
+        Me.manualCopyWorker = New System.ComponentModel.BackgroundWorker()
+        Me.manualMoveWorker = New System.ComponentModel.BackgroundWorker()
         Me.OptionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SearchWithToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.LabelVVersionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -84,9 +84,9 @@ Partial Public Class CompareForm
         Me.VarNames = New System.Windows.Forms.ListBox()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.ToolStripStatusLabel1 = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.SetWorker(New System.ComponentModel.BackgroundWorker())
+        Me.categoryWorker = New System.ComponentModel.BackgroundWorker()
         Me.ContextMenuStrip1.SuspendLayout()
-        Me.GetContextMenuStrip().SuspendLayout()
+        Me.contextMenuStrip2.SuspendLayout()
         Me.MenuStrip1.SuspendLayout()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.TableLayoutPanel2.SuspendLayout()
@@ -196,9 +196,9 @@ Partial Public Class CompareForm
         '
         'ContextMenuStrip2
         '
-        Me.GetContextMenuStrip().Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem4, Me.OpenToolStripMenuItem})
-        Me.GetContextMenuStrip().Name = "ContextMenuStrip1"
-        Me.GetContextMenuStrip().Size = New System.Drawing.Size(114, 48)
+        Me.contextMenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem4, Me.OpenToolStripMenuItem})
+        Me.contextMenuStrip2.Name = "ContextMenuStrip1"
+        Me.contextMenuStrip2.Size = New System.Drawing.Size(114, 48)
         '
         'ToolStripMenuItem4
         '
@@ -694,7 +694,7 @@ Partial Public Class CompareForm
         'VarNames
         '
         Me.VarNames.FormattingEnabled = True
-        Me.VarNames.Items.AddRange(New Object() {"DeleteVarBTN", "CancelBTN", "CopyVarBTN", "MoveVarBTN", "ScanVarBTN", "OpenVarBTN", "FilesVar", "FilesVarTo", "OldFilesVar", "MoveFilesVar", "YesNoVar", "MsgFinish", "FoldersVar", "SearchVar", "HelpTextVar", "FavoriteHelp", "CacheNotFound", "OneOfVar", "CopyingVar", "MovingVar", "CheckingVar", "DeletingVar", "WhatDoVar"})
+        Me.VarNames.Items.AddRange(New Object() {"DeleteVarBTN", "CancelBTN", "CopyVarBTN", "MoveVarBTN", "ScanVarBTN", "OpenVarBTN", "FilesVar", "FilesVarTo", "OldFilesVar", "MoveFilesVar", "YesNoVar", "MsgFinish", "FoldersVar", "SearchVar", "HelpTextVar", "FavoriteHelp", "CacheNotFound", "OneOfVar", "CopyingVar", "MovingVar", "CheckingVar", "DeletingVar", "WhatDoVar", "NotFoundCategories"})
         Me.VarNames.Location = New System.Drawing.Point(268, 456)
         Me.VarNames.Name = "VarNames"
         Me.VarNames.Size = New System.Drawing.Size(64, 69)
@@ -744,7 +744,7 @@ Partial Public Class CompareForm
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Compare"
         Me.ContextMenuStrip1.ResumeLayout(False)
-        Me.GetContextMenuStrip().ResumeLayout(False)
+        Me.contextMenuStrip2.ResumeLayout(False)
         Me.MenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.PerformLayout()
         Me.TableLayoutPanel1.ResumeLayout(False)

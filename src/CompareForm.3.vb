@@ -1,7 +1,7 @@
 Partial Public Class CompareForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveFormSizeOnClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SaveFormSizeOnClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Any error is ignored and the next step still runs, so the settings save at the end
         ' happens even if restoring the main window fails.
         On Error Resume Next

@@ -6,7 +6,7 @@ Partial Public Class CompareForm
 #End Region
 
 #Region "Frim"
-    Private Sub ApplyLanguageAndSettings(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyLanguageAndSettings(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The designer size becomes the floor, so a saved size smaller than the design size is
         ' clamped up to it.
         MinimumSize = Size
@@ -102,7 +102,7 @@ Partial Public Class CompareForm
                     End Try
                 Next
             Next
-            For Each bsdfsf As ToolStripMenuItem In GetContextMenuStrip().Items
+            For Each bsdfsf As ToolStripMenuItem In contextMenuStrip2.Items
                 Try
                     bsdfsf.Text = asd.DocumentElement.Item(Name).Item(bsdfsf.Name).InnerText
                 Catch ex As Exception
@@ -195,7 +195,7 @@ Partial Public Class CompareForm
             DayMessage.Text = Nothing
         Else
             DayMessage.Text = My.Settings.DayMessage
-            GetRefreshTimer().Enabled = True
+            dayScroll.Enabled = True
         End If
         ' 1 selects full name and 2 selects package name; any other value, including 0, selects
         ' label and version.
@@ -312,8 +312,8 @@ Partial Public Class CompareForm
             ProgressBar1.Maximum = DataGridView1.Rows.Count * ResultList.Items.Count
             ' Calling RunWorkerAsync while the worker is busy would throw
             ' InvalidOperationException.
-            If GetPackageSyncWorker().IsBusy <> True Then
-                GetPackageSyncWorker().RunWorkerAsync()
+            If scanWorker.IsBusy <> True Then
+                scanWorker.RunWorkerAsync()
             End If
         End If
     End Sub

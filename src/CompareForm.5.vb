@@ -71,7 +71,7 @@ Partial Public Class CompareForm
 
             BackBTN.Enabled = False
 
-            GetCompareWorker().RunWorkerAsync()
+            deleteWorker.RunWorkerAsync()
 
         End If
 
@@ -109,7 +109,7 @@ Partial Public Class CompareForm
 
             BackBTN.Enabled = False
 
-            GetCopyWorker().RunWorkerAsync()
+            copyWorker.RunWorkerAsync()
 
         End If
 
@@ -138,7 +138,7 @@ Partial Public Class CompareForm
 
             BackBTN.Enabled = False
 
-            GetIconLoadWorker().RunWorkerAsync()
+            moveWorker.RunWorkerAsync()
 
         End If
 
@@ -241,12 +241,12 @@ Partial Public Class CompareForm
 
     Private Sub OnListBoxMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ResultList.MouseDown
 
-        GetContextMenuStrip().RightToLeft = Me.RightToLeft
+        contextMenuStrip2.RightToLeft = Me.RightToLeft
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' Open is shown only when a result entry is selected.
             OpenToolStripMenuItem.Visible = ResultList.SelectedIndex >= 0
-            GetContextMenuStrip().Show(Control.MousePosition)
+            contextMenuStrip2.Show(Control.MousePosition)
 
         End If
 
@@ -332,7 +332,7 @@ Partial Public Class CompareForm
     ''' Moves the banner 5 pixels left per call. Once its right edge passes the form's left edge, it
     ''' restarts at the form's right edge.
     ''' </summary>
-    Private Sub ScrollDayMessage(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ScrollDayMessage(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dayScroll.Tick
         If DayMessage.Left + DayMessage.Width > 0 Then
             DayMessage.Left -= 5
         Else

@@ -117,7 +117,7 @@ Partial Public Class CompareForm
     ''' This runs on a background worker. Status goes through Invoke to the UI thread, and
     ''' DeleteButton.Tag counts successful deletions for the completion handler.
     ''' </summary>
-    Private Sub DeleteSelectedFiles(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub DeleteSelectedFiles(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles deleteWorker.DoWork
         DeleteButton.Tag = 0
         Dim before1 = 0
         For z = 0 To DataGridView1.Rows.Count - 1
@@ -141,7 +141,7 @@ Partial Public Class CompareForm
         Next
     End Sub
 
-    Private Sub OnDeleteCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnDeleteCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles deleteWorker.RunWorkerCompleted
         ' A completion that arrives after the form is hidden leaves the controls alone.
         If Me.Visible Then
             ToolStripStatusLabel1.Text = ""
@@ -199,7 +199,7 @@ Partial Public Class CompareForm
         End If
     End Sub
 
-    Private Sub CopySelectedFiles(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub CopySelectedFiles(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles copyWorker.DoWork
         On Error Resume Next
         CopyBTN.Tag = 0
         Dim before1 = 0
@@ -233,7 +233,7 @@ Partial Public Class CompareForm
     End Sub
 
 
-    Private Sub OnCopyCompleted2(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnCopyCompleted2(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles copyWorker.RunWorkerCompleted
         If Me.Visible Then
             ' The list is refreshed and the finish message shown only when at least one copy was
             ' counted.

@@ -1,7 +1,7 @@
 Partial Public Class CompareForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub MoveSelectedFiles(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub MoveSelectedFiles(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles moveWorker.DoWork
         ' Any failing statement is skipped and execution goes on with the next one, so one bad row
         ' does not stop the batch.
         On Error Resume Next
@@ -54,7 +54,7 @@ Partial Public Class CompareForm
         End If
     End Sub
 
-    Private Sub OnMoveCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnMoveCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles moveWorker.RunWorkerCompleted
         If Me.Visible Then
             ' With nothing moved, the grid keeps its rows and only the controls are re-enabled.
             If MoveBTN.Tag > 0 Then

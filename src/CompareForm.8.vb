@@ -75,7 +75,7 @@ Partial Public Class CompareForm
             CopyBTN.Enabled = False
             MoveBTN.Enabled = False
             BackBTN.Enabled = False
-            GetArchiveWorker().RunWorkerAsync()
+            manualMoveWorker.RunWorkerAsync()
         End If
     End Sub
     Private Sub CopyToolStripMenuItem_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles CopyToolStripMenuItem.DropDownItemClicked
@@ -119,7 +119,7 @@ Partial Public Class CompareForm
             CopyBTN.Enabled = False
             MoveBTN.Enabled = False
             BackBTN.Enabled = False
-            GetFileMoveWorker().RunWorkerAsync()
+            manualCopyWorker.RunWorkerAsync()
         End If
     End Sub
 

@@ -5,7 +5,7 @@ Partial Public Class CompareForm
     ''' Runs on a background worker, so every form update goes through Invoke. Three modes: match by
     ''' version label, by package id using the cache, or by file name.
     ''' </summary>
-    Private Sub RunOrganizeWork(ByVal e As Object, ByVal o As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunOrganizeWork(ByVal e As Object, ByVal o As System.ComponentModel.DoWorkEventArgs) Handles scanWorker.DoWork
         Dim Selected As Boolean = False
         Dim index As Integer = 0
         Dim EXs As New List(Of String)
@@ -144,7 +144,7 @@ ProcessPackageRow:
                                 Process.Start(t & "\" & "Exceptions" & "\")
                                 Selected = True
                             End If
-                            My.Computer.FileSystem.MoveFile(t & "\" & DataGridView1(0, i2).Value & ".apk", t & "\" & "Exceptions" & "\" & DataGridView1(0, i2).Value & ".apk", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
+                            My.Computer.FileSystem.MoveFile(DataGridView1(0, i2).ToolTipText & "\" & DataGridView1(0, i2).Value & ".apk", t & "\" & "Exceptions" & "\" & DataGridView1(0, i2).Value & ".apk", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
                             i2 = i2 + 1
                             GoTo ProcessPackageRow
                         End If
@@ -214,7 +214,7 @@ ProcessNameRow:
                                 Process.Start(t & "\" & "Exceptions" & "\")
                                 Selected = True
                             End If
-                            My.Computer.FileSystem.MoveFile(t & "\" & DataGridView1(0, i).Value & ".apk", t & "\" & "Exceptions" & "\" & DataGridView1(0, i).Value & ".apk", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
+                            My.Computer.FileSystem.MoveFile(DataGridView1(0, i).ToolTipText & "\" & DataGridView1(0, i).Value & ".apk", t & "\" & "Exceptions" & "\" & DataGridView1(0, i).Value & ".apk", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs)
                             i = i + 1
                             GoTo ProcessNameRow
                         End If
@@ -278,7 +278,7 @@ ProcessNameRow:
         End If
     End Sub 'Analyzing
 
-    Private Sub OnWorkCompleted(ByVal e As Object, ByVal o As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkCompleted(ByVal e As Object, ByVal o As System.ComponentModel.RunWorkerCompletedEventArgs) Handles scanWorker.RunWorkerCompleted
         If Visible Then
             DataGridView1.Sort(DataGridView1.Columns(1), System.ComponentModel.ListSortDirection.Descending)
             ' The bar is filled only on a normal finish, so a cancelled run shows where it

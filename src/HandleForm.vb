@@ -261,6 +261,8 @@ Public Class HandleForm
                 If AutoConnect.IsBusy = False Then
                     AutoConnect.RunWorkerAsync()
                 End If
+            ElseIf versionWorker.IsBusy = False Then
+                versionWorker.RunWorkerAsync()
             End If
 
         End If
@@ -608,8 +610,8 @@ Public Class HandleForm
 
     Private Sub AutoConnect_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles AutoConnect.RunWorkerCompleted
         If Me.Visible = True Then
-            ' The version check runs after every connect attempt, whatever its result. This
-            ' handler is the only place versionWorker is started.
+            ' The version check runs after every connect attempt, whatever its result. Without
+            ' AutoConnect, Load starts versionWorker itself.
             If versionWorker.IsBusy = False Then
                 versionWorker.RunWorkerAsync()
             End If

@@ -111,10 +111,6 @@ Partial Public Class InstallForm
         Return DefaultValue
     End Function
 
-    Private Sub InstallWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
-
-    End Sub
-
     Private Sub OnNoOpEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles VarNames.SelectedIndexChanged
 
     End Sub
@@ -142,7 +138,7 @@ Partial Public Class InstallForm
         DataGridView1.Columns(3).Visible = True
         DataGridView1.Columns(4).Visible = True
         DataGridView1.Columns(5).Visible = True
-        GetRefreshTimer().Enabled = False
+        RefreshTimer.Enabled = False
         _isBusy = True
         Try
             ' Taking the first two characters of the Windows folder gives the system drive. For
@@ -166,7 +162,7 @@ Partial Public Class InstallForm
         End If
     End Sub
 
-    Private Sub ApplyAutoLoadState(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyAutoLoadState(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
         On Error Resume Next
         ' An AutoLoadValue of 0 means there is no limit. Above the limit, auto-loading is switched
         ' off and the queue is emptied.
@@ -175,7 +171,7 @@ Partial Public Class InstallForm
                 Exit Sub
             Else
                 If _isBusy = False Then PrepareInstallRun()
-                GetRefreshTimer().Enabled = False
+                RefreshTimer.Enabled = False
             End If
         Else
             LoadInfoToolStripMenuItem.Tag = "Off"

@@ -105,7 +105,7 @@ Partial Public Class InstallForm
         My.Settings.Save()
     End Sub
     ''mouse buton (middle) will toggle data grid auto scrolling
-    Private Sub ToggleAutoScrollOnMiddleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ToggleAutoScrollOnMiddleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ''If the pressed button is the middle button 
         ''and the mouse is located within the datagrid container
         If e.Button = MouseButtons.Middle Then
@@ -124,7 +124,7 @@ Partial Public Class InstallForm
         End If
     End Sub
     ''mouse wheel will scroll data grid
-    Private Sub ScrollGridOnMouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ScrollGridOnMouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseWheel
         If e.X >= DataGridView1.Left And e.X <= DataGridView1.Left + DataGridView1.Width Then
             If e.Y >= DataGridView1.Top And e.Y <= DataGridView1.Top + DataGridView1.Height Then
                 If Not DataGridView1.Enabled Then

@@ -5,6 +5,7 @@ Imports System.Runtime.InteropServices
 Imports Ionic.Zip
 Imports System.Text
 Imports System.IO
+Imports ApkOrganize.DeviceClass
 
 
 
@@ -119,7 +120,7 @@ lb:     For i = 1 To 3
     ''' Runs as background work; the results go into fields that ApplyPackageInfo writes to the grid
     ''' on completion.
     ''' </summary>
-    Private Sub ExtractPackageInfo(ByVal e As Object, ByVal o As System.ComponentModel.DoWorkEventArgs)
+    Private Sub ExtractPackageInfo(ByVal e As Object, ByVal o As System.ComponentModel.DoWorkEventArgs) Handles InfoLoader.DoWork
         ' Cleared first so a package that cannot be read leaves _connectedDevice Nothing and its
         ' row unfilled.
         _connectedDevice = Nothing
@@ -221,7 +222,7 @@ lb:     For i = 1 To 3
     ''' <summary>
     ''' Completion handler; it also advances the queue, whose head is the row being read.
     ''' </summary>
-    Private Sub ApplyPackageInfo(ByVal e As Object, ByVal o As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub ApplyPackageInfo(ByVal e As Object, ByVal o As System.ComponentModel.RunWorkerCompletedEventArgs) Handles InfoLoader.RunWorkerCompleted
 
         If Not IsNothing(_connectedDevice) Then
             DataGridView1(2, GetInfoList.Items.Item(0)).Value = _connectedDevice

@@ -1,7 +1,7 @@
 Partial Public Class InstallForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If AutoConnect.IsBusy Or Installer.IsBusy Or Uninstaller.IsBusy Then KillAdbServer(Nothing, Nothing)
         Try
             NotificationForm.Close()

@@ -6,7 +6,7 @@ Partial Public Class InstallForm
 #Region " Form "
 
 #Region " Form Load "
-    Private Sub LoadFormLocalization(ByVal e As System.Object, ByVal o As System.EventArgs)
+    Private Sub LoadFormLocalization(ByVal e As System.Object, ByVal o As System.EventArgs) Handles MyBase.Load
 
         ' Taken before the saved size is applied, so the designer size becomes the floor and a
         ' smaller saved size cannot shrink the form below it.
@@ -34,11 +34,11 @@ Partial Public Class InstallForm
         XD.XmlResolver = Nothing
         ' The path starts with the Windows drive, e.g. "C:" from "C:\Windows". With no language
         ' set or no file, every caption keeps its designer text.
-        If Not My.Settings.Language = Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\AppVendor\apkOrganize\Languages\" & My.Settings.Language & ".xml") = True Then
+        If Not My.Settings.Language = Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml") = True Then
             ' If loading fails, DocumentElement stays Nothing, so every lookup below throws and is
             ' swallowed.
             Try
-                XD.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\AppVendor\apkOrganize\Languages\" & My.Settings.Language.ToString & ".xml")
+                XD.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language.ToString & ".xml")
             Catch ex As Exception
             End Try
 
@@ -119,7 +119,7 @@ Partial Public Class InstallForm
 
 #Region " Set SearchBox "
         ToolStripTextBox1.ForeColor = Color.Gray
-        ToolStripTextBox1.Text = GetLocalizedText("SearchVar", "Search Here")
+        ToolStripTextBox1.Text = GetLocalizedText("SearchVar", "Search here")
 #End Region
 
 #Region " Set Message "
@@ -227,7 +227,7 @@ Partial Public Class InstallForm
             ADBWirelessToolStripMenuItem.Tag = "InstallTimer"
             If My.Settings.AutoConnect = False Then
                 Label1.Text = GetLocalizedText("WaitStatus", "Please wait...")
-                GetPollTimer().Enabled = True
+                PollTimer.Enabled = True
             Else
                 GoTo StartAutoConnect
             End If
@@ -251,9 +251,9 @@ StartAutoConnect:
             Dim TempFile_X As String = "None"
             ' Install.temp wins over UnInstall.temp, so only one batch is offered. An uninstall
             ' batch switches the UI to uninstall mode before asking.
-            If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\AppVendor\apkOrganize\Install.temp") = True Then
+            If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Install.temp") = True Then
                 TempFile_X = "Install"
-            ElseIf My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\AppVendor\apkOrganize\UnInstall.temp") = True Then
+            ElseIf My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\UnInstall.temp") = True Then
                 UninstallerToolStripMenuItem.Tag = Nothing
                 InstallBTN.Text = GetLocalizedText("UninstallVarBTN", "&Uninstall")
                 DetailsToolStripMenuItem.Enabled = False
@@ -281,7 +281,7 @@ StartAutoConnect:
                     DataGridView1.Rows.Clear()
                     ' Each line is one path. It is passed, quoted, to a new instance of this
                     ' program, one process per line, and a failed launch skips only that line.
-                    Dim readXML As New StreamReader(Mid(Environ("Windir"), 1, 2) & "\ProgramData\AppVendor\apkOrganize\" & TempFile_X.ToString & ".temp")
+                    Dim readXML As New StreamReader(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\" & TempFile_X.ToString & ".temp")
                     Do While Not readXML.EndOfStream
                         Try : Process.Start(Application.ExecutablePath, Chr(34) & readXML.ReadLine & Chr(34)) : Catch : End Try
                     Loop
@@ -290,7 +290,7 @@ StartAutoConnect:
                 Try
                     ' Deleted whether the batch was resumed or declined, so the prompt does not
                     ' return on the next open.
-                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\AppVendor\apkOrganize\" & TempFile_X.ToString & ".temp")
+                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\" & TempFile_X.ToString & ".temp")
                 Catch : End Try
 
             End If

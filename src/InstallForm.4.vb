@@ -103,7 +103,7 @@ Partial Public Class InstallForm
 
                                 _outputTextBox.Text += "[" & TimeString & "]" & " < " & GetLocalizedText("InstallStatusTask", "Installing") & " " & DataGridView1.Item(1, rowIndex).Value & " | " 'Show action in richtextbox
 
-                                Dim tempDir = Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\temp.apk"
+                                Dim tempDir = Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk"
                                 If My.Computer.FileSystem.FileExists(tempDir) = True Then My.Computer.FileSystem.DeleteFile(tempDir) 'Delete previous temp file if exists
 
                                 If DataGridView1.Item(1, rowIndex).ToolTipText.StartsWith("Phone/") = True Then

@@ -28,7 +28,7 @@ Partial Public Class InstallForm
             apkBTN.Enabled = True
             HistoryBTN.Enabled = True
             Label1.Text = Nothing
-            get_ProgressTimer().Enabled = False
+            ProgressTimer.Enabled = False
             ADBToolStripMenuItem.Enabled = True
             UpdateInstallButtonText(Nothing, Nothing)
 
@@ -86,7 +86,7 @@ Partial Public Class InstallForm
                 If seconds > 0 Then TotalTime = TotalTime + seconds.ToString & " " & GetLocalizedText("SecondsVar", "second(s)") & " "
                 ' Only reached when every part is zero, which includes an elapsed time of 0.
                 If TotalTime = Nothing Then TotalTime = " " & GetLocalizedText("LessThanSecondVar", "less than 1 second")
-                get_ProgressTimer().Enabled = False
+                ProgressTimer.Enabled = False
                 Dim notifText As String = (InstallCount + UnInstallError).ToString & " " & GetLocalizedText("InstalledInVar", "APK(s) installed in") & " " & TotalTime & vbNewLine & GetLocalizedText("SuccesInstallationsVar", "Success installations :") & " " & InstallCount.ToString & vbNewLine & GetLocalizedText("FailureInstallationsVar", "Failure installations :") & " " & UnInstallError.ToString & vbNewLine & GetLocalizedText("ForMoreVar", "For more details please see log, Open it now ?")
 
                 Dim notifOK As Boolean = True
@@ -182,7 +182,7 @@ Partial Public Class InstallForm
                     Exit For
                 End If
             Next
-            get_ProgressTimer().Enabled = True
+            ProgressTimer.Enabled = True
         Else
             ShowMessageDialog(Text, GetLocalizedText("WaitConnect", "Please wait"))
         End If

@@ -360,7 +360,7 @@ CheckDeviceCount:
         DataGridView1.SelectAll()
     End Sub
 
-    Private Sub OnElapsedTick(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub OnElapsedTick(ByVal e As Object, ByVal o As EventArgs) Handles ProgressTimer.Tick
         _elapsedSeconds += 1
     End Sub
 

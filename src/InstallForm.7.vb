@@ -37,7 +37,7 @@ Partial Public Class InstallForm
         For row As Integer = 0 To DataGridView1.Rows.Count - 1
             ' The status is compared with the localized texts, so the filter matches whatever
             ' language the rows were written in.
-            If DataGridView1.Item(6, row).Value = GetLocalizedText("SuccessVar", "Success") Or DataGridView1.Item(6, row).Value = GetLocalizedText("FailedVar", "Uninstalled") Then
+            If DataGridView1.Item(6, row).Value = GetLocalizedText("SuccessVar", "Success") Or DataGridView1.Item(6, row).Value = GetLocalizedText("UninstalledVar", "Uninstalled") Then
                 Dim txtfinal As String = Nothing
                 txtfinal += DataGridView1.Item(1, row).Value & "|"
                 txtfinal += DataGridView1.Item(1, row).ToolTipText & "|"
@@ -62,7 +62,7 @@ Partial Public Class InstallForm
         For row As Integer = 0 To DataGridView1.Rows.Count - 1
             ' Keeps every row that is neither success nor uninstalled, including rows with no
             ' status at all.
-            If Not DataGridView1.Item(6, row).Value = GetLocalizedText("SuccessVar", "Success") And Not DataGridView1.Item(6, row).Value = GetLocalizedText("FailedVar", "Uninstalled") Then
+            If Not DataGridView1.Item(6, row).Value = GetLocalizedText("SuccessVar", "Success") And Not DataGridView1.Item(6, row).Value = GetLocalizedText("UninstalledVar", "Uninstalled") Then
                 Dim txtfinal As String = Nothing
                 txtfinal += DataGridView1.Item(1, row).Value & "|"
                 txtfinal += DataGridView1.Item(1, row).ToolTipText & "|"
@@ -86,7 +86,7 @@ Partial Public Class InstallForm
         Dim listofInstalled As List(Of String) = New List(Of String)
         For row As Integer = 0 To DataGridView1.Rows.Count - 1
             ' Same as the pending filter, except that rows with no status are left out.
-            If Not DataGridView1.Item(6, row).Value = GetLocalizedText("SuccessVar", "Success") And Not DataGridView1.Item(6, row).Value = GetLocalizedText("FailedVar", "Uninstalled") And Not DataGridView1.Item(6, row).Value = Nothing Then
+            If Not DataGridView1.Item(6, row).Value = GetLocalizedText("SuccessVar", "Success") And Not DataGridView1.Item(6, row).Value = GetLocalizedText("UninstalledVar", "Uninstalled") And Not DataGridView1.Item(6, row).Value = Nothing Then
                 Dim txtfinal As String = Nothing
                 txtfinal += DataGridView1.Item(1, row).Value & "|"
                 txtfinal += DataGridView1.Item(1, row).ToolTipText & "|"
@@ -111,7 +111,7 @@ Partial Public Class InstallForm
         For row As Integer = 0 To DataGridView1.Rows.Count - 1
             ' The opposite of the filter above: keeps success, uninstalled and rows with no
             ' status.
-            If DataGridView1.Item(6, row).Value = GetLocalizedText("SuccessVar", "Success") Or DataGridView1.Item(6, row).Value = GetLocalizedText("FailedVar", "Uninstalled") Or DataGridView1.Item(6, row).Value = Nothing Then
+            If DataGridView1.Item(6, row).Value = GetLocalizedText("SuccessVar", "Success") Or DataGridView1.Item(6, row).Value = GetLocalizedText("UninstalledVar", "Uninstalled") Or DataGridView1.Item(6, row).Value = Nothing Then
                 Dim txtfinal As String = Nothing
                 txtfinal += DataGridView1.Item(1, row).Value & "|"
                 txtfinal += DataGridView1.Item(1, row).ToolTipText & "|"
@@ -275,7 +275,7 @@ Partial Public Class InstallForm
         Me.Close()
     End Sub
 
-    Private Sub ScrollDayMessage(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ScrollDayMessage(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusTimer.Tick
         ' Moves the banner 5 px left on each call. Once its right edge has passed the left edge of
         ' the form, it starts again from the right. For example, a banner 200 wide at Left -196
         ' still shows 4 px, so it moves to -201; on the next call it goes back to Me.Width.

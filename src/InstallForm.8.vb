@@ -170,7 +170,7 @@ connectRoutineTCP:
             ' per successful connection.
             If ADBWirelessToolStripMenuItem.Tag = "InstallTimer" Then
                 ADBWirelessToolStripMenuItem.Tag = Nothing
-                GetPollTimer().Enabled = True
+                PollTimer.Enabled = True
             ElseIf ADBWirelessToolStripMenuItem.Tag = "Install" Then
                 ADBWirelessToolStripMenuItem.Tag = Nothing
                 StartInstall(Nothing, Nothing)
@@ -291,7 +291,7 @@ connectRoutineTCP:
     End Sub
 
     Private Sub StartInstall(sender As System.Object, e As System.EventArgs) Handles InstallBTN.Click
-        GetPollTimer().Enabled = False
+        PollTimer.Enabled = False
         If DataGridView1.SelectedRows.Count <= 0 Then Exit Sub
         Try
             My.Forms.NotificationForm.Close()
@@ -306,7 +306,7 @@ connectRoutineTCP:
             If AutoConnect.IsBusy = False Then
                 ' An install starts only when no connect, install or uninstall worker is busy and
                 ' the poll timer is off. The timer was turned off just above.
-                If Installer.IsBusy = False And Uninstaller.IsBusy = False And GetPollTimer().Enabled = False Then
+                If Installer.IsBusy = False And Uninstaller.IsBusy = False And PollTimer.Enabled = False Then
 
                     For i = 0 To DataGridView1.Rows.Count - 1
                         If DataGridView1.Item(1, i).Selected = True Then
@@ -416,7 +416,7 @@ connectRoutineTCP:
                 ' Queues the index of the last row for info loading, which assumes rows are added
                 ' at the end.
                 GetInfoList.Items.Add(DataGridView1.Rows.Count - 1)
-                GetRefreshTimer().Enabled = True
+                RefreshTimer.Enabled = True
             End If
         End If
         ' Invoke needs the form's window handle, so the call only happens while the form is

@@ -57,10 +57,10 @@ Partial Public Class InstallForm
             DetailsToolStripMenuItem.Visible = False
         End If
     End Sub
-    Private Sub SelectAllRowsAndDisableDetails(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SelectAllRowsAndDisableDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PollTimer.Tick
         DataGridView1.SelectAll()
         StartInstall(Nothing, Nothing)
-        GetPollTimer().Enabled = False
+        PollTimer.Enabled = False
     End Sub
     Private Sub RunInstallOrUninstallWorkflow(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WithLabelNameToolStripMenuItem.Click
         ModeToolStripMenuItem.DropDown.Close()
@@ -72,9 +72,9 @@ Partial Public Class InstallForm
                     ' Mid(Environ("Windir"), 1, 2) keeps the drive letter, so "C:\Windows" gives
                     ' "C:". Leftover files are removed so that a stale Finish.txt cannot end the
                     ' poll below at once.
-                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\apkOrganize.apk")
-                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\APKOrganize.txt")
-                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\Finish.txt")
+                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\apkOrganize.apk")
+                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt")
+                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Finish.txt")
                 Catch ex As Exception
                 End Try
                 InstallBTN.Text = GetLocalizedText("UninstallVarBTN", "&Uninstall")
@@ -116,7 +116,7 @@ Partial Public Class InstallForm
                     Invoke(_updateConnectionHandler, "connected", GetLocalizedText("USBConnectedVar", "Connected via USB"))
                 End If
                 Try
-                    My.Computer.FileSystem.WriteAllBytes(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\apkOrganize.apk", ApkOrganize.AppResources.ApkOrganizeBytes(), False)
+                    My.Computer.FileSystem.WriteAllBytes(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\apkOrganize.apk", ApkOrganize.AppResources.ApkOrganizeBytes(), False)
                 Catch ex As Exception
                     isthereanerror = True
                     GoTo ERRORHERE
@@ -140,7 +140,7 @@ Partial Public Class InstallForm
                 read = worker.StandardOutput
                 write = worker.StandardInput
                 ' -r reinstalls over an existing copy of the helper instead of failing.
-                start = "adb -s " & DeviceClass.deviceSerial & " install -r " & Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\apkOrganize.apk"
+                start = "adb -s " & DeviceClass.deviceSerial & " install -r " & Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\apkOrganize.apk"
                 write.WriteLine(start)
                 write.WriteLine("exit")
                 Dim installresult As Object = Nothing
@@ -184,7 +184,7 @@ Partial Public Class InstallForm
                     worker.Start()
                     read = worker.StandardError
                     write = worker.StandardInput
-                    write.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & Chr(34) & "/sdcard/Android/ARA/apkOrganize/Finish.txt" & Chr(34) & " " & Chr(34) & Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\Finish.txt" & Chr(34))
+                    write.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & Chr(34) & "/sdcard/Android/ARA/apkOrganize/Finish.txt" & Chr(34) & " " & Chr(34) & Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Finish.txt" & Chr(34))
                     write.WriteLine("exit")
                     Dim result As String
                     While read.EndOfStream = False
@@ -203,7 +203,7 @@ Partial Public Class InstallForm
                     worker.WaitForExit()
                     ' Completion is judged only by the local copy of Finish.txt existing. That is
                     ' why the copies left by an earlier run are deleted before starting.
-                    If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\Finish.txt") = True Then
+                    If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Finish.txt") = True Then
                         GoTo PULLDONE
                     End If
                 Next
@@ -227,7 +227,7 @@ PULLDONE:
                 worker.Start()
                 read = worker.StandardOutput
                 write = worker.StandardInput
-                write.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & Chr(34) & "/sdcard/Android/ARA/apkOrganize/APKOrganize.txt" & Chr(34) & " " & Chr(34) & Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\APKOrganize.txt" & Chr(34))
+                write.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & Chr(34) & "/sdcard/Android/ARA/apkOrganize/APKOrganize.txt" & Chr(34) & " " & Chr(34) & Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt" & Chr(34))
                 write.WriteLine("exit")
                 While read.EndOfStream = False
                     read.ReadLine()
@@ -245,8 +245,8 @@ PULLDONE:
                     read.ReadLine()
                 End While
                 worker.WaitForExit()
-                If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\APKOrganize.txt") = True Then
-                    Dim filerd As New StreamReader(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\APKOrganize.txt", Encoding.UTF8)
+                If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt") = True Then
+                    Dim filerd As New StreamReader(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt", Encoding.UTF8)
                     Dim linen As String
                     Dim strn() As String
                     While filerd.EndOfStream = False
@@ -315,9 +315,9 @@ ERRORHERE:
                 ResetToInstallMode(Nothing, Nothing)
             End If
             Try
-                My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\apkOrganize.apk")
-                My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\APKOrganize.txt")
-                My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ARA\apkOrganize\Finish.txt")
+                My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\apkOrganize.apk")
+                My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt")
+                My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Finish.txt")
             Catch ex As Exception
             End Try
         Else

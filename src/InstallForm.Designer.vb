@@ -113,12 +113,12 @@ Partial Class InstallForm
         Me.ComboBox1 = New System.Windows.Forms.ComboBox
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
         Me.AutoConnectToolStripMenuItem = New System.Windows.Forms.ToolStripStatusLabel
-        SetPollTimer(New System.Windows.Forms.Timer(Me._components))
+        Me.PollTimer = New System.Windows.Forms.Timer(Me._components)
         Me.VarNames = New System.Windows.Forms.ListBox
         Me.LocalLanguage = New System.Windows.Forms.DataGridView
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.DataGridViewTextBoxColumn2 = New System.Windows.Forms.DataGridViewTextBoxColumn
-        SetRefreshTimer(New System.Windows.Forms.Timer(Me._components))
+        Me.RefreshTimer = New System.Windows.Forms.Timer(Me._components)
         Me.GetInfoList = New System.Windows.Forms.ListBox
         Me.DragInstallLBL = New System.Windows.Forms.Label
         Me.InfoLoader = New System.ComponentModel.BackgroundWorker
@@ -692,7 +692,7 @@ Partial Class InstallForm
         Me.AutoConnectToolStripMenuItem.Name = "AutoConnectToolStripMenuItem"
         Me.AutoConnectToolStripMenuItem.Size = New System.Drawing.Size(52, 17)
         Me.AutoConnectToolStripMenuItem.Text = "&Connect"
-        GetPollTimer().Interval = 1000
+        Me.PollTimer.Interval = 1000
         'VarNames
         Me.VarNames.FormattingEnabled = True
         Me.VarNames.Items.AddRange(New Object() {"ConnectingVar", "WifiConnectedVar", "USBConnectedVar", "StartVar", "InstallStatusTask", "InstallingVar", "FileNotFoundVar", "BadFileVar", "FailureVar", "FinishVar", "LogsTiltle", "WaitStatus", "CancelBTN", "WaitConnect", "UninstallStatusTask", "UninstallingVar", "SuccessVar", "UninstalledVar", "ConnectPhoneVar", "LogTitleApps", "InstallVarBTN", "UninstallVarBTN", "FailedVar", "NotConnectedVar", "ConnectVar", "CurrentFromAll", "InstalledInVar", "SuccesInstallationsVar", "FailureInstallationsVar", "ForMoreVar", "PackageUninstalledVar", "SuccessUninstallVar", "FailureUninstallVar", "apkName", "apkStatus", "HourVar", "MinuteVar", "SecondsVar", "LessThanSecondVar", "SearchVar", "HelpTextVar", "DeviceNotFoundVar", "RunningAsROOT", "RootFailed", "CheckingRoot", "FavoriteHelp", "apkIcon", "apkpckName", "apkLabel", "apkVersion", "LoadInfoToolStripMenuItem", "AutoLoadInfoToolStripMenuItem", "LoadInfosToolStripMenuItem", "bytesVar", "KBvar", "MBvar", "GBvar", "CheckSecurity", "ConfirmInstallBTN", "ConfirmCancelBTN", "NotConfirmed", "AddToWhiteList", "MuchDeviceVar", "NotInstalled", "NotLaunchable", "discontinuedProject"})
@@ -737,7 +737,7 @@ Partial Class InstallForm
         Me.DataGridViewTextBoxColumn2.Name = "DataGridViewTextBoxColumn2"
         Me.DataGridViewTextBoxColumn2.ReadOnly = True
         Me.DataGridViewTextBoxColumn2.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
-        GetRefreshTimer().Interval = 500
+        Me.RefreshTimer.Interval = 500
         'GetInfoList
         Me.GetInfoList.FormattingEnabled = True
         Me.GetInfoList.Location = New System.Drawing.Point(198, 104)

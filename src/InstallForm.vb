@@ -4,7 +4,7 @@ Imports System.ComponentModel
 Imports Microsoft.Win32
 
 Imports System.Resources
-Imports apkOrganize.apkOrganizeClass
+Imports ApkOrganize.DeviceClass
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class InstallForm
@@ -68,14 +68,6 @@ Partial Public Class InstallForm
     'Requise par le Concepteur Windows Form
     Private _components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' A Windows Forms Timer raises Tick on the UI thread, so its handler may update controls but
-    ''' blocks the window while it runs. The same holds for DayScroll, AddTimer and RowAdded.
-    ''' </summary>
-    Friend WithEvents InstallTime As System.Windows.Forms.Timer
-    Friend WithEvents DayScroll As System.Windows.Forms.Timer
-    Friend WithEvents AddTimer As System.Windows.Forms.Timer
-    Friend WithEvents RowAdded As System.Windows.Forms.Timer
     Friend WithEvents JustWhenRunningInBackgroundToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LaunchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ADBToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

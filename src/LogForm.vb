@@ -10,11 +10,11 @@ Public Class LogForm
         ' Mid takes the first two characters of the Windows folder, so "C:\Windows" gives "C:" and
         ' the path becomes "C:\ProgramData\...". A blank language setting skips translation and
         ' the designer captions stay.
-        If Not My.Settings.Language = Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\Contoso\apkOrganize\Languages\" & My.Settings.Language & ".xml") Then
+        If Not My.Settings.Language = Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml") Then
             Try
                 ' If the load fails, DocumentElement stays Nothing and every lookup below throws
                 ' into its own Catch, leaving the designer captions.
-                xmlLng.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\Contoso\apkOrganize\Languages\" & My.Settings.Language & ".xml")
+                xmlLng.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml")
             Catch ex As Exception
             End Try
             For Each c As Control In Me.Controls

@@ -30,9 +30,9 @@ Public Class ManualRenameForm
 
         'Language----------------------
         Dim xDoc As New Xml.XmlDocument
-        If Not My.Settings.Language = Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ExampleVendor\apkOrganize\Languages\" & My.Settings.Language & ".xml") = True Then
+        If Not My.Settings.Language = Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml") = True Then
             Try
-                xDoc.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ExampleVendor\apkOrganize\Languages\" & My.Settings.Language & ".xml")
+                xDoc.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml")
 
             Catch ex As Exception
 
@@ -130,7 +130,7 @@ Public Class ManualRenameForm
                     Dim RenameData() As String = RenameClass.Rename(DataGridView1.Item(0, DGVSel).ToolTipText).ToString.Split("|")
                     Dim exist As Boolean = False
                     For c As Integer = 0 To DataGridView1.Rows.Count - 1
-                        If DataGridView1.Item(0, c).Value = RenameData(1) Then
+                        If DataGridView1.Item(0, c).Value = RenameData(2) Then
                             exist = True
                         End If
                     Next

@@ -29,9 +29,9 @@ Public Class MonitorForm
 
         Me.ContextMenuStrip1.RightToLeft = Me.RightToLeft
         Dim folderlang As New XmlDocument
-        If My.Settings.Language <> Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\Languages\" & My.Settings.Language & ".xml") Then
+        If My.Settings.Language <> Nothing And My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml") Then
             Try
-                folderlang.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\Languages\" & My.Settings.Language & ".xml")
+                folderlang.Load(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Languages\" & My.Settings.Language & ".xml")
             Catch ex As Exception
             End Try
             Try

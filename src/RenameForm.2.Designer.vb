@@ -7,22 +7,18 @@ Partial Class RenameForm
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SaveLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
-    Friend WithEvents _renamerWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents chooseFolderBTN As System.Windows.Forms.Button
     Friend WithEvents AddApkBTN As System.Windows.Forms.Button
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents DayMessage As System.Windows.Forms.Label
-    Friend WithEvents _dayScrollTimer As System.Windows.Forms.Timer
     Friend WithEvents FromPhoneBTN As System.Windows.Forms.Button
     Friend WithEvents ADBWirelessToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents previewBTN As System.Windows.Forms.Button
-    Friend WithEvents _renamerPreviewWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
     Friend WithEvents HistoryBTN As System.Windows.Forms.Button
     Friend WithEvents InstallToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _addTimer As System.Windows.Forms.Timer
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents AddToManualRenameToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

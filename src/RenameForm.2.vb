@@ -18,7 +18,7 @@ Partial Public Class RenameForm
     Friend WithEvents ExcludeSizeDesc As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RemoveStringsFromVersionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
-    Private Sub RenameForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub RenameForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         _cancelRequested = True
 
         If Me.WindowState = Windows.Forms.FormWindowState.Maximized Then

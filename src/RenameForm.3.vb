@@ -2,7 +2,7 @@ Imports System.IO
 Partial Public Class RenameForm
     Inherits Form
 
-    Private Sub RunRenameWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunRenameWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         If My.Computer.FileSystem.FileExists(My.Settings.ADBpath + "\aapt.exe") Then
             _adbProcess.StartInfo.CreateNoWindow = True
             _adbProcess.StartInfo.FileName = Environ("Windir") + "\System32\cmd.exe"
@@ -158,7 +158,7 @@ Failure:
         Next
         Return sb.ToString()
     End Function
-    Private Sub OnRenameCompleted2(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnRenameCompleted2(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If Me.Visible Then
             RenameBTN.Text = GetLocalizedText("RenameVarBTN", "&Rename")
             DataGridView1.Enabled = True
@@ -256,7 +256,7 @@ Failure:
 
     End Sub
     Private Sub UpdateButtonsState(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
-        If Not GetBackgroundWorker1().IsBusy Then
+        If Not BackgroundWorker1.IsBusy Then
             If DataGridView1.Rows.Count > 0 Then
                 RenameBTN.Enabled = True
             End If
@@ -266,7 +266,7 @@ Failure:
     Private Sub OnGridRowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
         UpdateButtonsState(Nothing, Nothing)
     End Sub
-    Private Sub ScrollDayMessage(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ScrollDayMessage(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If DayMessage.Left + DayMessage.Width > 0 Then
             DayMessage.Left -= 5
         Else

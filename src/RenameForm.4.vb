@@ -12,7 +12,6 @@ Partial Public Class RenameForm
 
 #Region " Variables "
 
-    Private UpdateDataGridDel As UpdateDataGridDelegate
 
 #End Region
 
@@ -23,7 +22,7 @@ Partial Public Class RenameForm
     ''' selected rows in column 1 are read, and each one is copied or pulled to one shared temp file
     ''' before its name is read.
     ''' </summary>
-    Private Sub DoRenameWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub DoRenameWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
 
         If My.Computer.FileSystem.FileExists(My.Settings.ADBpath & "\aapt.exe") = True Then
             _adbProcess.StartInfo.CreateNoWindow = True
@@ -52,7 +51,7 @@ Partial Public Class RenameForm
                             ' no file, and the FileExists test below then sends the row to Failure
                             ' instead of reusing the last package. The catch covers the case where
                             ' no temp file exists yet.
-                            My.Computer.FileSystem.DeleteFile(Mid$(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\temp.apk")
+                            My.Computer.FileSystem.DeleteFile(Mid$(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk")
                         Catch ex As Exception
 
                         End Try
@@ -63,8 +62,8 @@ Partial Public Class RenameForm
                         Dim RenameFile As String = Nothing
                         'If file start with phone then pull it from adb
                         If DataGridView1.Item(0, i).ToolTipText.StartsWith("Phone/") Then
-                            If My.Computer.FileSystem.FileExists(Mid$(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\temp.apk") Then
-                                My.Computer.FileSystem.DeleteFile(Mid$(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\temp.apk")
+                            If My.Computer.FileSystem.FileExists(Mid$(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk") Then
+                                My.Computer.FileSystem.DeleteFile(Mid$(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk")
                             End If
                             ' Mid$ is 1-based, so "Phone/sdcard/a.apk" gives "/sdcard/a.apk", with
                             ' the leading slash kept.
@@ -74,8 +73,8 @@ Partial Public Class RenameForm
                             PhonePath = PhonePath.Replace("""", "").Replace(vbCr, "").Replace(vbLf, "")
                             ' The first two characters of Windir are the drive, such as "C:" from
                             ' "C:\Windows", so the temp file is
-                            ' C:\ProgramData\SampleVendor\apkOrganize\temp.apk.
-                            Dim EchoCmd As String = "adb pull """ & PhonePath & """ """ & Mid$(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\temp.apk"""
+                            ' C:\ProgramData\ZENMEVEL\apkOrganize\temp.apk.
+                            Dim EchoCmd As String = "adb pull """ & PhonePath & """ """ & Mid$(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk"""
                             _adbInput.WriteLine(EchoCmd)
                             _adbInput.WriteLine("exit")
                             ' This returns only after "exit" ends the shell, so it both drains the
@@ -86,15 +85,15 @@ Partial Public Class RenameForm
                             End While
                         Else
                             Try
-                                My.Computer.FileSystem.CopyFile(DataGridView1.Item(0, i).ToolTipText, Mid$(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\temp.apk", True)
+                                My.Computer.FileSystem.CopyFile(DataGridView1.Item(0, i).ToolTipText, Mid$(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk", True)
                             Catch ex As Exception
                                 GoTo Failure
                             End Try
                         End If
-                        RenameFile = Mid$(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\temp.apk"
+                        RenameFile = Mid$(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk"
 
                         If My.Computer.FileSystem.FileExists(RenameFile) Then
-                            Me.Invoke(UpdateDataGridDel, New Object() {2, i, GetLocalizedText("RenameStatus", "Renaming...")})
+                            Me.Invoke(_updateDataGridHandler, New Object() {2, i, GetLocalizedText("RenameStatus", "Renaming...")})
                             _logTextBox.Text += "< " & GetLocalizedText("StatusTask", "Renaming") & " " & System.IO.Path.GetFileName(DataGridView1.Item(0, i).ToolTipText.ToString) & vbNewLine
                             Me.Invoke(_updateStatusHandler, New Object() {i, GetLocalizedText("StatusTask", "Renaming ")})
                             ' "" means the package could not be read. Otherwise fields 0 to 4 of
@@ -102,7 +101,7 @@ Partial Public Class RenameForm
                             ' version code.
                             Dim GetRename As String = RenameClass.Rename(RenameFile).ToString
                             If GetRename = "" Then
-                                Me.Invoke(UpdateDataGridDel, New Object() {2, i, GetLocalizedText("FailureStatus", "Check your file!")})
+                                Me.Invoke(_updateDataGridHandler, New Object() {2, i, GetLocalizedText("BadFileStatus", "Check your file!")})
                                 GoTo End_Label
                             Else
                                 Dim SplitResult() As String = GetRename.Split("|")
@@ -141,13 +140,13 @@ Partial Public Class RenameForm
                                 End If
                                 ' Only the proposed name is shown in column 2. The file on disk is
                                 ' not renamed here.
-                                Me.Invoke(UpdateDataGridDel, New Object() {2, i, PatternStr})
+                                Me.Invoke(_updateDataGridHandler, New Object() {2, i, PatternStr})
                                 GoTo End_Label
                             End If
                         End If
 ' This is reached when the copy fails or when no temp file exists after a pull.
 Failure:
-1:                      Me.Invoke(UpdateDataGridDel, New Object() {2, i, GetLocalizedText("FailureStatus", "Failure !")})
+1:                      Me.Invoke(_updateDataGridHandler, New Object() {2, i, GetLocalizedText("FailureStatus", "Failure !")})
                     End If
 End_Label:
                 End If
@@ -209,7 +208,7 @@ End_Label:
                     ' The pattern is captured on the UI thread before the worker starts, so the
                     ' worker never reads the combo box.
                     Me._currentStatus = ComboBox1.Text
-                    Me.GetBackgroundWorker2().RunWorkerAsync()
+                    Me.BackgroundWorker2.RunWorkerAsync()
                     ' These controls are enabled again in OnRenameCompleted.
                     Me.DataGridView1.Enabled = False
                     ADBWirelessToolStripMenuItem.Enabled = False
@@ -229,9 +228,66 @@ End_Label:
 
 #End Region
 
+#Region " RenameBTN "
+
+    Private Sub StartRename(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameBTN.Click
+        If Me.DataGridView1.SelectedRows.Count > 0 Then
+            If ComboBox1.Text.Length > 0 Then
+                If RenameBTN.Text = GetLocalizedText("CancelBTN", "&Cancel") Then
+                    _cancelRequested = True
+                Else
+                    RenameBTN.Text = GetLocalizedText("CancelBTN", "&Cancel")
+                    _cancelRequested = False
+                    For i As Integer = 0 To DataGridView1.Rows.Count - 1
+                        If DataGridView1.Item(0, i).Selected Then
+                            DataGridView1.FirstDisplayedScrollingRowIndex = i
+                            Exit For
+                        End If
+                    Next
+                    For i As Integer = 0 To DataGridView1.Rows.Count - 1
+                        DataGridView1.Item(1, i).Value = Nothing
+                        DataGridView1.Item(2, i).Value = Nothing
+                    Next
+                    Me.ProgressBar1.Maximum = DataGridView1.SelectedRows.Count
+                    Me.ProgressBar1.Value = 0
+
+                    If My.Computer.FileSystem.FileExists(LoadToolStripMenuItem.Text) Then
+                        _manualLabels.Clear()
+                        Dim sR As StreamReader = New StreamReader(LoadToolStripMenuItem.Text)
+                        Dim tmpStr As String
+                        While sR.EndOfStream = False
+                            tmpStr = sR.ReadLine
+                            If tmpStr <> Nothing Then
+                                _manualLabels.Add(tmpStr)
+                            End If
+                        End While
+                        sR.Close()
+                    End If
+
+                    Me._currentStatus = ComboBox1.Text
+                    Me.BackgroundWorker1.RunWorkerAsync()
+                    ' These controls are enabled again in OnRenameCompleted2.
+                    Me.DataGridView1.Enabled = False
+                    ADBWirelessToolStripMenuItem.Enabled = False
+                    Me.previewBTN.Enabled = False
+                    AddApkBTN.Enabled = False
+                    Me.GoToToolStripMenuItem.Enabled = False
+                    chooseFolderBTN.Enabled = False
+                    Me.FromPhoneBTN.Enabled = False
+                    HistoryBTN.Enabled = False
+                End If
+
+            Else
+                ShowMessage(Me.Text, GetLocalizedText("SelectPattern", "Please select pattern first"))
+            End If
+        End If
+    End Sub
+
+#End Region
+
 #Region " OnRenameCompleted "
 
-    Private Sub OnRenameCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnRenameCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
         ' This is skipped once the form has been hidden or closed, for example after handing off
         ' to the installer.
         If Me.Visible Then
@@ -247,7 +303,7 @@ End_Label:
             HistoryBTN.Enabled = True
             Me.Label1.Text = Nothing
             Try
-                My.Computer.FileSystem.DeleteFile(Mid$(Environ("Windir"), 1, 2) & "\ProgramData\SampleVendor\apkOrganize\temp.apk")
+                My.Computer.FileSystem.DeleteFile(Mid$(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk")
             Catch ex As Exception
 
             End Try
@@ -355,13 +411,13 @@ End_Label:
 
 #Region " OnSelectAllClick2 "
 
-    Private Sub OnSelectAllClick2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSelectAllClick2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         ' Selects every row and starts at once. The timer is then turned off so this runs only
         ' once.
         Me.Tag = "Rename"
         DataGridView1.SelectAll()
         StartRename(Nothing, Nothing)
-        GetTimer2().Enabled = False
+        Timer2.Enabled = False
     End Sub
 
 #End Region

@@ -121,7 +121,7 @@ Partial Public Class RenameForm
     End Sub
 
 
-    Private Sub OnGridMiddleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnGridMiddleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         If e.Button = MouseButtons.Middle Then
             ' The bounds test treats e.X and e.Y as coordinates in the grid's container, the same
             ' space as Left and Top.
@@ -139,7 +139,7 @@ Partial Public Class RenameForm
         End If
     End Sub
 
-    Private Sub OnGridMouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnGridMouseWheel(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         If e.X >= DataGridView1.Left And e.X <= DataGridView1.Left + DataGridView1.Width Then
             If e.Y >= DataGridView1.Top And e.Y <= DataGridView1.Top + DataGridView1.Height Then
                 ' Wheel scrolling is done here only while the grid is disabled.

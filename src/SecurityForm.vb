@@ -1,7 +1,7 @@
 Imports System.Xml
 Public Class SecurityForm
 
-    Private Sub CheckedListBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         On Error Resume Next
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True

@@ -43,7 +43,7 @@ Public Class StartForm
         If My.Settings.Portable = False Then
             If My.Computer.FileSystem.DirectoryExists(Environ("UserProfile") & "\AppData\Local\ZENMEVEL\apkOrganize\") = False Then
                 Try
-                    My.Computer.FileSystem.CreateDirectory(Environ("UserProfile") & "\AppData\Local\ZENMEVEL")
+                    My.Computer.FileSystem.CreateDirectory(Environ("UserProfile") & "\AppData\Local\ZENMEVEL\apkOrganize")
                 Catch ex As Exception
                 End Try
             End If
@@ -91,7 +91,7 @@ Public Class StartForm
         ' A Setting.xml next to the executable takes precedence over the per-user file.
         If My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\Setting.xml") = True Then
             MainPath = My.Application.Info.DirectoryPath & "\Setting.xml"
-            My.Settings.Portable = 0
+            My.Settings.Portable = 1
         Else
             My.Settings.Portable = 0
         End If

@@ -109,7 +109,6 @@ Public Class WhiteListForm
 
     Private Sub SaveBTN_Click(sender As System.Object, e As System.EventArgs) Handles SaveBTN.Click
         Dim temparr1 As String = Nothing
-        RenameForm.ComboBox1.Items.Clear()
         For i = 0 To ListBox1.Items.Count - 1
             ' Items are joined with commas and no trailing comma, so "a" and "b" become "a,b". An
             ' empty list stores Nothing.
