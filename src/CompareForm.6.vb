@@ -131,7 +131,7 @@ Partial Public Class CompareForm
                     ' total, for example 3 of 10.
                     Invoke(_statusCallback, before1, DataGridView1.SelectedRows.Count, False, Translate("DeletingVar", "Deleting") & " " & DataGridView1.Item(0, z).Value)
                     Try
-                        My.Computer.FileSystem.DeleteFile(DataGridView1.Item(1, z).ToolTipText & "\" & DataGridView1.Item(1, z).Value & ".apk", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                        My.Computer.FileSystem.DeleteFile(DataGridView1.Item(1, z).ToolTipText & "\" & DataGridView1.Item(1, z).Value & ".apk", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.ThrowException)
                         ' A failed delete is swallowed and not counted.
                         DeleteButton.Tag += 1
                     Catch ex As Exception

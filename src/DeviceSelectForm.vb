@@ -144,6 +144,12 @@ Public Class DeviceSelectForm
             DeviceClass.deviceSerial = DeviceGrid.SelectedRows(0).Cells(0).ToolTipText
             DeviceClass.deviceName = DeviceGrid.SelectedRows(0).Cells(0).Value
         End If
+        ' Shown names that differ from the serial are kept as "SERIAL\NAME|..." for the next Load.
+        Dim names As String = Nothing
+        For Each row As DataGridViewRow In DeviceGrid.Rows
+            If row.Cells(0).Value <> row.Cells(0).ToolTipText Then names &= row.Cells(0).ToolTipText & "\" & row.Cells(0).Value & "|"
+        Next
+        If names <> Nothing Then My.Settings.deviceName = names
         Me.Tag = "Ok"
         Me.Close()
     End Sub

@@ -47,7 +47,6 @@ Public Class SearchForm
                     Me.cancelWork = True
                     Call SaveListBTN_Click(Nothing, Nothing)
                     If Not Me.Tag = " " Then
-                    End If
                     With MainForm
                         .RightToLeft = Me.RightToLeft
                         .Owner = Me
@@ -55,6 +54,7 @@ Public Class SearchForm
                         .Owner = Nothing
                     End With
                     My.Settings.Save()
+                    End If
                 Else
                     If Me.lst3.Tag = "Cancel" Then
                         e.Cancel = True

@@ -284,7 +284,7 @@ Portable:
                         RenameForm.RightToLeft = Windows.Forms.RightToLeft.Yes
                     End If
                     RenameForm.Show()
-                    RenameForm.Timer1.Enabled = True
+                    RenameForm.Timer2.Enabled = True
                 ElseIf My.Application.CommandLineArgs(0).EndsWith("|renameA") = True Then
                     IsFirstRun.Enabled = True
                     MonActive()

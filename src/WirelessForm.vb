@@ -295,6 +295,7 @@ Public Class WirelessForm
         ' instead of being treated as input.
         If Not My.Settings.HostName = Nothing And Not My.Settings.HostName = LocalText("EnterHostNameVar", "Enter Your HostName") Then
             TextBox1.Text = My.Settings.HostName
+            TextBox1.ForeColor = Color.Black
         Else
             ' Gray marks placeholder text. The focus handlers and FormClosing tell placeholder
             ' from input only by this colour.
@@ -303,6 +304,7 @@ Public Class WirelessForm
         End If
         If Not My.Settings.MacAddress = Nothing And Not My.Settings.MacAddress = LocalText("EnterMacAddressVar", "Enter Your Device Mac Address") Then
             MacText.Text = My.Settings.MacAddress
+            MacText.ForeColor = Color.Black
         Else
             MacText.ForeColor = Color.Gray
             MacText.Text = LocalText("EnterMacAddressVar", "Enter Your Device Mac Address")
