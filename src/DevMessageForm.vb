@@ -16,10 +16,9 @@ Public Class DevMessageForm
         Catch ex As Exception
         End Try
         Try
-            ' Closing removes the whole Message folder, including Message.xml and its pictures.
-            ' The next Load then finds no file and closes at once, so each message is shown only
-            ' once.
-            My.Computer.FileSystem.DeleteDirectory(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Message\", FileIO.DeleteDirectoryOption.DeleteAllContents)
+            ' Closing removes Message.xml, keeping the Update.xml that UpdateForm opens next. The
+            ' next Load then finds no file and closes at once, so each message is shown only once.
+            My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Message\Message.xml")
         Catch ex As Exception
         End Try
     End Sub

@@ -5,6 +5,10 @@ stubs="$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)"
 bash "$stubs/build.sh"
 mkdir -p /C/Windows/System32 /C/ProgramData
 cp "$stubs"/out/*.exe "$stubs"/out/*.dll /C/Windows/System32/ 2>/dev/null || true
+# Mono keeps the trailing backslash of ProcessStartInfo.WorkingDirectory (My.Settings.ADBpath ends in "\"),
+# so the folder is also reachable under that name.
+mkdir -p /C/ProgramData/ZENMEVEL/apkOrganize/ADB
+ln -sfn ADB '/C/ProgramData/ZENMEVEL/apkOrganize/ADB\'
 export MONO_IOMAP=all
 export Windir=/C/Windows
 export UserProfile="${UserProfile:-$HOME}"

@@ -5,7 +5,7 @@
 ' Listens on 127.0.0.1:443 with TLS; every host name gets the same answers.
 ' Usage: server.exe [www-folder] [certificate.pfx] [pfx-password] [categories-file]
 ' or env STUB_SERVER_WWW, STUB_SERVER_PFX, STUB_SERVER_PFX_PASSWORD, STUB_SERVER_CATEGORIES, STUB_SERVER_PORT.
-' Defaults: www and categories.txt beside the stubs/server folder this program is built from.
+' Defaults: www and categories.txt in stubs/server.
 Imports System.IO
 Imports System.Net
 Imports System.Net.Security
@@ -50,11 +50,13 @@ Module Server
         Loop
     End Function
 
-    ' The folder holding www and categories.txt: the first parent of the program's folder that has both.
+    ' The folder holding www and categories.txt (stubs/server): found from the program's folder upwards.
     Function FindHome() As String
         Dim d As String = Path.GetDirectoryName(GetType(Server).Assembly.Location)
         Do While d IsNot Nothing
-            If Directory.Exists(Path.Combine(d, "www")) AndAlso File.Exists(Path.Combine(d, "categories.txt")) Then Return d
+            For Each home As String In {d, Path.Combine(d, "server")}
+                If Directory.Exists(Path.Combine(home, "www")) AndAlso File.Exists(Path.Combine(home, "categories.txt")) Then Return home
+            Next
             d = Path.GetDirectoryName(d)
         Loop
         Return Directory.GetCurrentDirectory()

@@ -71,8 +71,19 @@ Friend Module TestSupport
     Friend Sub StartProgram()
         If _started Then Return
         _started = True
-        AppForms.StartForm.Show()
-        Pump(Function() AppForms.MainForm.Visible, 30)
+        ' The start check opens the change log, the developer message and the update window as
+        ' dialogs; the tests close them as they come.
+        Using closer As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                                            dialog.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            AppForms.StartForm.Show()
+            Pump(Function() AppForms.MainForm.Visible AndAlso Not AppForms.StartForm.BackgroundWorker1.IsBusy, 60)
+            Pump(Function() False, 2)
+        End Using
     End Sub
 
     ''' <summary>A fresh empty folder for one test.</summary>

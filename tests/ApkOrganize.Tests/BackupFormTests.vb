@@ -1,0 +1,145 @@
+Public Class BackupFormTests
+    Private Shared ReadOnly Phone As String = Path.Combine(Environment.GetEnvironmentVariable("PHONE_HOME"), "bkphone1")
+
+    ''' <summary>A rooted stand-in phone (or none) and BackupForm opened on a backup folder, as MainForm's Backup button does.</summary>
+    Private Shared Function Open(backups As String, ParamArray phones As String()()) As BackupForm
+        StartProgram()
+        DeviceWindowsTests.Phones(phones)
+        If phones.Any() Then Directory.CreateDirectory(Path.Combine(Phone, "fs", "system", "xbin")) : File.WriteAllText(Path.Combine(Phone, "fs", "system", "xbin", "su"), "")
+        Settings.ShowFinishMode = 0 : Settings.AutoConnect = False : Settings.ADBROOT = False : Settings.BackupDirectory = backups
+        Settings.SkipLib = False : Settings.SkipCache = False : Settings.onlySharedPreference = False
+        File.Delete(ProgramData & "/Backup.temp")
+        Dim f = AppForms.BackupForm
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Function Adb(args As String) As String
+        Dim psi As New System.Diagnostics.ProcessStartInfo("/C/Windows/System32/adb.exe", args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = System.Diagnostics.Process.Start(psi)
+            Dim out = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return out
+        End Using
+    End Function
+
+    ''' <summary>Runs the click, answers the dialogs it opens (SelectBackupRestoreForm: App+Data for all; MessageForm: closed) and gives back the messages shown.</summary>
+    Private Shared Function Answer(click As Action) As String
+        Dim shown As String = ""
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim s = Application.OpenForms.OfType(Of SelectBackupRestoreForm).FirstOrDefault(Function(x) x.Visible)
+                               If s IsNot Nothing Then s.doForAllCheck.Checked = True : s.appDataBTN.PerformClick()
+                               Dim m = Application.OpenForms.OfType(Of MessageForm).FirstOrDefault(Function(x) x.Visible)
+                               If m IsNot Nothing Then shown &= m.MessageBody.Text : m.Close()
+                           End Sub
+        t.Start()
+        Try
+            click()
+        Finally
+            t.Stop()
+        End Try
+        Return shown
+    End Function
+
+    ''' <summary>Two apps with data on the phone, listed From Device and backed up (App+Data chosen in SelectBackupRestoreForm).</summary>
+    Private Shared Function BackUpTwoApps(backups As String) As BackupForm
+        Dim f = Open(backups, {"bkphone1", "root=yes"})
+        Dim dir = NewFolder("backup-apks")
+        For Each app In {"org.example.notes", "org.example.clock"}
+            Assert.Contains("Success", Adb("install " & TestApk.Make(dir, app & ".apk", app, app.Substring(12), "1.0", "1")))
+            Directory.CreateDirectory(Path.Combine(Phone, "fs", "data", "data", app, "shared_prefs"))
+            File.WriteAllText(Path.Combine(Phone, "fs", "data", "data", app, "shared_prefs", "p.xml"), "<map>" & app & "</map>")
+        Next
+        f.GetPackagesToolStripMenuItem.PerformClick()
+        Assert.Equal(2, f.DataGridView1.Rows.Count)
+        f.DataGridView1.SelectAll()
+        Answer(Sub()
+                   f.backupBTN.PerformClick()
+                   Assert.True(Pump(Function() Not f.Backup.IsBusy, 180))
+               End Sub)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub BackupOfTwoAppsWritesApkTarAndLib()
+        OnUi(Sub()
+                 Dim backups = NewFolder("backups")
+                 Dim f = BackUpTwoApps(backups)
+                 Try
+                     For Each app In {"org.example.notes", "org.example.clock"}
+                         For Each name In {app & ".apk", app & ".tar", "APKOrganize.lib"}
+                             Assert.True(File.Exists(Path.Combine(backups, app, name)), app & "/" & name)
+                         Next
+                     Next
+                     Assert.Contains("Success Backups : 2", f.Label1.Text)
+                     Assert.False(File.Exists(ProgramData & "/Backup.temp"))
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoadListsBackupFoldersHoldingALib()
+        OnUi(Sub()
+                 Dim backups = NewFolder("backups-list")
+                 Directory.CreateDirectory(Path.Combine(backups, "org.example.notes"))
+                 File.WriteAllText(Path.Combine(backups, "org.example.notes", "APKOrganize.lib"), "Notes" & vbLf & "2024/3/7 | 9:5:1" & vbLf)
+                 File.WriteAllText(Path.Combine(backups, "org.example.notes", "org.example.notes.apk"), "")
+                 Directory.CreateDirectory(Path.Combine(backups, "no.lib.here"))
+                 Dim f = Open(backups)
+                 Try
+                     Assert.Equal(1, f.DataGridView1.Rows.Count)
+                     Dim row = f.DataGridView1.Rows(0)
+                     Assert.Equal({"org.example.notes", "Notes", "2024/3/7 | 9:5:1", "True", "False", "20240307090501"},
+                                  {row.Cells(0).ToolTipText, row.Cells(0).Value, row.Cells(1).Value, row.Cells(3).Value, row.Cells(4).Value, row.Cells("DateSort").Value})
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RestoreAfterUninstallBringsBackApkAndData()
+        OnUi(Sub()
+                 Dim backups = NewFolder("backups-restore")
+                 Dim f = BackUpTwoApps(backups)
+                 Try
+                     Assert.Contains("Success", Adb("uninstall org.example.notes"))
+                     f.FromDirectoryToolStripMenuItem.PerformClick()
+                     For Each row As DataGridViewRow In f.DataGridView1.Rows
+                         row.Selected = row.Cells(0).ToolTipText = "org.example.notes"
+                     Next
+                     Answer(Sub()
+                                f.restoreBTN.PerformClick()
+                                Assert.True(Pump(Function() Not f.Restore.IsBusy, 180))
+                            End Sub)
+                     Assert.True(File.Exists(Path.Combine(Phone, "fs", "data", "app", "org.example.notes-1", "base.apk")))
+                     Assert.Equal("<map>org.example.notes</map>", File.ReadAllText(Path.Combine(Phone, "fs", "data", "data", "org.example.notes", "shared_prefs", "p.xml")))
+                     Assert.Contains("Success Restores : 1", f.Label1.Text)
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BackupWithNoDeviceSaysDeviceNotFoundAndWritesNothing()
+        OnUi(Sub()
+                 Dim backups = NewFolder("backups-nodevice")
+                 Directory.CreateDirectory(Path.Combine(backups, "org.example.notes"))
+                 File.WriteAllText(Path.Combine(backups, "org.example.notes", "APKOrganize.lib"), "Notes" & vbLf)
+                 Dim f = Open(backups)
+                 Try
+                     f.DataGridView1.SelectAll()
+                     Assert.Contains("Device not found", Answer(Sub() f.backupBTN.PerformClick()))
+                     Assert.False(f.Backup.IsBusy)
+                     Assert.Equal({"APKOrganize.lib"}, Directory.GetFiles(Path.Combine(backups, "org.example.notes")).Select(Function(x) Path.GetFileName(x)))
+                     Assert.False(File.Exists(ProgramData & "/Backup.temp"))
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+End Class

@@ -1,0 +1,74 @@
+Imports Microsoft.Win32
+
+Public Class MainFormTests
+    Private Shared Function Field(Of T)(owner As Object, name As String) As T
+        Return CType(owner.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(owner), T)
+    End Function
+
+    Private Shared Sub Raise(owner As Object, method As String, args As EventArgs)
+        owner.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(owner, {args})
+    End Sub
+
+    <Fact>
+    Public Sub FiveButtonsOpenTheirFormsAndBackReturnsToMainForm()
+        OnUi(Sub()
+                 StartProgram()
+                 For Each pair In {("RenameBTN", "RenameForm"), ("CompareBTN", "CompareForm"), ("SearchBTN", "SearchForm"),
+                                   ("InstallBTN", "InstallForm"), ("BackupBTN", "BackupForm")}
+                     If Not AppForms.MainForm.Visible Then AppForms.MainForm.Show()
+                     Field(Of Button)(AppForms.MainForm, pair.Item1).PerformClick()
+                     Dim target = Application.OpenForms(pair.Item2)
+                     Assert.NotNull(target)
+                     Assert.True(Pump(Function() target.Visible, 10))
+                     Field(Of Button)(target, "BackBTN").PerformClick()
+                     Assert.True(Pump(Function() AppForms.MainForm.Visible AndAlso Application.OpenForms(pair.Item2) Is Nothing, 10), pair.Item2)
+                 Next
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DroppedApkGoesToTheListChosenByMainDragDrop()
+        OnUi(Sub()
+                 StartProgram()
+                 Dim apk = Path.Combine(NewFolder("drop"), "Notes.apk")
+                 File.WriteAllText(apk, "")
+                 Settings.MainDragDrop = 2
+                 If Not AppForms.MainForm.Visible Then AppForms.MainForm.Show()
+                 Raise(AppForms.MainForm, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {apk, apk & ".txt"}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
+                 Dim grid = AppForms.RenameForm.DataGridView1
+                 Assert.Equal(apk, grid.Item(0, grid.Rows.Count - 1).ToolTipText)
+                 Assert.Equal("Notes", grid.Item(0, grid.Rows.Count - 1).Value)
+                 Assert.False(AppForms.MainForm.Visible)
+                 AppForms.RenameForm.Close()
+                 AppForms.MainForm.Show()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LanguageItemRestartsWithTheChosenLanguage()
+        OnUi(Sub()
+                 StartProgram()
+                 If Not AppForms.MainForm.Visible Then AppForms.MainForm.Show()
+                 Try
+                     AppForms.MainForm.PersianToolStripMenuItem.PerformClick()
+                     Assert.Equal("Persian", Settings.Language)
+                     Assert.True(Pump(Function() AppForms.MainForm.Visible AndAlso AppForms.MainForm.RightToLeft = RightToLeft.Yes, 15))
+                 Finally
+                     AppForms.MainForm.EnglishToolStripMenuItem.PerformClick()
+                     Pump(Function() AppForms.MainForm.Visible AndAlso AppForms.MainForm.RightToLeft = RightToLeft.No, 15)
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AssociateApkFilesWritesTheOpenCommand()
+        OnUi(Sub()
+                 StartProgram()
+                 Assert.True(AppForms.MainForm.AssociateAPKFilesToolStripMenuItem.Enabled)
+                 AppForms.MainForm.AssociateAPKFilesToolStripMenuItem.PerformClick()
+                 Dim command = Registry.ClassesRoot.OpenSubKey(".apk\shell\open\command").GetValue("")
+                 Assert.Contains("""%1""", command)
+                 Assert.Contains(Application.ExecutablePath, command)
+             End Sub)
+    End Sub
+End Class

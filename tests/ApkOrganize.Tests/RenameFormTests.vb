@@ -1,0 +1,148 @@
+Public Class RenameFormTests
+    ''' <summary>Starts the program and closes the notices (message, update, change log) its start check shows.</summary>
+    Private Shared Sub Start()
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each n In {"DevMessageForm", "UpdateForm", "ChangeLogForm"}
+                                   If Application.OpenForms(n) IsNot Nothing Then Application.OpenForms(n).Close()
+                               Next
+                           End Sub
+        t.Start()
+        StartProgram()
+        Pump(Function() Not AppForms.StartForm.BackgroundWorker1.IsBusy)
+        Pump(Function() False, 1)
+        t.Stop()
+    End Sub
+
+    ''' <summary>Opens Rename from MainForm, lists the files (phone files as "Phone/..."), selects them all and picks the pattern.</summary>
+    Private Shared Function Open(pattern As String, ParamArray files As String()) As RenameForm
+        Start()
+        Settings.FileExist = 0 : Settings.ReplaceSpace = False : Settings.vversion = False : Settings.RemoveStringVersion = False
+        AppForms.MainForm.Show()
+        AppForms.MainForm.RenameBTN.PerformClick()
+        Dim f = AppForms.RenameForm
+        For Each file In files
+            f.DataGridView1.Rows.Add(Path.GetFileNameWithoutExtension(file))
+            f.DataGridView1.Item(0, f.DataGridView1.Rows.Count - 1).ToolTipText = file
+        Next
+        f.DataGridView1.SelectAll()
+        If Not f.ComboBox1.Items.Contains(pattern) Then f.ComboBox1.Items.Add(pattern)
+        f.ComboBox1.SelectedItem = pattern
+        Return f
+    End Function
+
+    Private Shared Sub Click(f As RenameForm, button As Button)
+        button.PerformClick()
+        Assert.True(Pump(Function() f.DataGridView1.Enabled AndAlso Not f.BackgroundWorker1.IsBusy AndAlso Not f.BackgroundWorker2.IsBusy))
+    End Sub
+
+    Private Shared Function Names(folder As String) As String()
+        Return Directory.GetFiles(folder).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub PreviewShowsAndRenameGivesLabelAndVersion()
+        Dim folder = NewFolder("rename-two")
+        OnUi(Sub()
+                 Dim f = Open("<Label> v<Version>", TestApk.Make(folder, "a.apk", "org.example.notes", "Notes", "1.2", "3"),
+                              TestApk.Make(folder, "b.apk", "org.example.clock", "Clock", "2.0", "7"))
+                 Click(f, f.previewBTN)
+                 Assert.Equal({"Notes v1.2", "Clock v2.0"}, {f.DataGridView1.Item(2, 0).Value, f.DataGridView1.Item(2, 1).Value})
+                 Assert.Equal({"a.apk", "b.apk"}, Names(folder))
+                 Click(f, f.RenameBTN)
+                 Assert.Equal({"Clock v2.0.apk", "Notes v1.2.apk"}, Names(folder))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExistingNameGetsTheCustomText()
+        Dim folder = NewFolder("rename-exists")
+        File.WriteAllText(Path.Combine(folder, "Notes v1.2.apk"), "")
+        OnUi(Sub()
+                 Dim f = Open("<Label> v<Version>", TestApk.Make(folder, "c.apk", "org.example.notes", "Notes", "1.2", "3"))
+                 Settings.FileExist = 1 : Settings.CustomText = "_1"
+                 Click(f, f.RenameBTN)
+                 Assert.Equal({"Notes v1.2.apk", "Notes v1.2_1.apk"}, Names(folder))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PhoneApkIsRenamedOnThePhone()
+        DeviceWindowsTests.Phones({"renamephone"})
+        Dim download = Path.Combine(Environment.GetEnvironmentVariable("PHONE_HOME"), "renamephone", "fs", "sdcard", "Download")
+        Directory.CreateDirectory(download)
+        TestApk.Make(download, "x.apk", "org.example.maps", "Maps", "3.1", "9")
+        OnUi(Sub()
+                 Dim f = Open("<Label> v<Version>", "Phone/sdcard/Download/x.apk")
+                 Click(f, f.RenameBTN)
+                 Assert.Equal({"Maps v3.1.apk"}, Names(download))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ManualLabelComesFromTheLoadedList()
+        Dim folder = NewFolder("rename-manual")
+        Dim list = Path.Combine(folder, "manual.txt")
+        File.WriteAllLines(list, {"org.example.other,Other", "org.example.notes,My Notes"})
+        OnUi(Sub()
+                 Dim f = Open("<ManualLabel>", TestApk.Make(folder, "a.apk", "org.example.notes", "Notes", "1.2", "3"))
+                 f.LoadToolStripMenuItem.Text = list
+                 Click(f, f.previewBTN)
+                 Assert.Equal("My Notes", f.DataGridView1.Item(2, 0).Value)
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PatternSavedInPatternEditFormFillsThePatternBox()
+        OnUi(Sub()
+                 Dim f = Open("<Label>")
+                 Dim edit = AppForms.PatternEditForm
+                 edit.Show()
+                 edit.TextBox1.Text = "<Package>_<VersionCode>"
+                 edit.AddBTN.PerformClick()
+                 edit.SaveBTN.PerformClick()
+                 Assert.Contains("<Package>_<VersionCode>", f.ComboBox1.Items.Cast(Of String))
+                 Assert.Contains("<Package>_<VersionCode>|", Settings.Patterns)
+                 f.Close()
+             End Sub)
+    End Sub
+
+    ''' <summary>Does the click and closes the modal form it opens; true when that form was shown.</summary>
+    Private Shared Function Shows(click As Action, name As String) As Boolean
+        Dim seen = False
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim shown = Application.OpenForms(name)
+                               If shown IsNot Nothing AndAlso shown.Visible Then seen = True : shown.Close()
+                           End Sub
+        t.Start()
+        click()
+        t.Stop()
+        Return seen
+    End Function
+
+    <Fact>
+    Public Sub HelpShowLogAndBackOpenWhatTheyName()
+        OnUi(Sub()
+                 Dim f = Open("<Label>")
+                 Assert.True(Shows(Sub() f.HelpToolStripMenuItem.PerformClick(), "HelpForm"))
+                 Assert.True(Shows(Sub() f.SaveLogToolStripMenuItem.PerformClick(), "LogForm"))
+                 f.BackBTN.PerformClick()
+                 Assert.True(Pump(Function() AppForms.MainForm.Visible AndAlso Application.OpenForms("RenameForm") Is Nothing, 10))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RenameClassReadsLabelPackageVersionAndActivity()
+        Dim apk = TestApk.Make(NewFolder("rename-class"), "a.apk", "org.example.notes", "Notes", "1.2", "3")
+        OnUi(Sub()
+                 Start()
+                 Settings.vversion = False : Settings.RemoveStringVersion = False
+                 Assert.Equal("Notes|Notes|org.example.notes|1.2|3|org.example.notes.MainActivity", RenameClass.Rename(apk))
+             End Sub)
+    End Sub
+End Class
