@@ -160,13 +160,13 @@ Partial Public Class BackupForm
                 Try
                     For Each dirbackups As System.IO.DirectoryInfo In My.Computer.FileSystem.GetDirectoryInfo((My.Settings.BackupDirectory)).GetDirectories    ' first collect folder's name for every backups
                         ' Only subfolders that contain APKOrganize.lib count as backups.
-                        If My.Computer.FileSystem.FileExists(My.Settings.BackupDirectory & "\" & dirbackups.ToString & "\APKOrganize.lib") Then
+                        If My.Computer.FileSystem.FileExists(My.Settings.BackupDirectory & "\" & dirbackups.Name & "\APKOrganize.lib") Then
                             DataGridView1.Rows.Add()
                             ' The tooltip keeps the folder name for good, because the cell value
                             ' may be replaced below by the first line of APKOrganize.lib. All
                             ' later paths are built from the tooltip.
-                            DataGridView1.Item(0, DataGridView1.Rows.Count - 1).Value = dirbackups.ToString  ' put folder name in first column and creation date of folder in second column     
-                            DataGridView1.Item(0, DataGridView1.Rows.Count - 1).ToolTipText = dirbackups.ToString
+                            DataGridView1.Item(0, DataGridView1.Rows.Count - 1).Value = dirbackups.Name  ' put folder name in first column and creation date of folder in second column     
+                            DataGridView1.Item(0, DataGridView1.Rows.Count - 1).ToolTipText = dirbackups.Name
                             ' The folder creation time is only a fallback. It is replaced by the
                             ' second line of APKOrganize.lib when that line exists.
                             DataGridView1.Item(1, DataGridView1.Rows.Count - 1).Value = dirbackups.CreationTime.ToString

@@ -42,13 +42,13 @@ Partial Public Class BackupForm
         If My.Computer.FileSystem.DirectoryExists(My.Settings.BackupDirectory) Then
             For Each folder As System.IO.DirectoryInfo In My.Computer.FileSystem.GetDirectoryInfo(My.Settings.BackupDirectory).GetDirectories
                 ' Only folders holding APKOrganize.lib count as backups. Others are ignored.
-                If My.Computer.FileSystem.FileExists(My.Settings.BackupDirectory & "\" & folder.ToString & "\APKOrganize.lib") = True Then
+                If My.Computer.FileSystem.FileExists(My.Settings.BackupDirectory & "\" & folder.Name & "\APKOrganize.lib") = True Then
                     DataGridView1.Rows.Add()
-                    Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).Value = folder.ToString
+                    Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).Value = folder.Name
                     ' ToolTipText always keeps the real folder name, because Cells(0).Value may be
                     ' replaced by the first line of APKOrganize.lib. Delete and the temp file rely
                     ' on ToolTipText, not the shown name.
-                    Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).ToolTipText = folder.ToString
+                    Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).ToolTipText = folder.Name
                     Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).Value = folder.CreationTime.ToString
                     ' Files are named after their folder: <folder>\<folder>.tar sets column 4 and
                     ' <folder>.apk sets column 3.

@@ -57,7 +57,7 @@ Partial Public Class CompareForm
                 ' Windows paths ignore case, so both paths are lowercased to skip copying a file
                 ' onto itself.
                 If ApkFrom.ToLower <> ApkTo.ToLower Then
-                    My.Computer.FileSystem.CopyFile(ApkFrom, ApkTo, FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
+                    FileIO.FileSystem.CopyFile(ApkFrom, ApkTo, FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
                 End If
             End If
         Next

@@ -131,7 +131,7 @@ Partial Public Class CompareForm
                     ' total, for example 3 of 10.
                     Invoke(_statusCallback, before1, DataGridView1.SelectedRows.Count, False, Translate("DeletingVar", "Deleting") & " " & DataGridView1.Item(0, z).Value)
                     Try
-                        My.Computer.FileSystem.DeleteFile(DataGridView1.Item(1, z).ToolTipText & "\" & DataGridView1.Item(1, z).Value & ".apk", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.ThrowException)
+                        FileIO.FileSystem.DeleteFile(DataGridView1.Item(1, z).ToolTipText & "\" & DataGridView1.Item(1, z).Value & ".apk", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         ' A failed delete is swallowed and not counted.
                         DeleteButton.Tag += 1
                     Catch ex As Exception
@@ -223,7 +223,7 @@ Partial Public Class CompareForm
                     End If
                     ' Paths are compared case-insensitively so a file is never copied onto itself.
                     If Not CopyTo = "" And Not CopyFrom.ToLower = CopyTo.ToLower Then
-                        My.Computer.FileSystem.CopyFile(CopyFrom, CopyTo, FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
+                        FileIO.FileSystem.CopyFile(CopyFrom, CopyTo, FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
                         CopyBTN.Tag += 1
                     End If
 

@@ -226,7 +226,7 @@ Partial Public Class CompareForm
             If DataGridView1.Item(0, i).Selected Then
                 ' Deleted files go to the Recycle Bin. Files that fail to delete stay listed
                 ' because the rebuild below keeps any selected row whose file still exists.
-                My.Computer.FileSystem.DeleteFile(DataGridView1.Item(0, i).ToolTipText & "\" & DataGridView1.Item(0, i).Value & ".apk", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.ThrowException)
+                FileIO.FileSystem.DeleteFile(DataGridView1.Item(0, i).ToolTipText & "\" & DataGridView1.Item(0, i).Value & ".apk", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
             End If
         Next
         ' The grid is rebuilt the same way as after a move.

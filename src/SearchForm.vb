@@ -756,7 +756,7 @@ Public Class SearchForm
                 ' The destination folder comes from CopyBTN.Tag, and each file keeps its own name
                 ' there. AllDialogs shows the shell progress and overwrite prompts, and a cancel
                 ' pressed in them only skips that file.
-                My.Computer.FileSystem.CopyFile(lst3.Items(i).ToString, CopyBTN.Tag & "\" & Path.GetFileName(lst3.Items(i).ToString), FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
+                FileIO.FileSystem.CopyFile(lst3.Items(i).ToString, CopyBTN.Tag & "\" & Path.GetFileName(lst3.Items(i).ToString), FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
             Else
                 Exit For
             End If

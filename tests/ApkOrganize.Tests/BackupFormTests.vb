@@ -1,7 +1,7 @@
 Public Class BackupFormTests
     Private Shared ReadOnly Phone As String = Path.Combine(Environment.GetEnvironmentVariable("PHONE_HOME"), "bkphone1")
 
-    ''' <summary>A rooted stand-in phone (or none) and BackupForm opened on a backup folder, as MainForm's Backup button does.</summary>
+    ''' <summary>A phonePresent stand-in phone (or none) and BackupForm opened on a backup folder, as MainForm's Backup button does.</summary>
     Private Shared Function Open(backups As String, ParamArray phones As String()()) As BackupForm
         StartProgram()
         DeviceWindowsTests.Phones(phones)
@@ -23,7 +23,7 @@ Public Class BackupFormTests
         End Using
     End Function
 
-    ''' <summary>Runs the click, answers the dialogs it opens (SelectBackupRestoreForm: App+Data for all; MessageForm: closed) and gives back the messages shown.</summary>
+    ''' <summary>Runs the click, answers the dialogs it opens (SelectBackupRestoreForm: App+Data for all; MessageForm: Yes, or closed) and gives back the messages shown.</summary>
     Private Shared Function Answer(click As Action) As String
         Dim shown As String = ""
         Dim t As New Timer With {.Interval = 50}
@@ -31,7 +31,7 @@ Public Class BackupFormTests
                                Dim s = Application.OpenForms.OfType(Of SelectBackupRestoreForm).FirstOrDefault(Function(x) x.Visible)
                                If s IsNot Nothing Then s.doForAllCheck.Checked = True : s.appDataBTN.PerformClick()
                                Dim m = Application.OpenForms.OfType(Of MessageForm).FirstOrDefault(Function(x) x.Visible)
-                               If m IsNot Nothing Then shown &= m.MessageBody.Text : m.Close()
+                               If m IsNot Nothing Then shown &= m.MessageBody.Text : If m.YesBTN.Visible Then m.YesBTN.PerformClick() Else m.Close()
                            End Sub
         t.Start()
         Try
@@ -88,8 +88,12 @@ Public Class BackupFormTests
                  File.WriteAllText(Path.Combine(backups, "org.example.notes", "APKOrganize.lib"), "Notes" & vbLf & "2024/3/7 | 9:5:1" & vbLf)
                  File.WriteAllText(Path.Combine(backups, "org.example.notes", "org.example.notes.apk"), "")
                  Directory.CreateDirectory(Path.Combine(backups, "no.lib.here"))
+                 File.WriteAllText(ProgramData & "/Languages/BkTest.xml", "<root><BackupForm><FormTitle>Pakkaus</FormTitle></BackupForm></root>")
+                 Settings.Language = "BkTest"
                  Dim f = Open(backups)
+                 Settings.Language = "English"
                  Try
+                     Assert.Equal("Pakkaus", f.Text)
                      Assert.Equal(1, f.DataGridView1.Rows.Count)
                      Dim row = f.DataGridView1.Rows(0)
                      Assert.Equal({"org.example.notes", "Notes", "2024/3/7 | 9:5:1", "True", "False", "20240307090501"},
@@ -125,16 +129,38 @@ Public Class BackupFormTests
     End Sub
 
     <Fact>
-    Public Sub BackupWithNoDeviceSaysDeviceNotFoundAndWritesNothing()
+    Public Sub LoadOffersToResumeTheJobInBackupTemp()
+        OnUi(Sub()
+                 Dim f = Open(NewFolder("backups-resume"))
+                 f.Close()
+                 File.WriteAllText(ProgramData & "/Backup.temp", "org.example.gone,Gone App" & vbLf)
+                 f = AppForms.BackupForm
+                 Try
+                     Assert.Contains("discontinued project", Answer(Sub() f.Show()))
+                     Assert.Equal({"org.example.gone", "Gone App"}, {f.DataGridView1.Rows(0).Cells(0).ToolTipText, f.DataGridView1.Rows(0).Cells(0).Value})
+                     Assert.False(File.Exists(ProgramData & "/Backup.temp"))
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData(False, "Device not found")>
+    <InlineData(True, "Root access failed")>
+    Public Sub BackupWithoutDeviceOrRootSaysSoAndWritesNothing(phonePresent As Boolean, message As String)
         OnUi(Sub()
                  Dim backups = NewFolder("backups-nodevice")
                  Directory.CreateDirectory(Path.Combine(backups, "org.example.notes"))
                  File.WriteAllText(Path.Combine(backups, "org.example.notes", "APKOrganize.lib"), "Notes" & vbLf)
-                 Dim f = Open(backups)
+                 Dim f = If(phonePresent, Open(backups, {"bkphone1"}), Open(backups))
+                 If phonePresent Then File.Delete(Path.Combine(Phone, "fs", "system", "xbin", "su"))
                  Try
                      f.DataGridView1.SelectAll()
-                     Assert.Contains("Device not found", Answer(Sub() f.backupBTN.PerformClick()))
-                     Assert.False(f.Backup.IsBusy)
+                     Assert.Contains(message, Answer(Sub()
+                                                         f.backupBTN.PerformClick()
+                                                         Pump(Function() Not f.Backup.IsBusy)
+                                                     End Sub))
                      Assert.Equal({"APKOrganize.lib"}, Directory.GetFiles(Path.Combine(backups, "org.example.notes")).Select(Function(x) Path.GetFileName(x)))
                      Assert.False(File.Exists(ProgramData & "/Backup.temp"))
                  Finally

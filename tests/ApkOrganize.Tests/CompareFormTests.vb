@@ -1,14 +1,36 @@
 Imports System.Reflection
 
 Public Class CompareFormTests
+    Private Shared _answering As Timer
+
+    ''' <summary>From now on answers the program's modal dialogs on the UI thread: MessageForm with Yes
+    ''' (else OK), any other dialog (start-up news, not-found log) is closed.</summary>
+    Friend Shared Sub AnswerDialogs()
+        If _answering IsNot Nothing Then Return
+        _answering = New Timer With {.Interval = 200}
+        AddHandler _answering.Tick, Sub()
+                                        For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray()
+                                            Dim m = TryCast(d, MessageForm)
+                                            If m Is Nothing Then
+                                                d.Close()
+                                            ElseIf m.YesBTN.Visible Then
+                                                m.YesBTN.PerformClick()
+                                            Else
+                                                m.OkBTN.PerformClick()
+                                            End If
+                                        Next
+                                    End Sub
+        _answering.Start()
+    End Sub
+
     ''' <summary>Opens Compare from MainForm with the target folder as LastPath and drops the new files on the grid.</summary>
-    Private Shared Function OpenCompare(target As String, method As Integer, ParamArray newFiles As String()) As CompareForm
+    Private Shared Function OpenCompare(target As String, method As Integer, exceptions As String, ParamArray newFiles As String()) As CompareForm
         AnswerDialogs()
         StartProgram()
         Settings.LastPath = target
         Settings.CompareMethod = method
         Settings.AutoCheckCategory = False
-        Settings.ExceptionsPath = ""
+        Settings.ExceptionsPath = exceptions
         AppForms.MainForm.Show()
         AppForms.MainForm.CompareBTN.PerformClick()
         Dim f = AppForms.CompareForm
@@ -17,45 +39,107 @@ Public Class CompareFormTests
         Return f
     End Function
 
-    ''' <summary>While alive, answers the program's modal dialogs: MessageForm with Yes (else OK), any other dialog is closed.</summary>
-    Friend Shared Function AnswerDialogs() As Timer
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray()
-                                   Dim m = TryCast(d, MessageForm)
-                                   If m Is Nothing Then
-                                       d.Close()
-                                   ElseIf m.YesBTN.Visible Then
-                                       m.YesBTN.PerformClick()
-                                   Else
-                                       m.OkBTN.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     Private Shared Function Touch(folder As String, name As String) As String
         File.WriteAllText(Path.Combine(folder, name), name)
         Return Path.Combine(folder, name)
     End Function
 
-    Private Shared Sub Scan(f As CompareForm)
-        f.ScanButton.PerformClick()
-        Assert.True(Pump(Function() Not f.scanWorker.IsBusy))
+    Private Shared Sub Run(button As Button, worker As ComponentModel.BackgroundWorker)
+        button.PerformClick()
+        Assert.True(Pump(Function() Not worker.IsBusy))
     End Sub
+
+    ''' <summary>Scan marks a match by selecting its column-1 cell; in FullRowSelect Windows selects the whole
+    ''' row with it, Mono only the cell, so the test selects those rows as a user's click would.</summary>
+    Private Shared Sub SelectMatchedRows(f As CompareForm)
+        For Each r In f.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(x) x.Cells(1).Selected).ToArray()
+            r.Selected = True
+        Next
+    End Sub
+
+    ''' <summary>Column 1 (the matched old file) of each new file's row.</summary>
+    Private Shared Function Matches(f As CompareForm) As Dictionary(Of String, String)
+        Return f.DataGridView1.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
+    End Function
 
     <Fact>
     Public Sub ScanByLabelAndVersionMatchesNotesOnly()
         Dim target = NewFolder("compare-target"), incoming = NewFolder("compare-new")
         Touch(target, "Notes v1.0.apk") : Touch(target, "Maps v2.0.apk")
         OnUi(Sub()
-                 Dim f = OpenCompare(target, 0, Touch(incoming, "Notes v1.1.apk"), Touch(incoming, "Calc v1.0.apk"))
-                 Scan(f)
-                 Dim rows = f.DataGridView1.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
-                 Assert.Equal("Notes v1.0", rows("Notes v1.1"))
-                 Assert.True(String.IsNullOrEmpty(rows("Calc v1.0")))
+                 Dim f = OpenCompare(target, 0, "", Touch(incoming, "Notes v1.1.apk"), Touch(incoming, "Calc v1.0.apk"))
+                 Run(f.ScanButton, f.scanWorker)
+                 Assert.Equal("Notes v1.0", Matches(f)("Notes v1.1"))
+                 Assert.True(String.IsNullOrEmpty(Matches(f)("Calc v1.0")))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesOldNotesThenMovesTheNewOneIn()
+        Dim target = NewFolder("compare-target"), incoming = NewFolder("compare-new")
+        Touch(target, "Notes v1.0.apk") : Touch(target, "Maps v2.0.apk")
+        OnUi(Sub()
+                 Dim f = OpenCompare(target, 0, "", Touch(incoming, "Notes v1.1.apk"), Touch(incoming, "Calc v1.0.apk"))
+                 Run(f.ScanButton, f.scanWorker)
+                 SelectMatchedRows(f)
+                 Run(f.DeleteButton, f.deleteWorker)
+                 Assert.True(Pump(Function() File.Exists(Path.Combine(target, "Notes v1.1.apk")) AndAlso Not f.moveWorker.IsBusy))
+                 Assert.False(File.Exists(Path.Combine(target, "Notes v1.0.apk")))
+                 Assert.False(File.Exists(Path.Combine(incoming, "Notes v1.1.apk")))
+                 Assert.True(File.Exists(Path.Combine(incoming, "Calc v1.0.apk")))
+                 Assert.True(File.Exists(Path.Combine(target, "Maps v2.0.apk")))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScanByPackageNameMatchesTheSamePackageUnderAnotherFileName()
+        Dim target = NewFolder("compare-target-id"), incoming = NewFolder("compare-new-id")
+        TestApk.Make(target, "Notes v1.0.apk", "com.example.notes", "Notes", "1.0", "1")
+        TestApk.Make(target, "Maps v2.0.apk", "com.example.maps", "Maps", "2.0", "2")
+        Dim newNotes = TestApk.Make(incoming, "notes-latest.apk", "com.example.notes", "Notes", "1.1", "2")
+        Dim calc = TestApk.Make(incoming, "Calc v1.0.apk", "com.example.calc", "Calc", "1.0", "1")
+        OnUi(Sub()
+                 Dim f = OpenCompare(target, 2, "", newNotes, calc)
+                 f.ClearCacheToolStripMenuItem.PerformClick()
+                 Run(f.ScanButton, f.scanWorker)
+                 Assert.Equal("Notes v1.0", Matches(f)("notes-latest"))
+                 Assert.True(String.IsNullOrEmpty(Matches(f)("Calc v1.0")))
+                 Assert.Contains(target & "\Notes v1.0.apk|com.example.notes", File.ReadAllLines(ProgramData & "/Cache.Chache"))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExceptionsEntryMovesItsFileToExceptions()
+        Dim target = NewFolder("compare-target"), incoming = NewFolder("compare-new")
+        Touch(target, "Calc v0.9.apk")
+        Dim list = Path.Combine(incoming, "exceptions.txt")
+        File.WriteAllText(list, "calc" & vbLf)
+        OnUi(Sub()
+                 Dim f = OpenCompare(target, 0, list, Touch(incoming, "Calc v1.0.apk"))
+                 Run(f.ScanButton, f.scanWorker)
+                 Assert.True(File.Exists(Path.Combine(target, "Exceptions", "Calc v1.0.apk")))
+                 Assert.True(File.Exists(Path.Combine(target, "Calc v0.9.apk")))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CategoryCheckFilesTheApkUnderItsCategoryFolder()
+        Dim target = NewFolder("compare-target-cat"), incoming = NewFolder("compare-new-cat")
+        Dim tools = TestApk.Make(incoming, "Tools v1.0.apk", "com.example.tools", "Tools", "1.0", "1")
+        OnUi(Sub()
+                 Dim f = OpenCompare(target, 0, "", tools)
+                 ' Mono saves string settings never assigned as empty, so the default names are assigned here.
+                 Settings.CategoriesName = CStr(Settings.Properties("CategoriesName").DefaultValue)
+                 f.DataGridView1.SelectAll()
+                 f.CheckToolStripMenuItem1.PerformClick()
+                 Assert.True(Pump(Function() Not f.categoryWorker.IsBusy))
+                 Assert.Equal("Applications\Tools", f.DataGridView1.Item(2, 0).Value)
+                 Run(f.CopyBTN, f.copyWorker)
+                 Assert.True(File.Exists(Path.Combine(target, "Applications", "Tools", "Tools v1.0.apk")))
                  f.Close()
              End Sub)
     End Sub

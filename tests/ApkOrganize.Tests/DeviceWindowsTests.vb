@@ -27,41 +27,40 @@ Public Class DeviceWindowsTests
         Return shown
     End Function
 
+    Private Shared Sub Raise(control As Control, method As String, e As EventArgs)
+        control.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {e})
+    End Sub
+
     Private Shared Function Serials() As String()
         Return CType(DeviceClass.ConnectionCheck(), List(Of DeviceClass.device)).Select(Function(d) d.Serial & "/" & d.ConnectType).ToArray()
     End Function
-
-    Private Shared Sub SetAddress(form As WirelessForm, ip As String, port As String)
-        Dim parts = ip.Split("."c)
-        form.IpText1.Text = parts(0) : form.IpText2.Text = parts(1) : form.IpText3.Text = parts(2) : form.IpText4.Text = parts(3)
-        form.PortText.Text = port
-    End Sub
 
     <Fact>
     Public Sub WirelessConnectsDisconnectsFindsByMacAndReopensWithSavedValues()
         OnUi(Sub()
                  StartProgram()
-                 Phones({"wifiphone", "usb=no", "wifi=127.0.0.1:5555"})
-                 Dim arp = Path.Combine(NewFolder("arp"), "arp.txt")
-                 File.WriteAllText(arp, "127.0.0.1 aa:bb:cc:dd:ee:01" & vbLf)
-                 Environment.SetEnvironmentVariable("PHONE_ARP", arp)
+                 Phones({"wifiphone", "usb=no", "wifi=127.0.0.1:5555", "mac=aa:bb:cc:dd:ee:01"})
                  Dim form = AppForms.WirelessForm
                  form.Show()
                  form.IpRadio.Checked = True
-                 SetAddress(form, "127.0.0.1", "5555")
+                 form.IpText1.Text = "127" : form.IpText2.Text = "0" : form.IpText3.Text = "0" : form.IpText4.Text = "1" : form.PortText.Text = "5555"
                  Assert.Equal("Connected", Answer(AddressOf form.Button1.PerformClick))
                  Assert.Equal({"127.0.0.1:5555/wifi"}, Serials())
                  Assert.Equal("Disconnected", Answer(AddressOf form.Button3.PerformClick))
                  Assert.Empty(Serials())
                  form.PortText.Text = "5556"
                  Assert.Equal("Unable to connect!", Answer(AddressOf form.Button1.PerformClick))
+                 ' Typing into a box focuses it first, which clears its gray hint.
+                 For Each box In {form.TextBox1, form.MacText}
+                     Raise(box, "OnGotFocus", EventArgs.Empty)
+                 Next
+                 form.TextBox1.Text = "phone.local"
                  form.MacRadio.Checked = True
                  form.MacText.Text = "aa:bb:cc:dd:ee:01"
                  Assert.Equal("Connected", Answer(AddressOf form.Button1.PerformClick))
                  Assert.Equal({"127.0.0.1:5555/wifi"}, Serials())
                  form.Button2.PerformClick()
                  ' Reopened twice: values restored by one opening must be saved again by its closing.
-                 Settings.HostName = "phone.local"
                  For i = 1 To 2
                      form = AppForms.WirelessForm
                      form.Show()
@@ -100,7 +99,7 @@ Public Class DeviceWindowsTests
                                         Dim grid = AppForms.DeviceSelectForm.DeviceGrid
                                         If Not AppForms.DeviceSelectForm.Visible Then Return
                                         t.Stop()
-                                        names = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "/" & r.Cells(0).ToolTipText).ToArray()
+                                        names = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value) & "/" & r.Cells(0).ToolTipText).ToArray()
                                         grid.ClearSelection()
                                         grid.Rows(1).Selected = True
                                         AppForms.DeviceSelectForm.okBTN.PerformClick()
@@ -114,10 +113,12 @@ Public Class DeviceWindowsTests
     End Sub
 
     <Fact>
-    Public Sub ExploreListsTheSdcardAndASubFolderAndAddsTheApksToInstall()
+    Public Sub ExploreConnectsListsTheSdcardAndASubFolderAndAddsTheApksToInstall()
         OnUi(Sub()
                  StartProgram()
-                 Phones({"explorephone"})
+                 ' Only on Wi-Fi: the explorer connects it by the saved address first.
+                 Phones({"explorephone", "usb=no", "wifi=127.0.0.1:5555"})
+                 Settings.ConnectMode = 0 : Settings.adbWireless = "127.0.0.1:5555"
                  Dim download = Path.Combine(Environment.GetEnvironmentVariable("PHONE_HOME"), "explorephone", "fs", "sdcard", "Download")
                  Directory.CreateDirectory(Path.Combine(download, "Old"))
                  TestApk.Make(download, "Notes.apk", "org.example.notes", "Notes", "1.0", "1")
@@ -158,11 +159,11 @@ Public Class DeviceWindowsTests
                                         If AppForms.HelpForm.Visible Then notice = AppForms.HelpForm.Tag & "|" & AppForms.HelpForm.HelpTXT.Text : AppForms.HelpForm.Close()
                                     End Sub
                  t.Start()
-                 about.ViewLicence2LBL.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(about.ViewLicence2LBL, {EventArgs.Empty})
+                 Raise(about.ViewLicence2LBL, "OnClick", EventArgs.Empty)
                  Assert.Equal(ApkOrganize.AppResources.DotNetZipNotice, notice)
                  about.Close()
                  Settings.Language = "English"
-                 AppForms.ChangeLogForm.Tag = ""
+                 AppForms.ChangeLogForm.Tag = "" : Settings.ChangeLog = ""
                  AppForms.ChangeLogForm.ShowDialog()
                  Assert.Equal(ApkOrganize.AppResources.ChangeLog, notice)
                  Assert.False(String.IsNullOrEmpty(Settings.ChangeLog))
@@ -195,7 +196,7 @@ Public Class DeviceWindowsTests
                  Assert.Equal({"Welcome message 1", "360"}, {message.Tag, message.Width.ToString()})
                  Assert.StartsWith("Thank you", message.Controls("messageLBL").Text)
                  CType(message.Controls("okBTN"), Button).PerformClick()
-                 Assert.False(Directory.Exists(ProgramData & "/Message"))
+                 Assert.False(File.Exists(ProgramData & "/Message/Message.xml"))
              End Sub)
     End Sub
 End Class

@@ -27,6 +27,17 @@ Public Class InstallFormTests
         Return f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(6).Value)).ToArray()
     End Function
 
+    ''' <summary>A timer that answers a dialog of type T whenever one is shown; stop it when done.</summary>
+    Private Shared Function WhenShown(Of T As Form)(answer As Action(Of T)) As Timer
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim d = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                If d IsNot Nothing AndAlso d.Visible Then answer(d)
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
     <Fact>
     Public Sub InstallsTwoApksToThePhone()
         OnUi(Sub()
@@ -48,21 +59,40 @@ Public Class InstallFormTests
                  Dim f = Open(TestApk.Make(NewFolder("security"), "Cam.apk", "org.example.cam", "Cam", "1.0", "1", "android.permission.CAMERA"))
                  Settings.SecurityCheck = True : Settings.ConfirmPer = "android.permission.READ_SMS,android.permission.CAMERA" : Settings.WhiteList = Nothing
                  Dim asked As String = Nothing
-                 Dim t As New Timer With {.Interval = 50}
-                 AddHandler t.Tick, Sub()
-                                        Dim c = Application.OpenForms.OfType(Of InstallConfirmForm).FirstOrDefault()
-                                        If c IsNot Nothing AndAlso c.Visible Then
-                                            asked = c.PackageLBL.Text & "|" & c.Permissions.Text.Trim()
-                                            c.CancelBTN.PerformClick()
-                                        End If
-                                    End Sub
-                 t.Start()
+                 Dim t = WhenShown(Of InstallConfirmForm)(Sub(c)
+                                                              asked = c.PackageLBL.Text & "|" & c.Permissions.Text.Trim()
+                                                              c.CancelBTN.PerformClick()
+                                                          End Sub)
                  Try
                      Assert.Equal({"Not Confirmed"}, Run(f))
                      Assert.Equal("org.example.cam|android.permission.CAMERA", asked)
                      Assert.False(Installed("org.example.cam"))
                  Finally
                      t.Stop() : Settings.SecurityCheck = False : f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ConfirmingWithAddToWhiteListInstallsAndIsNotAskedAgain()
+        OnUi(Sub()
+                 Dim f = Open(TestApk.Make(NewFolder("whitelist"), "Cam.apk", "org.example.cam", "Cam", "1.0", "1", "android.permission.CAMERA"))
+                 Settings.SecurityCheck = True : Settings.ConfirmPer = "android.permission.CAMERA" : Settings.WhiteList = Nothing
+                 Dim asked = 0
+                 Dim t = WhenShown(Of InstallConfirmForm)(Sub(c)
+                                                              asked += 1
+                                                              c.CheckBox1.Checked = True
+                                                              c.InstallBTN.PerformClick()
+                                                          End Sub)
+                 Try
+                     Assert.Equal({"Success"}, Run(f))
+                     Assert.Equal("org.example.cam", Settings.WhiteList)
+                     f.ReinstallTheAppKeepingItsDataToolStripMenuItem.Checked = True
+                     Assert.Equal({"Success"}, Run(f))
+                     Assert.Equal(1, asked)
+                     Assert.True(Installed("org.example.cam"))
+                 Finally
+                     t.Stop() : Settings.SecurityCheck = False : Settings.WhiteList = Nothing : f.Close()
                  End Try
              End Sub)
     End Sub
@@ -75,7 +105,7 @@ Public Class InstallFormTests
                  Dim f = Open(notApk)
                  Try
                      Dim status = Run(f)(0)
-                     Assert.False(String.IsNullOrEmpty(status) OrElse status = "Success", status)
+                     Assert.Equal("Failure [INSTALL_FAILED_INVALID_APK]", status)
                  Finally
                      f.Close()
                  End Try
@@ -114,9 +144,84 @@ Public Class InstallFormTests
                      f.LoadInfoToolStripMenuItem.PerformClick()
                      Assert.True(Pump(Function() f.GetInfoList.Items.Count = 0 AndAlso Not f.InfoLoader.IsBusy, 60))
                      Assert.Equal({"org.example.notes", "Notes", "1.0"}, {f.DataGridView1.Item(2, 0).Value, f.DataGridView1.Item(3, 0).Value, f.DataGridView1.Item(4, 0).Value})
-                     Assert.EndsWith(" B", CStr(f.DataGridView1.Item(5, 0).Value))
+                     Assert.EndsWith(" KB", CStr(f.DataGridView1.Item(5, 0).Value))
                  Finally
                      f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LeftInstallListIsOfferedOnOpenAndDroppedWhenDeclined()
+        OnUi(Sub()
+                 StartProgram()
+                 File.WriteAllText(ProgramData & "/Install.temp", "/nowhere/Notes.apk" & vbLf)
+                 Dim offered As String = Nothing
+                 Dim t = WhenShown(Of MessageForm)(Sub(m)
+                                                       offered = m.MessageBody.Text
+                                                       m.NoBTN.PerformClick()
+                                                   End Sub)
+                 Try
+                     AppForms.InstallForm.Show()
+                     Assert.Equal("You had discontinued project, Do you want continue it ?", offered)
+                     Assert.False(File.Exists(ProgramData & "/Install.temp"))
+                 Finally
+                     t.Stop() : AppForms.InstallForm.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SecurityFormFindsAPermissionOnEnterAndSavesTheTickedOnes()
+        OnUi(Sub()
+                 StartProgram()
+                 Settings.ConfirmPer = Nothing
+                 Dim s = AppForms.SecurityForm
+                 s.Show()
+                 s.TextBox1.Text = "camera"
+                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.TextBox1, {New KeyEventArgs(Keys.Enter)})
+                 Assert.Equal("android.permission.CAMERA", s.CheckedListBox1.SelectedItem)
+                 s.CheckedListBox1.SetItemChecked(s.CheckedListBox1.SelectedIndex, True)
+                 s.SaveBTN.PerformClick()
+                 Assert.Equal("android.permission.CAMERA", Settings.ConfirmPer)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WhiteListDeleteAndSaveKeepsTheRest()
+        OnUi(Sub()
+                 StartProgram()
+                 Settings.WhiteList = "org.a,org.b,org.c"
+                 Dim w = AppForms.WhiteListForm
+                 w.Show()
+                 w.ListBox1.SelectedIndex = 1
+                 w.DeleteBTN.PerformClick()
+                 w.SaveBTN.PerformClick()
+                 Assert.Equal("org.a,org.c", Settings.WhiteList)
+                 Settings.WhiteList = Nothing
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeviceSelectRemembersShownNamesForTheNextPick()
+        OnUi(Sub()
+                 StartProgram()
+                 DeviceWindowsTests.Phones({"phoneA"}, {"phoneB"})
+                 Settings.deviceName = Nothing
+                 Dim names As String() = Nothing
+                 Dim t = WhenShown(Of DeviceSelectForm)(Sub(d)
+                                                            names = d.DeviceGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()
+                                                            d.okBTN.PerformClick()
+                                                        End Sub)
+                 Try
+                     Settings.showDeviceName = True
+                     DeviceClass.getdeviceSerial("", AppForms.MainForm)
+                     Assert.Equal("phoneA\Acme phoneA|phoneB\Acme phoneB|", Settings.deviceName)
+                     Settings.showDeviceName = False
+                     DeviceClass.getdeviceSerial("", AppForms.MainForm)
+                     Assert.Equal({"Acme phoneA", "Acme phoneB"}, names)
+                 Finally
+                     t.Stop() : DeviceClass.deviceSerial = "" : Settings.deviceName = Nothing
                  End Try
              End Sub)
     End Sub

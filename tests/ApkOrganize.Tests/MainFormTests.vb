@@ -13,17 +13,21 @@ Public Class MainFormTests
     Public Sub FiveButtonsOpenTheirFormsAndBackReturnsToMainForm()
         OnUi(Sub()
                  StartProgram()
-                 For Each pair In {("RenameBTN", "RenameForm"), ("CompareBTN", "CompareForm"), ("SearchBTN", "SearchForm"),
-                                   ("InstallBTN", "InstallForm"), ("BackupBTN", "BackupForm")}
-                     If Not AppForms.MainForm.Visible Then AppForms.MainForm.Show()
-                     Field(Of Button)(AppForms.MainForm, pair.Item1).PerformClick()
-                     Dim target = Application.OpenForms(pair.Item2)
-                     Assert.NotNull(target)
-                     Assert.True(Pump(Function() target.Visible, 10))
-                     Field(Of Button)(target, "BackBTN").PerformClick()
-                     Assert.True(Pump(Function() AppForms.MainForm.Visible AndAlso Application.OpenForms(pair.Item2) Is Nothing, 10), pair.Item2)
-                 Next
+                 WithDialogsClosed(AddressOf ClickThroughFiveButtons)
              End Sub)
+    End Sub
+
+    Private Shared Sub ClickThroughFiveButtons()
+        For Each pair In {("RenameBTN", "RenameForm", "BackBTN"), ("CompareBTN", "CompareForm", "BackBTN"), ("SearchBTN", "SearchForm", "BackBTN"),
+                          ("InstallBTN", "InstallForm", "BackBTN"), ("BackupBTN", "BackupForm", "Button1")}
+            If Not AppForms.MainForm.Visible Then AppForms.MainForm.Show()
+            Field(Of Button)(AppForms.MainForm, pair.Item1).PerformClick()
+            Dim target = Application.OpenForms(pair.Item2)
+            Assert.NotNull(target)
+            Assert.True(Pump(Function() target.Visible, 10))
+            Field(Of Button)(target, pair.Item3).PerformClick()
+            Assert.True(Pump(Function() AppForms.MainForm.Visible AndAlso Application.OpenForms(pair.Item2) Is Nothing, 10), pair.Item2)
+        Next
     End Sub
 
     <Fact>

@@ -10,8 +10,27 @@ Public Class MonitorHandleTests
         app.GetType().GetMethod("MyApp_StartupNextInstance", flags).Invoke(app, {app, New StartupNextInstanceEventArgs(New ObjectModel.ReadOnlyCollection(Of String)({arg}), False)})
     End Sub
 
+    ''' <summary>A RAR 4 archive holding one file stored (as "rar a -m0" writes it): no rar tool is free to install here.</summary>
+    Private Shared Sub MakeRar(rar As String, file As String)
+        Dim data = IO.File.ReadAllBytes(file), name = Text.Encoding.ASCII.GetBytes(Path.GetFileName(file))
+        Dim crc = Function(b As Byte()) New Ionic.Crc.CRC32().GetCrc32(New MemoryStream(b))
+        Dim head As New MemoryStream()
+        Using h As New BinaryWriter(head)
+            h.Write(CByte(&H74)) : h.Write(CUShort(&H8000)) : h.Write(CUShort(32 + name.Length)) : h.Write(data.Length) : h.Write(data.Length)
+            h.Write(CByte(2)) : h.Write(crc(data)) : h.Write(&H210000) : h.Write(CByte(20)) : h.Write(CByte(&H30)) : h.Write(CUShort(name.Length)) : h.Write(&H20) : h.Write(name)
+        End Using
+        Using w As New BinaryWriter(IO.File.Create(rar))
+            w.Write(New Byte() {&H52, &H61, &H72, &H21, &H1A, 7, 0})
+            For Each block In {New Byte() {&H73, 0, 0, 13, 0, 0, 0, 0, 0, 0, 0}, head.ToArray()}
+                w.Write(CUShort(crc(block) And &HFFFF)) : w.Write(block)
+            Next
+            w.Write(data)
+            w.Write(New Byte() {&HC4, &H3D, &H7B, 0, &H40, 7, 0})
+        End Using
+    End Sub
+
     <Fact>
-    Public Sub MonitorRenamesADroppedApkAndExtractsOneFromAZip()
+    Public Sub MonitorRenamesADroppedApkAndExtractsFromAZipAndARar()
         OnUi(Sub()
                  StartProgram()
                  Dim folder = NewFolder("monitor"), source = NewFolder("monitor-source")
@@ -31,14 +50,19 @@ Public Class MonitorHandleTests
                      End Using
                      File.Copy(Path.Combine(source, "bundle.zip"), Path.Combine(folder, "bundle.zip"))
                      Assert.True(Pump(Function() File.Exists(Path.Combine(folder, "Clock 3.0.apk")), 30))
+                     MakeRar(Path.Combine(source, "bundle.rar"), TestApk.Make(source, "packed.apk", "org.example.maps", "Maps", "4.1", "41"))
+                     File.Copy(Path.Combine(source, "bundle.rar"), Path.Combine(folder, "bundle.rar"))
+                     Assert.True(Pump(Function() File.Exists(Path.Combine(folder, "Maps 4.1.apk")), 30))
                      Assert.Contains("[dropped] renamed to [Notes 1.2]", AppForms.MonitorForm.logsText.Text)
                      Assert.Contains("[inside.apk] Extracted", AppForms.MonitorForm.logsText.Text)
+                     Assert.Contains("[packed.apk] Extracted", AppForms.MonitorForm.logsText.Text)
                  Finally
                      Settings.Monitoring = False
                      AppForms.MonitorForm.Close()
                  End Try
              End Sub)
     End Sub
+
     <Fact>
     Public Sub HandleFormShowsTheApkAndWhetherItIsInstalled()
         OnUi(Sub()
@@ -95,7 +119,8 @@ Public Class MonitorHandleTests
                      Dim message = AppForms.MessageForm
                      message.Tag = "1,Install"
                      message.Show()
-                     If answer = "Yes" Then message.YesBTN.PerformClick() Else message.NoBTN.PerformClick()
+                     Dim button As Button = If(answer = "Yes", message.YesBTN, message.NoBTN)
+                     button.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button, {EventArgs.Empty})
                      Assert.Equal(answer, AppForms.InstallForm.DataGridView1.Tag)
                  Next
              End Sub)

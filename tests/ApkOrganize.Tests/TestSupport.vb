@@ -71,8 +71,16 @@ Friend Module TestSupport
     Friend Sub StartProgram()
         If _started Then Return
         _started = True
-        ' The start check opens the change log, the developer message and the update window as
-        ' dialogs; the tests close them as they come.
+        ' The start check opens the change log, the developer message and the update window as dialogs.
+        WithDialogsClosed(Sub()
+                              AppForms.StartForm.Show()
+                              Pump(Function() AppForms.MainForm.Visible AndAlso Not AppForms.StartForm.BackgroundWorker1.IsBusy, 60)
+                              Pump(Function() False, 2)
+                          End Sub)
+    End Sub
+
+    ''' <summary>Runs the body while a timer closes every dialog the program opens.</summary>
+    Friend Sub WithDialogsClosed(body As Action)
         Using closer As New System.Windows.Forms.Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
                                         For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
@@ -80,9 +88,7 @@ Friend Module TestSupport
                                         Next
                                     End Sub
             closer.Start()
-            AppForms.StartForm.Show()
-            Pump(Function() AppForms.MainForm.Visible AndAlso Not AppForms.StartForm.BackgroundWorker1.IsBusy, 60)
-            Pump(Function() False, 2)
+            body()
         End Using
     End Sub
 
