@@ -34,8 +34,8 @@ Public Class SearchForm
         End If
         My.Settings.Save()
         If Me.Text.StartsWith("*") Then
+            MessageForm.Close()
             With MessageForm
-                .Close()
                 .RightToLeft = Me.RightToLeft
                 .Tag = "3,Search"
                 .Text = Me.Text
@@ -215,12 +215,12 @@ Public Class SearchForm
                 ' Top-level files are read first, then every subfolder at any depth. Errors here
                 ' are swallowed, so an unreadable folder leaves a partial list.
                 For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(pth1.Text).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                    pathList.Items.Add(pth1.Text & "\" & foundFile.ToString)
+                    pathList.Items.Add(pth1.Text & "\" & foundFile.Name)
                     lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
                 Next
                 For Each foundDirectory As String In My.Computer.FileSystem.GetDirectories(pth1.Text, FileIO.SearchOption.SearchAllSubDirectories)
                     For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDirectory).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                        pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.ToString)
+                        pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.Name)
                         lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
                     Next
                 Next
@@ -282,12 +282,12 @@ Public Class SearchForm
             lst1.Items.Clear()
             pathList.Items.Clear()
             For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(pth1.Text).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                pathList.Items.Add(pth1.Text & "\" & foundFile.ToString)
+                pathList.Items.Add(pth1.Text & "\" & foundFile.Name)
                 lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
             Next
             For Each foundDirectory As String In My.Computer.FileSystem.GetDirectories(pth1.Text, FileIO.SearchOption.SearchAllSubDirectories)
                 For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDirectory).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                    pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.ToString)
+                    pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.Name)
                     lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
                 Next
             Next
@@ -475,8 +475,8 @@ Public Class SearchForm
         InstallBTN.Enabled = True
     End Sub
     Private Sub HelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpToolStripMenuItem.Click
+        HelpForm.Close()
         With HelpForm
-            .Close()
             .RightToLeft = Me.RightToLeft
             .HelpTXT.Text = GetLangText("HelpTextVar", "")
             .Tag = "Search Help"
@@ -528,12 +528,12 @@ Public Class SearchForm
                 lst1.Items.Clear()
                 pathList.Items.Clear()
                 For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(pth1.Text).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                    pathList.Items.Add(pth1.Text & "\" & foundFile.ToString)
+                    pathList.Items.Add(pth1.Text & "\" & foundFile.Name)
                     lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
                 Next
                 For Each foundDirectory As String In My.Computer.FileSystem.GetDirectories(pth1.Text, FileIO.SearchOption.SearchAllSubDirectories)
                     For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDirectory).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                        pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.ToString)
+                        pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.Name)
                         lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
                     Next
                 Next
@@ -803,15 +803,15 @@ Public Class SearchForm
                 lst1.Items.Clear()
                 pathList.Items.Clear()
                 For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(pth1.Text).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                    pathList.Items.Add(pth1.Text & "\" & foundFile.ToString)
+                    pathList.Items.Add(pth1.Text & "\" & foundFile.Name)
                     ' Unlike the other scans, this one lists names with their extension. For
                     ' subfolders it lists the path relative to pth1, e.g. "games\x.apk".
-                    lst1.Items.Add(foundFile.ToString)
+                    lst1.Items.Add(foundFile.Name)
                 Next
                 For Each foundDirectory As String In My.Computer.FileSystem.GetDirectories(pth1.Text, FileIO.SearchOption.SearchAllSubDirectories)
                     For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDirectory).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                        pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.ToString)
-                        lst1.Items.Add(foundDirectory.ToString.Replace(pth1.Text & "\", "") & "\" & foundFile.ToString)
+                        pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.Name)
+                        lst1.Items.Add(foundDirectory.ToString.Replace(pth1.Text & "\", "") & "\" & foundFile.Name)
                     Next
                 Next
                 My.Settings.LastPath = pth1.Text
@@ -858,8 +858,8 @@ Public Class SearchForm
         Return text
     End Function
     Private Sub ManageMessage(ByVal t As String, ByVal bd As String)
+        MessageForm.Close()
         With MessageForm
-            .Close()
             .RightToLeft = Me.RightToLeft
             .Tag = "0,Search"
             .Text = t
@@ -1018,8 +1018,8 @@ Public Class SearchForm
     End Sub
     Private Sub DetailsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DetailsToolStripMenuItem.Click
         If Not ContextMenuStrip1.Tag = "" Then
+            HandleForm.Close()
             With HandleForm
-                .Close()
                 .Tag = ContextMenuStrip1.Tag
                 .LabelName.Tag = 1
                 .RightToLeft = Me.RightToLeft

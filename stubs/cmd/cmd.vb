@@ -17,14 +17,18 @@ Module Cmd
     Sub Main()
         StdOut.WriteLine("Microsoft Windows [Version 10.0.19045.3803]")
         StdOut.WriteLine("(c) Microsoft Corporation. All rights reserved.")
-        Do
-            StdOut.Write(vbCrLf & Prompt() & ">")
-            Dim line As String = StdIn.ReadLine()
-            If line Is Nothing Then Exit Do
-            StdOut.WriteLine(line)
-            If line.Trim().ToLower() = "exit" Then Exit Do
-            If line.Trim() <> "" Then Run(line)
-        Loop
+        Try
+            Do
+                StdOut.Write(vbCrLf & Prompt() & ">")
+                Dim line As String = StdIn.ReadLine()
+                If line Is Nothing Then Exit Do
+                StdOut.WriteLine(line)
+                If line.Trim().ToLower() = "exit" Then Exit Do
+                If line.Trim() <> "" Then Run(line)
+            Loop
+        Catch ex As IOException
+            ' The caller closed its end of the pipe: cmd ends with it.
+        End Try
     End Sub
 
     ' The working directory in the program's own form: drive part of Windir ("/C") then backslashes.

@@ -1,7 +1,7 @@
 Public Class BackupFormTests
     Private Shared ReadOnly Phone As String = Path.Combine(Environment.GetEnvironmentVariable("PHONE_HOME"), "bkphone1")
 
-    ''' <summary>A phonePresent stand-in phone (or none) and BackupForm opened on a backup folder, as MainForm's Backup button does.</summary>
+    ''' <summary>A stand-in phone with su (or none) and BackupForm opened on a backup folder, as MainForm's Backup button does.</summary>
     Private Shared Function Open(backups As String, ParamArray phones As String()()) As BackupForm
         StartProgram()
         DeviceWindowsTests.Phones(phones)
@@ -42,8 +42,8 @@ Public Class BackupFormTests
         Return shown
     End Function
 
-    ''' <summary>Two apps with data on the phone, listed From Device and backed up (App+Data chosen in SelectBackupRestoreForm).</summary>
-    Private Shared Function BackUpTwoApps(backups As String) As BackupForm
+    ''' <summary>BackupForm on a rooted phone holding two apps with data.</summary>
+    Private Shared Function PhoneWithTwoApps(backups As String) As BackupForm
         Dim f = Open(backups, {"bkphone1", "root=yes"})
         Dim dir = NewFolder("backup-apks")
         For Each app In {"org.example.notes", "org.example.clock"}
@@ -51,6 +51,12 @@ Public Class BackupFormTests
             Directory.CreateDirectory(Path.Combine(Phone, "fs", "data", "data", app, "shared_prefs"))
             File.WriteAllText(Path.Combine(Phone, "fs", "data", "data", app, "shared_prefs", "p.xml"), "<map>" & app & "</map>")
         Next
+        Return f
+    End Function
+
+    ''' <summary>The two apps listed From Device and backed up (App+Data chosen in SelectBackupRestoreForm).</summary>
+    Private Shared Function BackUpTwoApps(backups As String) As BackupForm
+        Dim f = PhoneWithTwoApps(backups)
         f.GetPackagesToolStripMenuItem.PerformClick()
         Assert.Equal(2, f.DataGridView1.Rows.Count)
         f.DataGridView1.SelectAll()
@@ -122,6 +128,20 @@ Public Class BackupFormTests
                      Assert.True(File.Exists(Path.Combine(Phone, "fs", "data", "app", "org.example.notes-1", "base.apk")))
                      Assert.Equal("<map>org.example.notes</map>", File.ReadAllText(Path.Combine(Phone, "fs", "data", "data", "org.example.notes", "shared_prefs", "p.xml")))
                      Assert.Contains("Success Restores : 1", f.Label1.Text)
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FromDeviceLabelListsInstalledAppsThroughTheHelperApp()
+        OnUi(Sub()
+                 Dim f = PhoneWithTwoApps(NewFolder("backups-label"))
+                 Try
+                     f.FromDeviceLabelToolStripMenuItem.PerformClick()
+                     Assert.Equal({"org.example.clock|clock", "org.example.notes|notes"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).ToolTipText & "|" & r.Cells(0).Value))
+                     Assert.False(Directory.Exists(Path.Combine(Phone, "fs", "data", "app", "com.ixleria.apkorganize-1")))
                  Finally
                      f.Close()
                  End Try

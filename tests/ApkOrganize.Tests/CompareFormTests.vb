@@ -132,8 +132,6 @@ Public Class CompareFormTests
         Dim tools = TestApk.Make(incoming, "Tools v1.0.apk", "com.example.tools", "Tools", "1.0", "1")
         OnUi(Sub()
                  Dim f = OpenCompare(target, 0, "", tools)
-                 ' Mono saves string settings never assigned as empty, so the default names are assigned here.
-                 Settings.CategoriesName = CStr(Settings.Properties("CategoriesName").DefaultValue)
                  f.DataGridView1.SelectAll()
                  f.CheckToolStripMenuItem1.PerformClick()
                  Assert.True(Pump(Function() Not f.categoryWorker.IsBusy))
@@ -141,6 +139,23 @@ Public Class CompareFormTests
                  Run(f.CopyBTN, f.copyWorker)
                  Assert.True(File.Exists(Path.Combine(target, "Applications", "Tools", "Tools v1.0.apk")))
                  f.Close()
+             End Sub)
+    End Sub
+End Class
+
+Public Class CategoriesFormTests
+    <Fact>
+    Public Sub EditedNamesAndOptionsDecideTheCategoryFolder()
+        OnUi(Sub()
+                 CompareFormTests.AnswerDialogs()
+                 StartProgram()
+                 Dim f = AppForms.CategoriesForm
+                 f.Show()
+                 f.ToolsInput.Text = "Utili:ties"
+                 f.AppMainCheck.Checked = False
+                 f.Close()
+                 Assert.Equal("Utilities", Settings.CategoriesName.Split("|"c)(31))
+                 Assert.Equal("Utilities", CategoryClass.Search("com.example.tools"))
              End Sub)
     End Sub
 End Class

@@ -145,6 +145,22 @@ Public Class DeviceWindowsTests
     End Sub
 
     <Fact>
+    Public Sub ExploreFallsBackToLsFOnAnOldPhone()
+        OnUi(Sub()
+                 StartProgram()
+                 Phones({"oldphone", "ls=toolbox"})
+                 Directory.CreateDirectory(Path.Combine(Environment.GetEnvironmentVariable("PHONE_HOME"), "oldphone", "fs", "sdcard", "Download"))
+                 Dim form = AppForms.ExploreForm
+                 form.Tag = "Install"
+                 form.Show()
+                 form.FolderList.SelectedItem = "sdcard"
+                 form.GetType().GetMethod("FolderList_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {form.FolderList, EventArgs.Empty})
+                 Assert.Equal({"...", "Download"}, form.FolderList.Items.Cast(Of String))
+                 form.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AboutChangeLogAndHelpOpenWithTheirTexts()
         OnUi(Sub()
                  StartProgram()
@@ -177,7 +193,7 @@ Public Class DeviceWindowsTests
     Public Sub DeveloperMessageAndUpdateShowTheServedXml()
         OnUi(Sub()
                  StartProgram()
-                 Dim www = AppDomain.CurrentDomain.BaseDirectory
+                 Dim www = Path.GetDirectoryName(GetType(DeviceWindowsTests).Assembly.Location)
                  Do Until Directory.Exists(Path.Combine(www, "stubs"))
                      www = Path.GetDirectoryName(www.TrimEnd("/"c))
                  Loop

@@ -1,22 +1,7 @@
 Public Class RenameFormTests
-    ''' <summary>Starts the program and closes the notices (message, update, change log) its start check shows.</summary>
-    Private Shared Sub Start()
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each n In {"DevMessageForm", "UpdateForm", "ChangeLogForm"}
-                                   If Application.OpenForms(n) IsNot Nothing Then Application.OpenForms(n).Close()
-                               Next
-                           End Sub
-        t.Start()
-        StartProgram()
-        Pump(Function() Not AppForms.StartForm.BackgroundWorker1.IsBusy)
-        Pump(Function() False, 1)
-        t.Stop()
-    End Sub
-
     ''' <summary>Opens Rename from MainForm, lists the files (phone files as "Phone/..."), selects them all and picks the pattern.</summary>
     Private Shared Function Open(pattern As String, ParamArray files As String()) As RenameForm
-        Start()
+        StartProgram()
         Settings.FileExist = 0 : Settings.ReplaceSpace = False : Settings.vversion = False : Settings.RemoveStringVersion = False
         AppForms.MainForm.Show()
         AppForms.MainForm.RenameBTN.PerformClick()
@@ -97,6 +82,31 @@ Public Class RenameFormTests
     End Sub
 
     <Fact>
+    Public Sub AddToManualRenameListsAPackageOnce()
+        Dim folder = NewFolder("rename-addmanual")
+        OnUi(Sub()
+                 Dim f = Open("<Label>", TestApk.Make(folder, "a.apk", "org.example.notes", "Notes", "1.2", "3"),
+                              TestApk.Make(folder, "b.apk", "org.example.notes", "Notes", "1.3", "4"))
+                 f.LoadToolStripMenuItem.Text = "Load List"
+                 Dim rows As String() = Nothing
+                 Dim t As New Timer With {.Interval = 50}
+                 AddHandler t.Tick, Sub()
+                                        Dim m = AppForms.ManualRenameForm
+                                        If m.Visible AndAlso rows Is Nothing Then
+                                            rows = m.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value & "," & r.Cells(1).Value)).ToArray()
+                                            m.Text = m.Text.TrimStart("*"c)
+                                            m.Close()
+                                        End If
+                                    End Sub
+                 t.Start()
+                 f.AddToManualRenameToolStripMenuItem.PerformClick()
+                 t.Stop()
+                 Assert.Equal({"org.example.notes,Notes", "b,b"}, rows)
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PatternSavedInPatternEditFormFillsThePatternBox()
         OnUi(Sub()
                  Dim f = Open("<Label>")
@@ -140,7 +150,7 @@ Public Class RenameFormTests
     Public Sub RenameClassReadsLabelPackageVersionAndActivity()
         Dim apk = TestApk.Make(NewFolder("rename-class"), "a.apk", "org.example.notes", "Notes", "1.2", "3")
         OnUi(Sub()
-                 Start()
+                 StartProgram()
                  Settings.vversion = False : Settings.RemoveStringVersion = False
                  Assert.Equal("Notes|Notes|org.example.notes|1.2|3|org.example.notes.MainActivity", RenameClass.Rename(apk))
              End Sub)

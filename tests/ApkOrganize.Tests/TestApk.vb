@@ -2,7 +2,7 @@
 ''' permissions and a launchable .MainActivity. Returns the APK's path.</summary>
 Friend Module TestApk
     Friend Function Make(folder As String, fileName As String, package As String, label As String, versionName As String, versionCode As String, ParamArray permissions As String()) As String
-        Dim root = AppDomain.CurrentDomain.BaseDirectory
+        Dim root = Path.GetDirectoryName(GetType(TestApk).Assembly.Location)
         Do Until File.Exists(Path.Combine(root, "stubs", "make-apk.sh"))
             root = Path.GetDirectoryName(root.TrimEnd("/"c))
         Loop
