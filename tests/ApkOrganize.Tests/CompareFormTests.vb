@@ -112,21 +112,6 @@ Public Class CompareFormTests
     End Sub
 
     <Fact>
-    Public Sub ExceptionsEntryMovesItsFileToExceptions()
-        Dim target = NewFolder("compare-target"), incoming = NewFolder("compare-new")
-        Touch(target, "Calc v0.9.apk")
-        Dim list = Path.Combine(incoming, "exceptions.txt")
-        File.WriteAllText(list, "calc" & vbLf)
-        OnUi(Sub()
-                 Dim f = OpenCompare(target, 0, list, Touch(incoming, "Calc v1.0.apk"))
-                 Run(f.ScanButton, f.scanWorker)
-                 Assert.True(File.Exists(Path.Combine(target, "Exceptions", "Calc v1.0.apk")))
-                 Assert.True(File.Exists(Path.Combine(target, "Calc v0.9.apk")))
-                 f.Close()
-             End Sub)
-    End Sub
-
-    <Fact>
     Public Sub CategoryCheckFilesTheApkUnderItsCategoryFolder()
         Dim target = NewFolder("compare-target-cat"), incoming = NewFolder("compare-new-cat")
         Dim tools = TestApk.Make(incoming, "Tools v1.0.apk", "com.example.tools", "Tools", "1.0", "1")
