@@ -32,7 +32,7 @@ Public Class UpdateServerTests
     End Function
 
     Private Shared Sub Server(Optional arg As String = "")
-        Dim root = AppDomain.CurrentDomain.BaseDirectory
+        Dim root = Path.GetDirectoryName(GetType(UpdateServerTests).Assembly.Location)
         Do Until File.Exists(Path.Combine(root, "stubs/server/start.sh"))
             root = Path.GetDirectoryName(root.TrimEnd("/"c))
         Loop
@@ -43,16 +43,26 @@ Public Class UpdateServerTests
 
     <Fact>
     Public Sub StartCheckShowsServedMessageThenUpdateAndKeepsDayMessage()
-        OnUi(Sub()
-                 Dim seen = Dialogs(Sub()
-                                        Settings.LastMessage = "" : Settings.DontUpdate = "" : Settings.DayMessage = ""
-                                        AppForms.StartForm.BackgroundWorker1.RunWorkerAsync()
-                                        Pump(Function() Not AppForms.StartForm.BackgroundWorker1.IsBusy)
-                                    End Sub)
-                 Assert.Equal({"DevMessageForm|Welcome message 1|True|", "UpdateForm|1.1.0|False|"}, seen)
-                 Assert.Equal("Welcome message 1", Settings.LastMessage)
-                 Assert.StartsWith("Tip of the day", Settings.DayMessage)
-             End Sub)
+        ' The served version is made newer than the one running (under the test runner, its own).
+        Dim running = ApkOrganize.My.MyProject.Application.Info.Version
+        Dim newer = $"{running.Major}.{running.Minor + 1}.0"
+        Dim served = Path.Combine(Run, "www/Update.xml")
+        Dim original = File.ReadAllText(served)
+        File.WriteAllText(served, original.Replace("<Title>1.1.0</Title>", $"<Title>{newer}</Title>"))
+        Try
+            OnUi(Sub()
+                     Dim seen = Dialogs(Sub()
+                                            Settings.LastMessage = "" : Settings.DontUpdate = "" : Settings.DayMessage = ""
+                                            AppForms.StartForm.BackgroundWorker1.RunWorkerAsync()
+                                            Pump(Function() Not AppForms.StartForm.BackgroundWorker1.IsBusy)
+                                        End Sub)
+                     Assert.Equal({"DevMessageForm|Welcome message 1|True|", $"UpdateForm|{newer}|False|"}, seen)
+                     Assert.Equal("Welcome message 1", Settings.LastMessage)
+                     Assert.StartsWith("Tip of the day", Settings.DayMessage)
+                 End Sub)
+        Finally
+            File.WriteAllText(served, original)
+        End Try
     End Sub
 
     <Fact>
