@@ -76,3 +76,33 @@ Public Class MainFormTests
              End Sub)
     End Sub
 End Class
+
+Public Class SettingsMenuTests
+    <Fact>
+    Public Sub ResetRestoresDefaultsAndRestartsWithFreshData()
+        OnUi(Sub()
+                 StartProgram()
+                 Settings.MainDragDrop = 2
+                 Settings.Save()
+                 AppForms.MainForm.ResetToolStripMenuItem.PerformClick()
+                 Assert.True(Pump(Function() AppForms.MainForm.Visible AndAlso File.Exists(ProgramData & "/Languages/English.xml"), 15))
+                 Assert.Equal(0, Settings.MainDragDrop)
+                 Assert.True(File.Exists(ProgramData & "/ADB/adb.exe"))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PortableWritesSettingsBesideTheProgramAndOffRemovesThem()
+        OnUi(Sub()
+                 StartProgram()
+                 Dim beside = Path.Combine(Application.StartupPath, "Setting.xml")
+                 AppForms.MainForm.PortableToolStripMenuItem.PerformClick()
+                 Assert.True(Settings.Portable)
+                 Assert.StartsWith("<Settings>", File.ReadAllText(beside))
+                 Assert.False(Directory.Exists(ProgramData))
+                 AppForms.MainForm.PortableToolStripMenuItem.PerformClick()
+                 Assert.False(Settings.Portable)
+                 Assert.False(File.Exists(beside))
+             End Sub)
+    End Sub
+End Class
