@@ -221,8 +221,8 @@ Partial Public Class RenameForm
     End Sub
 
     Private Sub ShowMonitorHelp(ByVal e As System.Object, ByVal o As System.EventArgs) Handles HelpToolStripMenuItem1.Click
+        HelpForm.Close()
         With HelpForm
-            .Close()
             .RightToLeft = Me.RightToLeft
             .HelpTXT.Text = GetLocalizedText("HelpMonitorTextVar", "")
             .Tag = "Monitor Help"
@@ -324,16 +324,16 @@ Partial Public Class RenameForm
     End Sub
 
     Private Sub ShowPatternEditForm(ByVal e As System.Object, ByVal o As System.EventArgs) Handles EditPatternsToolStripMenuItem.Click
+        PatternEditForm.Close()
         With PatternEditForm
-            .Close()
             .RightToLeft = Me.RightToLeft
             .ShowDialog(Me)
         End With
     End Sub
 
     Private Sub ShowMessage(ByVal e As String, ByVal o As String)
+        MessageForm.Close()
         With MessageForm
-            .Close()
             .RightToLeft = Me.RightToLeft
             .Tag = "0,Rename"
             .Text = e
