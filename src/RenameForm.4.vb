@@ -174,40 +174,7 @@ End_Label:
                 Else
                     previewBTN.Text = GetLocalizedText("CancelBTN", "&Cancel")
                     _cancelRequested = False
-                    For i As Integer = 0 To DataGridView1.Rows.Count - 1
-                        If DataGridView1.Item(0, i).Selected Then
-                            DataGridView1.FirstDisplayedScrollingRowIndex = i
-                            Exit For
-                        End If
-                    Next
-                    ' Columns 1 and 2 are cleared on every row so results from an earlier run do
-                    ' not stay.
-                    For i As Integer = 0 To DataGridView1.Rows.Count - 1
-                        DataGridView1.Item(1, i).Value = Nothing
-                        DataGridView1.Item(2, i).Value = Nothing
-                    Next
-                    ' _processedCount rises once per selected row, so it ends at this maximum.
-                    Me.ProgressBar1.Maximum = DataGridView1.SelectedRows.Count
-                    Me.ProgressBar1.Value = 0
-
-                    ' The manual label file is reloaded only when it exists. If it does not, the
-                    ' previous list is kept. Blank lines are skipped because "" equals Nothing.
-                    If My.Computer.FileSystem.FileExists(LoadToolStripMenuItem.Text) Then
-                        _manualLabels.Clear()
-                        Dim sR As StreamReader = New StreamReader(LoadToolStripMenuItem.Text)
-                        Dim tmpStr As String
-                        While sR.EndOfStream = False
-                            tmpStr = sR.ReadLine
-                            If tmpStr <> Nothing Then
-                                _manualLabels.Add(tmpStr)
-                            End If
-                        End While
-                        sR.Close()
-                    End If
-
-                    ' The pattern is captured on the UI thread before the worker starts, so the
-                    ' worker never reads the combo box.
-                    Me._currentStatus = ComboBox1.Text
+                    PrepareRun()
                     Me.BackgroundWorker2.RunWorkerAsync()
                     ' These controls are enabled again in OnRenameCompleted.
                     Me.DataGridView1.Enabled = False
@@ -228,6 +195,47 @@ End_Label:
 
 #End Region
 
+    ''' <summary>
+    ''' What Preview and Rename do before their worker starts: scroll to the first selected row, clear
+    ''' earlier results, reset the progress and reload the manual list.
+    ''' </summary>
+    Private Sub PrepareRun()
+        For i As Integer = 0 To DataGridView1.Rows.Count - 1
+            If DataGridView1.Item(0, i).Selected Then
+                DataGridView1.FirstDisplayedScrollingRowIndex = i
+                Exit For
+            End If
+        Next
+        ' Columns 1 and 2 are cleared on every row so results from an earlier run do
+        ' not stay.
+        For i As Integer = 0 To DataGridView1.Rows.Count - 1
+            DataGridView1.Item(1, i).Value = Nothing
+            DataGridView1.Item(2, i).Value = Nothing
+        Next
+        ' _processedCount rises once per selected row, so it ends at this maximum.
+        Me.ProgressBar1.Maximum = DataGridView1.SelectedRows.Count
+        Me.ProgressBar1.Value = 0
+
+        ' The manual label file is reloaded only when it exists. If it does not, the
+        ' previous list is kept. Blank lines are skipped because "" equals Nothing.
+        If My.Computer.FileSystem.FileExists(LoadToolStripMenuItem.Text) Then
+            _manualLabels.Clear()
+            Dim sR As StreamReader = New StreamReader(LoadToolStripMenuItem.Text)
+            Dim tmpStr As String
+            While sR.EndOfStream = False
+                tmpStr = sR.ReadLine
+                If tmpStr <> Nothing Then
+                    _manualLabels.Add(tmpStr)
+                End If
+            End While
+            sR.Close()
+        End If
+
+        ' The pattern is captured on the UI thread before the worker starts, so the
+        ' worker never reads the combo box.
+        Me._currentStatus = ComboBox1.Text
+    End Sub
+
 #Region " RenameBTN "
 
     Private Sub StartRename(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RenameBTN.Click
@@ -238,33 +246,7 @@ End_Label:
                 Else
                     RenameBTN.Text = GetLocalizedText("CancelBTN", "&Cancel")
                     _cancelRequested = False
-                    For i As Integer = 0 To DataGridView1.Rows.Count - 1
-                        If DataGridView1.Item(0, i).Selected Then
-                            DataGridView1.FirstDisplayedScrollingRowIndex = i
-                            Exit For
-                        End If
-                    Next
-                    For i As Integer = 0 To DataGridView1.Rows.Count - 1
-                        DataGridView1.Item(1, i).Value = Nothing
-                        DataGridView1.Item(2, i).Value = Nothing
-                    Next
-                    Me.ProgressBar1.Maximum = DataGridView1.SelectedRows.Count
-                    Me.ProgressBar1.Value = 0
-
-                    If My.Computer.FileSystem.FileExists(LoadToolStripMenuItem.Text) Then
-                        _manualLabels.Clear()
-                        Dim sR As StreamReader = New StreamReader(LoadToolStripMenuItem.Text)
-                        Dim tmpStr As String
-                        While sR.EndOfStream = False
-                            tmpStr = sR.ReadLine
-                            If tmpStr <> Nothing Then
-                                _manualLabels.Add(tmpStr)
-                            End If
-                        End While
-                        sR.Close()
-                    End If
-
-                    Me._currentStatus = ComboBox1.Text
+                    PrepareRun()
                     Me.BackgroundWorker1.RunWorkerAsync()
                     ' These controls are enabled again in OnRenameCompleted2.
                     Me.DataGridView1.Enabled = False
