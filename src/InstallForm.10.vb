@@ -129,7 +129,11 @@ Partial Public Class InstallForm
 
     End Sub
     Private Sub SaveAutoLoadInfoSetting(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoLoadInfoToolStripMenuItem.Click
+        ' CheckOnClick has toggled the check before this click on Windows, but Mono leaves an item with
+        ' sub-items unchanged: a check still equal to the saved setting is toggled here.
+        If AutoLoadInfoToolStripMenuItem.Checked = My.Settings.AutoLoadInfo Then AutoLoadInfoToolStripMenuItem.Checked = Not AutoLoadInfoToolStripMenuItem.Checked
         My.Settings.AutoLoadInfo = AutoLoadInfoToolStripMenuItem.Checked
+        My.Settings.Save()
     End Sub
 
     Private Sub PrepareInstallRun()
@@ -139,6 +143,7 @@ Partial Public Class InstallForm
         DataGridView1.Columns(4).Visible = True
         DataGridView1.Columns(5).Visible = True
         RefreshTimer.Enabled = False
+        If GetInfoList.Items.Count = 0 Then Exit Sub
         _isBusy = True
         Try
             ' Taking the first two characters of the Windows folder gives the system drive. For
@@ -149,8 +154,7 @@ Partial Public Class InstallForm
 
         End Try
         Try
-            ' This clears column 0 of the first queued row. If the queue is empty, the error is
-            ' ignored.
+            ' This clears column 0 of the first queued row.
             DataGridView1.Item(0, CInt(GetInfoList.Items.Item(0))).Value = Nothing
         Catch ex As Exception
 

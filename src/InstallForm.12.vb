@@ -223,6 +223,7 @@ lb:     For i = 1 To 3
     ''' Completion handler; it also advances the queue, whose head is the row being read.
     ''' </summary>
     Private Sub ApplyPackageInfo(ByVal e As Object, ByVal o As System.ComponentModel.RunWorkerCompletedEventArgs) Handles InfoLoader.RunWorkerCompleted
+        _isBusy = False
 
         If Not IsNothing(_connectedDevice) Then
             DataGridView1(2, GetInfoList.Items.Item(0)).Value = _connectedDevice
@@ -264,7 +265,6 @@ lb:     For i = 1 To 3
         ' The head row is removed even when reading failed, so the queue always advances.
         GetInfoList.Items.RemoveAt(0)
 
-        _isBusy = False
         ' Each completed read starts the next one until the queue is empty.
         If GetInfoList.Items.Count > 0 Then PrepareInstallRun()
 

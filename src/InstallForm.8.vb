@@ -191,7 +191,7 @@ connectRoutineTCP:
                         ' In this mode a file is listed only when Rename returns a "|"-separated
                         ' string whose third field is non-empty. That field becomes the tooltip.
                         If UninstallerToolStripMenuItem.Checked Then
-                            Dim ReturnValue As String = RenameClass.Rename(sFile.DirectoryName & "\" & sFile.ToString)
+                            Dim ReturnValue As String = RenameClass.Rename(sFile.DirectoryName & "\" & sFile.Name)
                             If ReturnValue <> "" Then
                                 Dim ValueNumbers = ReturnValue.Split("|")
                                 If ValueNumbers(2) <> "" Then
@@ -204,7 +204,7 @@ connectRoutineTCP:
                             Me.DataGridView1.Rows.Add()
                             ' With AllDirectories, files can come from subfolders, so the file's
                             ' own directory is used rather than the chosen folder.
-                            Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).ToolTipText = sFile.DirectoryName & "\" & sFile.ToString
+                            Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).ToolTipText = sFile.DirectoryName & "\" & sFile.Name
                             Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).Value = Path.GetFileNameWithoutExtension(sFile.ToString)
                         End If
                     Next
@@ -213,7 +213,7 @@ connectRoutineTCP:
                     Dim GetFiles() As System.IO.FileInfo = Search.GetFiles("*.apk", System.IO.SearchOption.TopDirectoryOnly)
                     For Each sFile As System.IO.FileInfo In GetFiles
                         If UninstallerToolStripMenuItem.Checked Then
-                            Dim ReturnValue As String = RenameClass.Rename(sFile.DirectoryName & "\" & sFile.ToString)
+                            Dim ReturnValue As String = RenameClass.Rename(sFile.DirectoryName & "\" & sFile.Name)
                             If ReturnValue <> "" Then
                                 Dim ValueNumbers = ReturnValue.Split("|")
                                 If ValueNumbers(2) <> "" Then
@@ -224,12 +224,12 @@ connectRoutineTCP:
                             End If
                         Else
                             Me.DataGridView1.Rows.Add()
-                            Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).ToolTipText = FolderPath & "\" & sFile.ToString
+                            Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).ToolTipText = FolderPath & "\" & sFile.Name
                             Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).Value = Path.GetFileNameWithoutExtension(sFile.ToString)
                         End If
                     Next
                 End If
-                Me.DataGridView1.Sort(Me.DataGridView1.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+                Me.DataGridView1.Sort(Me.DataGridView1.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
             End If
         End If
         ' The list is hidden whether or not anything was loaded.
@@ -247,7 +247,7 @@ connectRoutineTCP:
                 Dim GetFiles() As System.IO.FileInfo = Search.GetFiles("*.apk", System.IO.SearchOption.AllDirectories)
                 For Each sFile As System.IO.FileInfo In GetFiles
                     Me.DataGridView1.Rows.Add()
-                    Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).ToolTipText = sFile.DirectoryName & "\" & sFile.ToString
+                    Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).ToolTipText = sFile.DirectoryName & "\" & sFile.Name
                     Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).Value = Path.GetFileNameWithoutExtension(sFile.ToString)
                 Next
             Else
@@ -255,12 +255,12 @@ connectRoutineTCP:
                 Dim GetFiles() As System.IO.FileInfo = Search.GetFiles("*.apk", System.IO.SearchOption.TopDirectoryOnly)
                 For Each sFile As System.IO.FileInfo In GetFiles
                     Me.DataGridView1.Rows.Add()
-                    Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).ToolTipText = SelectFolder.SelectedPath & "\" & sFile.ToString
+                    Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).ToolTipText = SelectFolder.SelectedPath & "\" & sFile.Name
                     Me.DataGridView1.Item(1, Me.DataGridView1.Rows.Count - 1).Value = Path.GetFileNameWithoutExtension(sFile.ToString)
                 Next
             End If
 
-            Me.DataGridView1.Sort(Me.DataGridView1.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+            Me.DataGridView1.Sort(Me.DataGridView1.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
 
         End If
     End Sub

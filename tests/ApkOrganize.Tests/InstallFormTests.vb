@@ -5,8 +5,9 @@ Public Class InstallFormTests
         DeviceWindowsTests.Phones({"installphone"})
         Settings.ShowFinishMode = 0 : Settings.AutoConnect = False : Settings.SecurityCheck = False : Settings.AutoLoadInfo = False
         File.Delete(ProgramData & "/Install.temp") : File.Delete(ProgramData & "/UnInstall.temp")
+        AppForms.MainForm.Show()
+        AppForms.MainForm.InstallBTN.PerformClick()
         Dim f = AppForms.InstallForm
-        f.Show()
         For Each apk In apks
             f.DataGridView1.Rows.Add()
             f.DataGridView1.Item(1, f.DataGridView1.Rows.Count - 1).ToolTipText = apk
@@ -37,6 +38,90 @@ Public Class InstallFormTests
         tm.Start()
         Return tm
     End Function
+
+    ''' <summary>Clicks Choose Folder and answers its dialog with the folder (on Mono a modal form holding the FolderBrowserDialog).</summary>
+    Private Shared Sub ChooseFolder(f As InstallForm, folder As String)
+        Using tm As New Timer With {.Interval = 50}
+            AddHandler tm.Tick, Sub()
+                                    Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal)
+                                    Dim dialog = TryCast(d?.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(d), FolderBrowserDialog)
+                                    If dialog IsNot Nothing Then dialog.SelectedPath = folder : d.DialogResult = DialogResult.OK
+                                End Sub
+            tm.Start()
+            f.FolderBTN.PerformClick()
+        End Using
+    End Sub
+
+    Private Shared Sub Drop(f As InstallForm, ParamArray apks As String())
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView1, {New DragEventArgs(New DataObject(DataFormats.FileDrop, apks), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)})
+    End Sub
+
+    ''' <summary>Waits for the info loader to empty its queue; gives back package|label|version of each row.</summary>
+    Private Shared Function Infos(f As InstallForm) As String()
+        Pump(Function() f.GetInfoList.Items.Count = 0 AndAlso Not f.InfoLoader.IsBusy, 60)
+        Return f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(2).Value}|{r.Cells(3).Value}|{r.Cells(4).Value}").ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ChooseFolderListsRealPathsWithAndWithoutSubFoldersAndInstallsThem()
+        OnUi(Sub()
+                 Dim dir = NewFolder("choose")
+                 Dim a = TestApk.Make(dir, "a.apk", "org.example.a", "A", "1.0", "1")
+                 Dim b = TestApk.Make(Directory.CreateDirectory(Path.Combine(dir, "sub")).FullName, "b.apk", "org.example.b", "B", "2.0", "2")
+                 Dim f = Open()
+                 Dim paths = Function() f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).ToolTipText.Replace("\", "/")).ToArray()
+                 Try
+                     Settings.InstallSub = False
+                     ChooseFolder(f, dir)
+                     Assert.Equal({a}, paths())
+                     f.DataGridView1.Rows.Clear()
+                     Settings.InstallSub = True
+                     ChooseFolder(f, dir)
+                     Assert.Equal({a, b}, paths())
+                     f.DataGridView1.SelectAll()
+                     Assert.Equal({"Success", "Success"}, Run(f))
+                     Assert.True(Installed("org.example.a") AndAlso Installed("org.example.b"))
+                 Finally
+                     Settings.InstallSub = False : f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoadOnAnEmptyListLeavesLaterApksLoading()
+        OnUi(Sub()
+                 Dim dir = NewFolder("emptyload")
+                 Dim f = Open()
+                 Try
+                     f.LoadInfoToolStripMenuItem.PerformClick()
+                     Pump(Function() Not f.InfoLoader.IsBusy)
+                     Drop(f, TestApk.Make(dir, "a.apk", "org.example.a", "A", "1.0", "1"), TestApk.Make(dir, "b.apk", "org.example.b", "B", "2.0", "2"))
+                     Assert.Equal({"org.example.a|A|1.0", "org.example.b|B|2.0"}, Infos(f))
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AutoLoadInfoSwitchedOnIsSavedAndLoadsADroppedApk()
+        OnUi(Sub()
+                 Dim f = Open()
+                 f.AutoLoadInfoToolStripMenuItem.PerformClick()
+                 Assert.True(f.AutoLoadInfoToolStripMenuItem.Checked)
+                 Settings.Reload()
+                 Assert.True(Settings.AutoLoadInfo)
+                 AppForms.MainForm.Show()
+                 AppForms.MainForm.InstallBTN.PerformClick()
+                 f = AppForms.InstallForm
+                 Try
+                     Drop(f, TestApk.Make(NewFolder("autoload"), "a.apk", "org.example.a", "A", "1.0", "1"))
+                     Assert.Equal({"org.example.a|A|1.0"}, Infos(f))
+                 Finally
+                     Settings.AutoLoadInfo = False : Settings.Save() : f.Close()
+                 End Try
+             End Sub)
+    End Sub
 
     <Fact>
     Public Sub InstallsTwoApksToThePhone()
