@@ -160,7 +160,7 @@ Partial Public Class BackupForm
                                 If line0.EndsWith("exit") Then Exit While
                                 ' pm path prints "package:<path>". For example,
                                 ' "package:/data/app/x/base.apk" gives subPath
-                                ' "/data/app/x/base.apk" and fileN "base.apk".
+                                ' "/data/app/x/base.apk".
                                 If line0.StartsWith("package:") Then
                                     subPath = line0.Replace("package:", "")
                                     Exit While
@@ -181,7 +181,8 @@ Partial Public Class BackupForm
                             skip = True
                             GoTo 1
                         End If
-                        fileN = Path.GetFileName(subPath)
+                        ' Named after the package, as the backup folders are; on the phone every app's file is base.apk.
+                        fileN = DataGridView1.Rows(SN).Cells(0).ToolTipText.ToString() & ".apk"
                         pToA.Close()
                         pToA.Start()
                         ' adb pull writes its transfer summary to standard error, not standard

@@ -367,14 +367,11 @@ BackupEnd:
                                             ' just like a missing one.
                                             If libLine <> Nothing Then
                                                 Me.Invoke(_dataGridUpdater, {1, row, libLine})
-                                                ' Removing the separators leaves digits only for
-                                                ' column 6. The stamp has no zero padding, so a time
-                                                ' of 9:05:07 is written 9:5:7 and becomes 957.
+                                                ' The separators go and each one-digit part is
+                                                ' zero-padded for column 6, as Load builds DateSort:
+                                                ' a time of 9:5:7 becomes 090507.
                                                 If libLine.Contains("|") Then
-                                                    libLine = libLine.Replace("/", "")
-                                                    libLine = libLine.Replace("|", "")
-                                                    libLine = libLine.Replace(":", "")
-                                                    libLine = libLine.Replace(" ", "")
+                                                    libLine = String.Join("", libLine.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
                                                 End If
                                                 Me.Invoke(_dataGridUpdater, {6, row, libLine})
                                             End If

@@ -89,17 +89,6 @@ Partial Public Class BackupForm
             ' Each adb step reuses this Process object; Close releases the previous run so Start
             ' launches a fresh cmd.exe, and the "exit" written last makes that shell quit so
             ' WaitForExit returns.
-            ProcessADB.Close()
-            ProcessADB.Start()
-            Dim Stream_work2 As StreamReader = ProcessADB.StandardOutput
-            Dim Stream_workIN2 As StreamWriter = ProcessADB.StandardInput
-            ' packages.xml is pulled once for the whole run; each data restore reads it to find
-            ' the app's uid.
-            Stream_workIN2.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull /data/system/packages.xml " & _backupTempPath)
-            Stream_workIN2.WriteLine("exit")
-            Stream_work2.ReadToEnd()
-            ProcessADB.WaitForExit()
-
             For x = 0 To DataGridView1.Rows.Count - 1
                 FailedApp = False
                 If _cancelRequested = False Then
@@ -203,6 +192,7 @@ CheckAppOrData:
                                             GoTo FailedToExit
                                         Else
                                             _hiddenTextBox.Text += "[" + TimeString + "]" & " " & LangV("RestoreAppSuccessInstall", "App : Success") & vbNewLine
+                                            If DataGridView1(4, x).Value <> "True" Then Invoke(_dataGridUpdater, 2, x, LangV("SuccessVar", "Success"))
                                         End If
                                     End If
                                     If DataGridView1(4, x).Value = "True" Then
@@ -238,6 +228,17 @@ CheckAppOrData:
                                             ' this package.
                                             Dim UserID As String = "0"
 
+                                            ProcessADB.Close()
+                                            ProcessADB.Start()
+                                            Dim Stream_work2 As StreamReader = ProcessADB.StandardOutput
+                                            Dim Stream_workIN2 As StreamWriter = ProcessADB.StandardInput
+                                            ' packages.xml is pulled after this row's install, so an
+                                            ' app the restore has just installed is in it with its
+                                            ' new uid.
+                                            Stream_workIN2.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull /data/system/packages.xml " & _backupTempPath)
+                                            Stream_workIN2.WriteLine("exit")
+                                            Stream_work2.ReadToEnd()
+                                            ProcessADB.WaitForExit()
                                             If My.Computer.FileSystem.FileExists(_backupTempPath) = False Then
                                                 FailedApp = True
                                                 GoTo FailedToExit

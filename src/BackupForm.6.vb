@@ -214,13 +214,10 @@ Partial Public Class BackupForm
                         ar = strmxapk.ReadLine
                         If Not ar = Nothing Then
                             DataGridView1.Rows(i).Cells(1).Value = ar
-                            ' A value with "|" has slashes, bars, colons and spaces stripped
-                            ' before it goes to DateSort. Other values are stored unchanged.
+                            ' A value with "|" loses its separators and each one-digit part is
+                            ' zero-padded, as Load builds DateSort. Other values are stored unchanged.
                             If ar.Contains("|") Then
-                                ar = ar.Replace("/", "")
-                                ar = ar.Replace("|", "")
-                                ar = ar.Replace(":", "")
-                                ar = ar.Replace(" ", "")
+                                ar = String.Join("", ar.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
                             End If
                             DataGridView1.Rows(i).Cells("DateSort").Value = ar
                         End If

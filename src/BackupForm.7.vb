@@ -107,8 +107,8 @@ Partial Public Class BackupForm
                     End If
                 End If
             Next
-            ' Column 1 holds the date text, and rows are listed in descending order of it.
-            Me.DataGridView1.Sort(Me.DataGridView1.Columns(1), System.ComponentModel.ListSortDirection.Descending)
+            ' Newest first by DateSort as text, as Load lists them (column 1's date text does not sort).
+            Me.DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(b.Cells("DateSort").Value, a.Cells("DateSort").Value)))
         End If
     End Sub
 

@@ -34,9 +34,9 @@ Partial Public Class BackupForm
             ' Column 1 is sorted by the DateSort column, which holds a digits-only key, rather
             ' than by the text shown in column 1.
             If _dateSortAscending = False Then
-                DataGridView1.Sort(DataGridView1.Columns.Item("DateSort"), System.ComponentModel.ListSortDirection.Ascending)
+                DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(a.Cells("DateSort").Value, b.Cells("DateSort").Value)))
             Else
-                DataGridView1.Sort(DataGridView1.Columns.Item("DateSort"), System.ComponentModel.ListSortDirection.Descending)
+                DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(b.Cells("DateSort").Value, a.Cells("DateSort").Value)))
             End If
             _dateSortAscending = Not _dateSortAscending
         End If
@@ -365,14 +365,11 @@ exit1:
                         bts = backstream.ReadLine()
                         If bts <> Nothing Then
                             DataGridView1.Rows(k).Cells(1).Value = bts
-                            ' The sort key strips separators only from values containing "|":
-                            ' "12/34/56 | 78:90" becomes "1234567890". Other values are stored
-                            ' unchanged, and DateSort compares them as text.
+                            ' The sort key strips separators only from values containing "|" and
+                            ' zero-pads one-digit parts: "2025/2/3 | 9:05" becomes "202502030905".
+                            ' Other values are stored unchanged, and DateSort compares them as text.
                             If bts.Contains("|") = True Then
-                                bts = bts.Replace("/", "")
-                                bts = bts.Replace("|", "")
-                                bts = bts.Replace(":", "")
-                                bts = bts.Replace(" ", "")
+                                bts = String.Join("", bts.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
                             End If
                             DataGridView1.Rows(k).Cells("DateSort").Value = bts
                         End If

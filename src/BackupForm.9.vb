@@ -89,13 +89,11 @@ Partial Public Class BackupForm
                             ' and an empty one keep the folder date.
                             If Not StramString = Nothing Then
                                 DataGridView1.Rows(i).Cells(1).Value = StramString
-                                ' The sort key drops "/", "|", ":" and spaces, e.g. "11/22 |
-                                ' 33:44" becomes "11223344"; text without "|" is used unchanged.
+                                ' The sort key drops "/", "|", ":" and spaces and zero-pads one-digit
+                                ' parts, e.g. "11/2 | 3:44" becomes "11020344"; text without "|" is
+                                ' used unchanged.
                                 If StramString.Contains("|") = True Then
-                                    StramString = StramString.Replace("/", "")
-                                    StramString = StramString.Replace("|", "")
-                                    StramString = StramString.Replace(":", "")
-                                    StramString = StramString.Replace(" ", "")
+                                    StramString = String.Join("", StramString.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
                                 End If
                                 DataGridView1.Rows(i).Cells("DateSort").Value = StramString
                             End If
@@ -159,10 +157,7 @@ Partial Public Class BackupForm
                     If Not StramString = Nothing Then
                         DataGridView1.Rows(i).Cells(1).Value = StramString
                         If StramString.Contains("|") = True Then
-                            StramString = StramString.Replace("/", "")
-                            StramString = StramString.Replace("|", "")
-                            StramString = StramString.Replace(":", "")
-                            StramString = StramString.Replace(" ", "")
+                            StramString = String.Join("", StramString.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
                         End If
                         DataGridView1.Rows(i).Cells("DateSort").Value = StramString
                     End If

@@ -23,8 +23,8 @@ Public Class BackupFormTests
         End Using
     End Function
 
-    ''' <summary>Runs the click, answers the dialogs it opens (SelectBackupRestoreForm: App+Data for all; MessageForm: Yes, or closed) and gives back the messages shown.</summary>
-    Private Shared Function Answer(click As Action) As String
+    ''' <summary>Runs the click, answers the dialogs it opens (SelectBackupRestoreForm: App+Data for all; MessageForm: Yes, or closed; a folder dialog: the folder given) and gives back the messages shown.</summary>
+    Private Shared Function Answer(click As Action, Optional folder As String = Nothing) As String
         Dim shown As String = ""
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
@@ -32,6 +32,9 @@ Public Class BackupFormTests
                                If s IsNot Nothing Then s.doForAllCheck.Checked = True : s.appDataBTN.PerformClick()
                                Dim m = Application.OpenForms.OfType(Of MessageForm).FirstOrDefault(Function(x) x.Visible)
                                If m IsNot Nothing Then shown &= m.MessageBody.Text : If m.YesBTN.Visible Then m.YesBTN.PerformClick() Else m.Close()
+                               Dim d = Application.OpenForms.OfType(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso x.GetType().Name = "DialogForm")
+                               Dim fb = If(d Is Nothing, Nothing, TryCast(d.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(d), FolderBrowserDialog))
+                               If fb IsNot Nothing Then fb.SelectedPath = folder : d.DialogResult = DialogResult.OK
                            End Sub
         t.Start()
         Try
@@ -128,6 +131,73 @@ Public Class BackupFormTests
                      Assert.True(File.Exists(Path.Combine(Phone, "fs", "data", "app", "org.example.notes-1", "base.apk")))
                      Assert.Equal("<map>org.example.notes</map>", File.ReadAllText(Path.Combine(Phone, "fs", "data", "data", "org.example.notes", "shared_prefs", "p.xml")))
                      Assert.Contains("Success Restores : 1", f.Label1.Text)
+                     Dim uid = Text.RegularExpressions.Regex.Match(File.ReadAllText(Path.Combine(Phone, "fs", "data", "system", "packages.xml")), "name=""org.example.notes""[^>]*userId=""(\d+)""").Groups(1).Value
+                     Assert.Equal(uid & ":" & uid, File.ReadAllLines(Path.Combine(Phone, "attrs")).Last(Function(l) l.EndsWith("org.example.notes/shared_prefs/p.xml")).Split(vbTab(0))(0))
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AppOnlyRestoreEndsSuccessAndIsCounted()
+        OnUi(Sub()
+                 Dim backups = NewFolder("backups-apponly")
+                 For Each app In {"org.example.notes", "org.example.clock"}
+                     TestApk.Make(Directory.CreateDirectory(Path.Combine(backups, app)).FullName, app & ".apk", app, app.Substring(12), "1.0", "1")
+                     File.WriteAllText(Path.Combine(backups, app, "APKOrganize.lib"), app & vbLf & "2025/2/3 | 10:10:10" & vbLf)
+                 Next
+                 Dim f = Open(backups, {"bkphone1", "root=yes"})
+                 Try
+                     f.DataGridView1.SelectAll()
+                     Answer(Sub()
+                                f.restoreBTN.PerformClick()
+                                Assert.True(Pump(Function() Not f.Restore.IsBusy, 180))
+                            End Sub)
+                     Assert.Equal({"Success", "Success"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)))
+                     Assert.Matches("Success Restores : 2\s+Failure Restores :\s+0", f.Label1.Text)
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExportApkOfTwoAppsLeavesAFileNamedAfterEach()
+        OnUi(Sub()
+                 Dim f = PhoneWithTwoApps(NewFolder("backups-export"))
+                 Dim exported = NewFolder("exported")
+                 Try
+                     f.GetPackagesToolStripMenuItem.PerformClick()
+                     f.DataGridView1.SelectAll()
+                     Answer(Sub()
+                                f.ExportAPKToolStripMenuItem.PerformClick()
+                                Assert.True(Pump(Function() Not f.FIleCreationBG.IsBusy, 180))
+                            End Sub, exported)
+                     Assert.Equal({"org.example.clock.apk", "org.example.notes.apk"}, Directory.GetFiles(exported).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x))
+                 Finally
+                     f.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoadAndFromDirectoryListBackupsNewestFirstByPaddedDateSort()
+        OnUi(Sub()
+                 Dim backups = NewFolder("backups-dates")
+                 For Each b In {"notes 2025/2/3", "clock 2026/1/5", "timer 2025/11/20"}
+                     Dim app = b.Split(" "c)
+                     Directory.CreateDirectory(Path.Combine(backups, app(0)))
+                     File.WriteAllText(Path.Combine(backups, app(0), "APKOrganize.lib"), app(0) & vbLf & app(1) & " | 9:5:1" & vbLf)
+                 Next
+                 Dim f = Open(backups)
+                 Dim listed = Function() f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).ToolTipText).ToArray()
+                 Try
+                     Assert.Equal({"clock", "timer", "notes"}, listed())
+                     f.FromDirectoryToolStripMenuItem.PerformClick()
+                     Assert.Equal({"clock", "timer", "notes"}, listed())
+                     f.ExistToolStripMenuItem.PerformClick()
+                     Assert.Equal({"20260105090501", "20251120090501", "20250203090501"}, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("DateSort").Value)))
                  Finally
                      f.Close()
                  End Try
