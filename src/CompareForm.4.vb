@@ -172,7 +172,7 @@ Partial Public Class CompareForm
 
                 For Each i As String In My.Computer.FileSystem.GetDirectories(PathTextBox.Text, FileIO.SearchOption.SearchAllSubDirectories)
                     For Each n As IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(i).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                        _fileNameList.Items.Add(i.ToString.Replace(PathTextBox.Text & "\", "") & "\" & IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
+                        _fileNameList.Items.Add(i.ToString.Replace(PathTextBox.Text & IO.Path.DirectorySeparatorChar, "") & "\" & IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
                         ResultList.Items.Add(IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
                     Next
                 Next
@@ -241,7 +241,7 @@ Partial Public Class CompareForm
             Next
             For Each i As String In My.Computer.FileSystem.GetDirectories(PathTextBox.Text, FileIO.SearchOption.SearchAllSubDirectories)
                 For Each n As IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(i).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                    _fileNameList.Items.Add(i.ToString.Replace(PathTextBox.Text & "\", "") & "\" & IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
+                    _fileNameList.Items.Add(i.ToString.Replace(PathTextBox.Text & IO.Path.DirectorySeparatorChar, "") & "\" & IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
                     ResultList.Items.Add(IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
                 Next
             Next

@@ -284,7 +284,7 @@ Partial Public Class CompareForm
         For Each foundDir As String In My.Computer.FileSystem.GetDirectories(PathTextBox.Text, FileIO.SearchOption.SearchAllSubDirectories)
             For Each foundFile As FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDir).GetFiles("*.apk", SearchOption.TopDirectoryOnly)
                 Dim NameCombine As String = foundDir.ToString.Replace(PathTextBox.Text & "\", "") & "\" & foundFile.ToString
-                _fileNameList.Items.Add(foundDir.ToString.Replace(PathTextBox.Text & "\", "") & "\" & Path.GetFileNameWithoutExtension(foundDir.ToString & "\" & foundFile.ToString))
+                _fileNameList.Items.Add(foundDir.ToString.Replace(PathTextBox.Text & IO.Path.DirectorySeparatorChar, "") & "\" & Path.GetFileNameWithoutExtension(foundDir.ToString & "\" & foundFile.ToString))
 
                 ResultList.Items.Add(Path.GetFileNameWithoutExtension(foundDir.ToString & "\" & foundFile.ToString))
 

@@ -29,7 +29,7 @@ Partial Public Class CompareForm
                         ' _fileNameList keeps the path relative to the chosen folder and
                         ' ResultList only the bare name, with one entry added to each per file.
                         ' For D:\Apps\games\x.apk under D:\Apps, that is "games\x" and "x".
-                        _fileNameList.Items.Add(folder1.ToString.Replace(PathTextBox.Text & "\", "") & "\" & Path.GetFileNameWithoutExtension(folder1.ToString & "\" & file.ToString))
+                        _fileNameList.Items.Add(folder1.ToString.Replace(PathTextBox.Text & IO.Path.DirectorySeparatorChar, "") & "\" & Path.GetFileNameWithoutExtension(folder1.ToString & "\" & file.ToString))
                         ResultList.Items.Add(Path.GetFileNameWithoutExtension(folder1.ToString & "\" & file.ToString))
                     Next
                 Next

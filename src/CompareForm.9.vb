@@ -339,7 +339,7 @@ ProcessNameRow:
     Sub UpdateDataGrid(ByVal Col As Integer, ByVal Row As Integer, ByVal Value As String, ByVal ToolTip As String, ByVal ForceSelect As Boolean)
         ' Selected rows are how matches are marked; the selection is cleared at the end if nothing
         ' matched.
-        If ForceSelect Then DataGridView1(Col, Row).Selected = True
+        If ForceSelect Then DataGridView1.Rows(Row).Selected = True
         DataGridView1(Col, Row).Value = Value
         DataGridView1(Col, Row).ToolTipText = ToolTip
     End Sub

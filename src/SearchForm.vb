@@ -811,7 +811,7 @@ Public Class SearchForm
                 For Each foundDirectory As String In My.Computer.FileSystem.GetDirectories(pth1.Text, FileIO.SearchOption.SearchAllSubDirectories)
                     For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDirectory).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
                         pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.Name)
-                        lst1.Items.Add(foundDirectory.ToString.Replace(pth1.Text & "\", "") & "\" & foundFile.Name)
+                        lst1.Items.Add(foundDirectory.ToString.Replace(pth1.Text & IO.Path.DirectorySeparatorChar, "") & "\" & foundFile.Name)
                     Next
                 Next
                 My.Settings.LastPath = pth1.Text

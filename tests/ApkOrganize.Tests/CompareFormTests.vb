@@ -49,14 +49,6 @@ Public Class CompareFormTests
         Assert.True(Pump(Function() Not worker.IsBusy))
     End Sub
 
-    ''' <summary>Scan marks a match by selecting its column-1 cell; in FullRowSelect Windows selects the whole
-    ''' row with it, Mono only the cell, so the test selects those rows as a user's click would.</summary>
-    Private Shared Sub SelectMatchedRows(f As CompareForm)
-        For Each r In f.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(x) x.Cells(1).Selected).ToArray()
-            r.Selected = True
-        Next
-    End Sub
-
     ''' <summary>Column 1 (the matched old file) of each new file's row.</summary>
     Private Shared Function Matches(f As CompareForm) As Dictionary(Of String, String)
         Return f.DataGridView1.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
@@ -76,13 +68,12 @@ Public Class CompareFormTests
     End Sub
 
     <Fact>
-    Public Sub DeleteRemovesOldNotesThenMovesTheNewOneIn()
+    Public Sub DeleteStraightAfterTheScanRemovesOldNotesThenMovesTheNewOneIn()
         Dim target = NewFolder("compare-target"), incoming = NewFolder("compare-new")
         Touch(target, "Notes v1.0.apk") : Touch(target, "Maps v2.0.apk")
         OnUi(Sub()
                  Dim f = OpenCompare(target, 0, "", Touch(incoming, "Notes v1.1.apk"), Touch(incoming, "Calc v1.0.apk"))
                  Run(f.ScanButton, f.scanWorker)
-                 SelectMatchedRows(f)
                  Run(f.DeleteButton, f.deleteWorker)
                  Assert.True(Pump(Function() File.Exists(Path.Combine(target, "Notes v1.1.apk")) AndAlso Not f.moveWorker.IsBusy))
                  Assert.False(File.Exists(Path.Combine(target, "Notes v1.0.apk")))
@@ -94,17 +85,20 @@ Public Class CompareFormTests
     End Sub
 
     <Fact>
-    Public Sub ScanByPackageNameMatchesTheSamePackageUnderAnotherFileName()
+    Public Sub ScanByPackageNameMatchesTheSamePackageUnderAnotherFileNameAlsoInASubfolder()
         Dim target = NewFolder("compare-target-id"), incoming = NewFolder("compare-new-id")
         TestApk.Make(target, "Notes v1.0.apk", "com.example.notes", "Notes", "1.0", "1")
         TestApk.Make(target, "Maps v2.0.apk", "com.example.maps", "Maps", "2.0", "2")
+        TestApk.Make(Directory.CreateDirectory(Path.Combine(target, "games")).FullName, "Racer v3.0.apk", "com.example.racer", "Racer", "3.0", "3")
         Dim newNotes = TestApk.Make(incoming, "notes-latest.apk", "com.example.notes", "Notes", "1.1", "2")
         Dim calc = TestApk.Make(incoming, "Calc v1.0.apk", "com.example.calc", "Calc", "1.0", "1")
+        Dim racer = TestApk.Make(incoming, "Racer v3.1.apk", "com.example.racer", "Racer", "3.1", "4")
         OnUi(Sub()
-                 Dim f = OpenCompare(target, 2, "", newNotes, calc)
+                 Dim f = OpenCompare(target, 2, "", newNotes, calc, racer)
                  f.ClearCacheToolStripMenuItem.PerformClick()
                  Run(f.ScanButton, f.scanWorker)
                  Assert.Equal("Notes v1.0", Matches(f)("notes-latest"))
+                 Assert.Equal("Racer v3.0", Matches(f)("Racer v3.1"))
                  Assert.True(String.IsNullOrEmpty(Matches(f)("Calc v1.0")))
                  Assert.Contains(target & "\Notes v1.0.apk|com.example.notes", File.ReadAllLines(ProgramData & "/Cache.Chache"))
                  f.Close()
