@@ -224,7 +224,7 @@ Public Class ManualRenameForm
         Dim OpenFB As New FolderBrowserDialog
         If OpenFB.ShowDialog() = Windows.Forms.DialogResult.OK Then
             For Each FSc As IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(OpenFB.SelectedPath).GetFiles("*" + ".apk", IO.SearchOption.TopDirectoryOnly)
-                Dim RenameData() As String = RenameClass.Rename(OpenFB.SelectedPath & "\" & FSc.ToString).ToString.Split("|")
+                Dim RenameData() As String = RenameClass.Rename(OpenFB.SelectedPath & "\" & FSc.Name).ToString.Split("|")
                 If Not RenameData(2) = Nothing Then
                     Dim exist As Boolean = False
                     For c As Integer = 0 To DataGridView1.Rows.Count - 1

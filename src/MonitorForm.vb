@@ -283,7 +283,9 @@ Public Class MonitorForm
                                     End Try
                                 Else
                                     Try
-                                        My.Computer.FileSystem.MoveFile(DataGridView1.Item(0, 0).Value, System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & loge & ".apk", FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
+                                        ' The program asks itself (the shell's question of UIOption.AllDialogs does not come on Mono); No keeps both files.
+                                        If My.Computer.FileSystem.FileExists(System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & loge & ".apk") AndAlso Me.Invoke(New Func(Of MsgBoxResult)(Function() MsgBox(loge & ".apk ?", MsgBoxStyle.YesNo, Text))) = MsgBoxResult.No Then Throw New IOException(loge)
+                                        My.Computer.FileSystem.MoveFile(DataGridView1.Item(0, 0).Value, System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & loge & ".apk", True)
                                     Catch ex As Exception
                                         ExtractError = True
                                     End Try

@@ -108,7 +108,9 @@ Partial Public Class RenameForm
                                                 If My.Settings.FileExist = 2 Then
                                                     My.Computer.FileSystem.MoveFile(DataGridView1(0, I).ToolTipText, Path.GetDirectoryName(DataGridView1(0, I).ToolTipText) + "\" + newName + ".apk", True)
                                                 Else
-                                                    My.Computer.FileSystem.MoveFile(DataGridView1(0, I).ToolTipText, Path.GetDirectoryName(DataGridView1(0, I).ToolTipText) + "\" + newName + ".apk", Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                                                    ' The program asks itself (the shell's question of UIOption.AllDialogs does not come on Mono); No keeps both files.
+                                                    If My.Computer.FileSystem.FileExists(Path.GetDirectoryName(DataGridView1(0, I).ToolTipText) + "\" + newName + ".apk") AndAlso Me.Invoke(New Func(Of MsgBoxResult)(Function() MsgBox(ReplaceToolStripMenuItem.Text + " " + newName + ".apk ?", MsgBoxStyle.YesNo, Text))) = MsgBoxResult.No Then Throw New IOException(newName)
+                                                    My.Computer.FileSystem.MoveFile(DataGridView1(0, I).ToolTipText, Path.GetDirectoryName(DataGridView1(0, I).ToolTipText) + "\" + newName + ".apk", True)
                                                 End If
 
                                                 DataGridView1(0, I).ToolTipText = Path.GetDirectoryName(DataGridView1(0, I).ToolTipText) + "\" + newName + ".apk"
@@ -206,13 +208,13 @@ Failure:
             If My.Settings.RenameSub Then
                 For Each listApk As IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(FolderApk.SelectedPath).GetFiles("*.apk", SearchOption.AllDirectories)
                     DataGridView1.Rows.Add()
-                    DataGridView1(0, DataGridView1.Rows.Count - 1).ToolTipText = listApk.DirectoryName + "\" + listApk.ToString
+                    DataGridView1(0, DataGridView1.Rows.Count - 1).ToolTipText = listApk.DirectoryName + "\" + listApk.Name
                     DataGridView1(0, DataGridView1.Rows.Count - 1).Value = Path.GetFileNameWithoutExtension(listApk.ToString)
                 Next
             Else
                 For Each listApk As IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(FolderApk.SelectedPath).GetFiles("*.apk", SearchOption.TopDirectoryOnly)
                     DataGridView1.Rows.Add()
-                    DataGridView1(0, DataGridView1.Rows.Count - 1).ToolTipText = FolderApk.SelectedPath + "\" + listApk.ToString
+                    DataGridView1(0, DataGridView1.Rows.Count - 1).ToolTipText = FolderApk.SelectedPath + "\" + listApk.Name
                     DataGridView1(0, DataGridView1.Rows.Count - 1).Value = Path.GetFileNameWithoutExtension(listApk.ToString)
                 Next
             End If
@@ -259,8 +261,8 @@ Failure:
         If Not BackgroundWorker1.IsBusy Then
             If DataGridView1.Rows.Count > 0 Then
                 RenameBTN.Enabled = True
+                previewBTN.Enabled = True
             End If
-            previewBTN.Enabled = RenameBTN.Enabled
         End If
     End Sub
     Private Sub OnGridRowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved

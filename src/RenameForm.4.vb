@@ -330,7 +330,7 @@ End_Label:
                             Me.DataGridView1.Rows.Add()
                             ' With recursion, files can sit in subfolders, so their own
                             ' DirectoryName is used instead of the chosen folder.
-                            Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).ToolTipText = fileInfo.DirectoryName & "\" & fileInfo.ToString
+                            Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).ToolTipText = fileInfo.DirectoryName & "\" & fileInfo.Name
                             Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).Value = System.IO.Path.GetFileNameWithoutExtension(fileInfo.ToString)
                         Next
                     Else
@@ -338,7 +338,7 @@ End_Label:
                         Dim fileInfo As System.IO.FileInfo
                         For Each fileInfo In fileList
                             Me.DataGridView1.Rows.Add()
-                            Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).ToolTipText = folderItem & "\" & fileInfo.ToString
+                            Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).ToolTipText = folderItem & "\" & fileInfo.Name
                             Me.DataGridView1.Item(0, Me.DataGridView1.Rows.Count - 1).Value = System.IO.Path.GetFileNameWithoutExtension(fileInfo.ToString)
                         Next
                     End If

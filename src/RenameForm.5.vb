@@ -128,10 +128,10 @@ Partial Public Class RenameForm
 
 
     Private Sub ShowRenameHelp(ByVal e As System.Object, ByVal o As System.EventArgs) Handles HelpToolStripMenuItem2.Click
+        ' ShowDialog throws on a form that is already visible, so any open instance is closed
+        ' first.
+        HelpForm.Close()
         With HelpForm
-            ' ShowDialog throws on a form that is already visible, so any open instance is closed
-            ' first.
-            .Close()
             .RightToLeft = Me.RightToLeft
             .HelpTXT.Text = GetLocalizedText("HelpTextManualVar", "")
             .Tag = "ManualRename Help"

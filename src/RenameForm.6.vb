@@ -103,6 +103,7 @@ Partial Public Class RenameForm
     End Sub
 
     Private Sub OnReplaceSpacesCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReplaceSpacesWithToolStripMenuItem.Click
+        ReplaceSpacesWithToolStripMenuItem.Checked = Not ReplaceSpacesWithToolStripMenuItem.Checked
         My.Settings.ReplaceSpace = ReplaceSpacesWithToolStripMenuItem.Checked
         My.Settings.Save()
     End Sub

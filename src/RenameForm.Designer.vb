@@ -380,7 +380,6 @@ Partial Class RenameForm
         '
         'ReplaceSpacesWithToolStripMenuItem
         '
-        Me.ReplaceSpacesWithToolStripMenuItem.CheckOnClick = True
         Me.ReplaceSpacesWithToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ReplaceSpaceTextBox})
         Me.ReplaceSpacesWithToolStripMenuItem.Name = "ReplaceSpacesWithToolStripMenuItem"
         Me.ReplaceSpacesWithToolStripMenuItem.Size = New System.Drawing.Size(226, 22)

@@ -31,6 +31,36 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub EveryHelpItemShowsItsText()
+        Dim shown As New List(Of String)
+        OnUi(Sub()
+                 StartProgram()
+                 Using t As New Timer With {.Interval = 100}
+                     AddHandler t.Tick, Sub()
+                                            For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                                                If TypeOf dialog Is HelpForm Then shown.Add(dialog.Tag & If(CType(dialog, HelpForm).HelpTXT.Text = "", " is empty", ""))
+                                                dialog.Close()
+                                            Next
+                                        End Sub
+                     t.Start()
+                     For Each item In {("RenameBTN", "RenameForm", "BackBTN", {"HelpToolStripMenuItem", "HelpToolStripMenuItem2", "HelpToolStripMenuItem1"}), ("CompareBTN", "CompareForm", "BackBTN", {"HelpToolStripMenuItem"}),
+                                       ("SearchBTN", "SearchForm", "BackBTN", {"HelpToolStripMenuItem"}), ("InstallBTN", "InstallForm", "BackBTN", {"HelpToolStripMenuItem"}), ("BackupBTN", "BackupForm", "Button1", {"HelpToolStripMenuItem"})}
+                         If Not AppForms.MainForm.Visible Then AppForms.MainForm.Show()
+                         Field(Of Button)(AppForms.MainForm, item.Item1).PerformClick()
+                         Dim target = Application.OpenForms(item.Item2)
+                         Assert.True(Pump(Function() target.Visible, 10))
+                         For Each helpItem In item.Item4
+                             Field(Of ToolStripMenuItem)(target, helpItem).PerformClick()
+                         Next
+                         Field(Of Button)(target, item.Item3).PerformClick()
+                         Assert.True(Pump(Function() AppForms.MainForm.Visible AndAlso Application.OpenForms(item.Item2) Is Nothing, 10), item.Item2)
+                     Next
+                 End Using
+             End Sub)
+        Assert.Equal({"Rename Help", "ManualRename Help", "Monitor Help", "Compare Help", "Search Help", "Install Help", "Backup Help"}, shown)
+    End Sub
+
+    <Fact>
     Public Sub DroppedApkGoesToTheListChosenByMainDragDrop()
         OnUi(Sub()
                  StartProgram()

@@ -121,6 +121,115 @@ Public Class RenameFormTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub FavouriteFolderRowsWithSubFoldersRename()
+        Dim folder = NewFolder("rename-favourite")
+        Dim subFolder = Directory.CreateDirectory(Path.Combine(folder, "sub")).FullName
+        TestApk.Make(folder, "a.apk", "org.example.notes", "Notes", "1.2", "3")
+        TestApk.Make(subFolder, "b.apk", "org.example.clock", "Clock", "2.0", "7")
+        OnUi(Sub()
+                 Dim f = Open("<Label> v<Version>")
+                 Settings.RenameSub = True
+                 f.ComboBox2.Items.Add(folder)
+                 f.ComboBox2.SelectedItem = folder
+                 f.ComboBox2.GetType().GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ComboBox2, {EventArgs.Empty})
+                 Settings.RenameSub = False
+                 f.DataGridView1.SelectAll()
+                 Click(f, f.RenameBTN)
+                 Assert.Equal({"Notes v1.2.apk"}, Names(folder))
+                 Assert.Equal({"Clock v2.0.apk"}, Names(subFolder))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AskChoiceAsksAndNoKeepsBothFiles()
+        Dim folder = NewFolder("rename-ask")
+        File.WriteAllText(Path.Combine(folder, "Notes v1.2.apk"), "other")
+        OnUi(Sub()
+                 Dim f = Open("<Label> v<Version>", TestApk.Make(folder, "x.apk", "org.example.notes", "Notes", "1.2", "3"))
+                 Dim asked = 0
+                 Dim t As New Timer With {.Interval = 50}
+                 AddHandler t.Tick, Sub()
+                                        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToList()
+                                            asked += 1 : box.DialogResult = DialogResult.No
+                                        Next
+                                    End Sub
+                 t.Start()
+                 Click(f, f.RenameBTN)
+                 t.Stop()
+                 Assert.Equal(1, asked)
+                 Assert.Equal({"Notes v1.2.apk", "x.apk"}, Names(folder))
+                 Assert.Equal("other", File.ReadAllText(Path.Combine(folder, "Notes v1.2.apk")))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceSpacesSwitchesOnAndIsKept()
+        Dim folder = NewFolder("rename-spaces")
+        OnUi(Sub()
+                 Dim f = Open("<Label> v<Version>", TestApk.Make(folder, "a.apk", "org.example.notes", "My Notes", "1.2", "3"))
+                 f.ReplaceSpaceTextBox.Text = "_"
+                 f.ReplaceSpacesWithToolStripMenuItem.PerformClick()
+                 Assert.True(Settings.ReplaceSpace)
+                 Click(f, f.RenameBTN)
+                 Assert.Equal({"My_Notes_v1.2.apk"}, Names(folder))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PreviewIsEnabledAfterRowsFromThePhone()
+        DeviceWindowsTests.Phones({"renamephone"})
+        TestApk.Make(Path.Combine(Environment.GetEnvironmentVariable("PHONE_HOME"), "renamephone", "fs", "sdcard"), "x.apk", "org.example.maps", "Maps", "3.1", "9")
+        OnUi(Sub()
+                 Dim f = Open("<Label>")
+                 Dim t As New Timer With {.Interval = 50}
+                 AddHandler t.Tick, Sub()
+                                        Dim explore = CType(Application.OpenForms("ExploreForm"), ExploreForm)
+                                        If explore Is Nothing OrElse Not explore.Visible Then Return
+                                        t.Stop()
+                                        explore.FolderList.SelectedItem = "sdcard"
+                                        explore.GetType().GetMethod("FolderList_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(explore, {explore.FolderList, EventArgs.Empty})
+                                        explore.addBTN.PerformClick()
+                                        explore.Close()
+                                    End Sub
+                 t.Start()
+                 f.FromPhoneBTN.PerformClick()
+                 Assert.Equal({"x", "True", "True"}, {f.DataGridView1.Item(0, 0).Value, f.RenameBTN.Enabled.ToString, f.previewBTN.Enabled.ToString})
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PreferenceShowsTheLoadedListAndSavesItBack()
+        Dim list = Path.Combine(NewFolder("rename-preference"), "manual.txt")
+        File.WriteAllLines(list, {"org.example.notes,My Notes"})
+        OnUi(Sub()
+                 Dim f = Open("<ManualLabel>")
+                 f.LoadToolStripMenuItem.Text = list
+                 Dim shown = 0
+                 Dim t As New Timer With {.Interval = 50}
+                 AddHandler t.Tick, Sub()
+                                        Dim m = AppForms.ManualRenameForm
+                                        If m.Visible Then
+                                            t.Stop()
+                                            shown = m.DataGridView1.Rows.Count
+                                            ' Saving an empty grid would open Save As instead.
+                                            If shown = 1 Then m.DataGridView1.Rows.Add("org.example.clock", "Clock") : m.SaveToolStripMenuItem.PerformClick()
+                                            m.Text = m.Text.TrimStart("*"c)
+                                            m.Close()
+                                        End If
+                                    End Sub
+                 t.Start()
+                 f.PreferenceToolStripMenuItem.PerformClick()
+                 Assert.Equal(1, shown)
+                 Assert.Equal({"org.example.notes,My Notes", "org.example.clock,Clock"}, File.ReadAllLines(list))
+                 f.Close()
+             End Sub)
+    End Sub
+
     ''' <summary>Does the click and closes the modal form it opens; true when that form was shown.</summary>
     Private Shared Function Shows(click As Action, name As String) As Boolean
         Dim seen = False
