@@ -129,9 +129,7 @@ Partial Public Class InstallForm
 
     End Sub
     Private Sub SaveAutoLoadInfoSetting(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoLoadInfoToolStripMenuItem.Click
-        ' CheckOnClick has toggled the check before this click on Windows, but Mono leaves an item with
-        ' sub-items unchanged: a check still equal to the saved setting is toggled here.
-        If AutoLoadInfoToolStripMenuItem.Checked = My.Settings.AutoLoadInfo Then AutoLoadInfoToolStripMenuItem.Checked = Not AutoLoadInfoToolStripMenuItem.Checked
+        AutoLoadInfoToolStripMenuItem.Checked = Not AutoLoadInfoToolStripMenuItem.Checked
         My.Settings.AutoLoadInfo = AutoLoadInfoToolStripMenuItem.Checked
         My.Settings.Save()
     End Sub

@@ -186,7 +186,6 @@ Partial Class InstallForm
         Me.LoadInfoToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
         Me.LoadInfoToolStripMenuItem.Text = "Load"
         'AutoLoadInfoToolStripMenuItem
-        Me.AutoLoadInfoToolStripMenuItem.CheckOnClick = True
         Me.AutoLoadInfoToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LoadfLessThanToolStripMenuItem, Me.AutoLoadValue, Me.LoadAllToolStripMenuItem})
         Me.AutoLoadInfoToolStripMenuItem.Name = "AutoLoadInfoToolStripMenuItem"
         Me.AutoLoadInfoToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
