@@ -32,9 +32,7 @@ Public Class BackupFormTests
                                If s IsNot Nothing Then s.doForAllCheck.Checked = True : s.appDataBTN.PerformClick()
                                Dim m = Application.OpenForms.OfType(Of MessageForm).FirstOrDefault(Function(x) x.Visible)
                                If m IsNot Nothing Then shown &= m.MessageBody.Text : If m.YesBTN.Visible Then m.YesBTN.PerformClick() Else m.Close()
-                               Dim d = Application.OpenForms.OfType(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso x.GetType().Name = "DialogForm")
-                               Dim fb = If(d Is Nothing, Nothing, TryCast(d.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(d), FolderBrowserDialog))
-                               If fb IsNot Nothing Then fb.SelectedPath = folder : d.DialogResult = DialogResult.OK
+                               AnswerFolderDialog(folder)
                            End Sub
         t.Start()
         Try

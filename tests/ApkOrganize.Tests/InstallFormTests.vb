@@ -42,11 +42,7 @@ Public Class InstallFormTests
     ''' <summary>Clicks Choose Folder and answers its dialog with the folder (on Mono a modal form holding the FolderBrowserDialog).</summary>
     Private Shared Sub ChooseFolder(f As InstallForm, folder As String)
         Using tm As New Timer With {.Interval = 50}
-            AddHandler tm.Tick, Sub()
-                                    Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal)
-                                    Dim dialog = TryCast(d?.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(d), FolderBrowserDialog)
-                                    If dialog IsNot Nothing Then dialog.SelectedPath = folder : d.DialogResult = DialogResult.OK
-                                End Sub
+            AddHandler tm.Tick, Sub() AnswerFolderDialog(folder)
             tm.Start()
             f.FolderBTN.PerformClick()
         End Using

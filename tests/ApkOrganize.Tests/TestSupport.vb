@@ -92,6 +92,13 @@ Friend Module TestSupport
         End Using
     End Sub
 
+    ''' <summary>Answers the folder dialog now shown (on Mono a modal form holding the FolderBrowserDialog) with the folder.</summary>
+    Friend Sub AnswerFolderDialog(folder As String)
+        Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+        Dim dialog = TryCast(d?.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(d), FolderBrowserDialog)
+        If dialog IsNot Nothing Then dialog.SelectedPath = folder : d.DialogResult = DialogResult.OK
+    End Sub
+
     ''' <summary>A fresh empty folder for one test.</summary>
     Friend Function NewFolder(name As String) As String
         Dim folder = Path.Combine(Path.GetTempPath(), "apkorganize-tests", name)
