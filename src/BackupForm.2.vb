@@ -371,7 +371,7 @@ BackupEnd:
                                                 ' zero-padded for column 6, as Load builds DateSort:
                                                 ' a time of 9:5:7 becomes 090507.
                                                 If libLine.Contains("|") Then
-                                                    libLine = String.Join("", libLine.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
+                                                    libLine = DateSortKey(libLine)
                                                 End If
                                                 Me.Invoke(_dataGridUpdater, {6, row, libLine})
                                             End If

@@ -234,10 +234,9 @@ Partial Public Class BackupForm
                             End If
                         End If
                     Next
-                    ' Newest first by DateSort, compared as text (Mono's column sort takes these digit
-                    ' keys for numbers and overflows). An exception anywhere in the scan stops it
-                    ' here, and the rows added so far are kept unsorted.
-                    DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(b.Cells("DateSort").Value, a.Cells("DateSort").Value)))
+                    ' Newest first by DateSort. An exception anywhere in the scan stops it here,
+                    ' and the rows added so far are kept unsorted.
+                    DataGridView1.Sort(ByDateSort(True))
                 Catch ex As Exception
 
                 End Try
@@ -304,7 +303,7 @@ Partial Public Class BackupForm
 
                     Try
 
-                        DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(b.Cells("DateSort").Value, a.Cells("DateSort").Value)))
+                        DataGridView1.Sort(ByDateSort(True))
                     Catch ex As Exception
 
                     End Try
@@ -445,7 +444,7 @@ Partial Public Class BackupForm
 
             End Try
             Try
-                DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(b.Cells("DateSort").Value, a.Cells("DateSort").Value)))
+                DataGridView1.Sort(ByDateSort(True))
             Catch ex As Exception
 
             End Try

@@ -217,7 +217,7 @@ Partial Public Class BackupForm
                             ' A value with "|" loses its separators and each one-digit part is
                             ' zero-padded, as Load builds DateSort. Other values are stored unchanged.
                             If ar.Contains("|") Then
-                                ar = String.Join("", ar.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
+                                ar = DateSortKey(ar)
                             End If
                             DataGridView1.Rows(i).Cells("DateSort").Value = ar
                         End If

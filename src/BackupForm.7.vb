@@ -107,10 +107,26 @@ Partial Public Class BackupForm
                     End If
                 End If
             Next
-            ' Newest first by DateSort as text, as Load lists them (column 1's date text does not sort).
-            Me.DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(b.Cells("DateSort").Value, a.Cells("DateSort").Value)))
+            ' Newest first by DateSort, as Load lists them (column 1's date text does not sort).
+            Me.DataGridView1.Sort(ByDateSort(True))
         End If
     End Sub
+
+    ''' <summary>
+    ''' The DateSort key of a backup's date line: separators dropped and each one-digit part
+    ''' zero-padded, so "2025/2/3 | 9:5:1" gives "20250203090501".
+    ''' </summary>
+    Private Shared Function DateSortKey(dateLine As String) As String
+        Return String.Join("", dateLine.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
+    End Function
+
+    ''' <summary>
+    ''' Orders rows by their DateSort keys compared as text (Mono's column sort takes these digit
+    ''' keys for numbers and overflows).
+    ''' </summary>
+    Private Shared Function ByDateSort(newestFirst As Boolean) As IComparer
+        Return Comparer(Of DataGridViewRow).Create(Function(a, b) If(newestFirst, -1, 1) * String.CompareOrdinal(a.Cells("DateSort").Value, b.Cells("DateSort").Value))
+    End Function
 
     Private Sub ChooseExportFolder(sender As Object, e As EventArgs) Handles ExportAPKToolStripMenuItem.Click
         If AutoConnect.IsBusy = False And rootAutoWorker.IsBusy = False Then

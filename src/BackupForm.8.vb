@@ -34,9 +34,9 @@ Partial Public Class BackupForm
             ' Column 1 is sorted by the DateSort column, which holds a digits-only key, rather
             ' than by the text shown in column 1.
             If _dateSortAscending = False Then
-                DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(a.Cells("DateSort").Value, b.Cells("DateSort").Value)))
+                DataGridView1.Sort(ByDateSort(False))
             Else
-                DataGridView1.Sort(Comparer(Of DataGridViewRow).Create(Function(a, b) String.CompareOrdinal(b.Cells("DateSort").Value, a.Cells("DateSort").Value)))
+                DataGridView1.Sort(ByDateSort(True))
             End If
             _dateSortAscending = Not _dateSortAscending
         End If
@@ -369,7 +369,7 @@ exit1:
                             ' zero-pads one-digit parts: "2025/2/3 | 9:05" becomes "202502030905".
                             ' Other values are stored unchanged, and DateSort compares them as text.
                             If bts.Contains("|") = True Then
-                                bts = String.Join("", bts.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
+                                bts = DateSortKey(bts)
                             End If
                             DataGridView1.Rows(k).Cells("DateSort").Value = bts
                         End If

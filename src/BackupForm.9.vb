@@ -93,7 +93,7 @@ Partial Public Class BackupForm
                                 ' parts, e.g. "11/2 | 3:44" becomes "11020344"; text without "|" is
                                 ' used unchanged.
                                 If StramString.Contains("|") = True Then
-                                    StramString = String.Join("", StramString.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
+                                    StramString = DateSortKey(StramString)
                                 End If
                                 DataGridView1.Rows(i).Cells("DateSort").Value = StramString
                             End If
@@ -157,7 +157,7 @@ Partial Public Class BackupForm
                     If Not StramString = Nothing Then
                         DataGridView1.Rows(i).Cells(1).Value = StramString
                         If StramString.Contains("|") = True Then
-                            StramString = String.Join("", StramString.Replace(" ", "").Split("/"c, "|"c, ":"c).Select(Function(p) If(p.Length = 1, "0" & p, p)))
+                            StramString = DateSortKey(StramString)
                         End If
                         DataGridView1.Rows(i).Cells("DateSort").Value = StramString
                     End If
