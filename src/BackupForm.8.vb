@@ -115,9 +115,9 @@ Partial Public Class BackupForm
                     ' Mid(Windir, 1, 2) keeps the drive, so "C:\Windows" gives
                     ' "C:\ProgramData\...". Old files are removed first so later FileExists checks
                     ' only see this run's results; a missing file is ignored.
-                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\apkOrganize.apk")
-                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt")
-                    My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Finish.txt")
+                    File.Delete(Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\apkOrganize.apk")
+                    File.Delete(Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\APKOrganize.txt")
+                    File.Delete(Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\Finish.txt")
                 Catch em As Exception
                 End Try
                 ' Each adb call starts a new cmd.exe from the same StartInfo, writes the command
@@ -154,8 +154,10 @@ Partial Public Class BackupForm
                     My.Computer.FileSystem.WriteAllBytes(Mid(Environ("Windir"), 1, 2) + "\ProgramData\ZENMEVEL\apkOrganize\apkOrganize.apk", ApkOrganize.AppResources.ApkOrganizeBytes(), False)
                 Catch
                     errflag = True
+                    sw.Close()
                     GoTo exit1
                 End Try
+                sw.Close()
                 p.Close()
                 p.Start()
                 sr = p.StandardOutput
@@ -321,7 +323,7 @@ pulled1:
                     manualStream.Close()
                     For k As Integer = 0 To DataGridView1.Rows.Count - 1
                         For m As Integer = 0 To manualLines.Count - 1
-                            If DataGridView1.Item(0, k).ToolTipText = Mid(manualLines(m), 1, InStr(manualLines(m), ",") - 1) Then
+                            If InStr(manualLines(m), ",") > 0 AndAlso DataGridView1.Item(0, k).ToolTipText = Mid(manualLines(m), 1, InStr(manualLines(m), ",") - 1) Then
                                 DataGridView1.Item(0, k).Value = Mid(manualLines(m), InStr(manualLines(m), ",") + 1)
                                 Exit For
                             End If
