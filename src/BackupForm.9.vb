@@ -62,6 +62,7 @@ Partial Public Class BackupForm
                     Loop
                     myProcess.WaitForExit()
                 Next
+                myProcess.Close()
                 ' The grid is rebuilt from the installed packages only, so rows for packages
                 ' missing on the device are removed.
                 DataGridView1.Rows.Clear()
@@ -75,7 +76,7 @@ Partial Public Class BackupForm
                     If My.Computer.FileSystem.DirectoryExists(My.Settings.BackupDirectory & "\" & DataGridView1.Rows(i).Cells(0).ToolTipText) Then
                         ' The folder's creation time is the default date; a second line in
                         ' APKOrganize.lib overrides it.
-                        DataGridView1.Rows(i).Cells(1).Value = My.Computer.FileSystem.GetDirectoryInfo(My.Settings.BackupDirectory & "\" & DataGridView1.Rows(i).Cells(0).Value).CreationTime().ToString
+                        DataGridView1.Rows(i).Cells(1).Value = My.Computer.FileSystem.GetDirectoryInfo(My.Settings.BackupDirectory & "\" & DataGridView1.Rows(i).Cells(0).ToolTipText).CreationTime().ToString
                         If My.Computer.FileSystem.FileExists(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, i).ToolTipText.ToString & "\APKOrganize.lib") Then
                             Dim myLibR As New System.IO.StreamReader(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, i).ToolTipText.ToString & "\APKOrganize.lib")
                             Dim StramString As String = Nothing
@@ -146,7 +147,7 @@ Partial Public Class BackupForm
         Next
         For i As Integer = 0 To DataGridView1.Rows.Count - 1
             If My.Computer.FileSystem.DirectoryExists(My.Settings.BackupDirectory & "\" & DataGridView1.Rows(i).Cells(0).ToolTipText) Then
-                DataGridView1.Rows(i).Cells(1).Value = My.Computer.FileSystem.GetDirectoryInfo(My.Settings.BackupDirectory & "\" & DataGridView1.Rows(i).Cells(0).Value).CreationTime().ToString
+                DataGridView1.Rows(i).Cells(1).Value = My.Computer.FileSystem.GetDirectoryInfo(My.Settings.BackupDirectory & "\" & DataGridView1.Rows(i).Cells(0).ToolTipText).CreationTime().ToString
                 If My.Computer.FileSystem.FileExists(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, i).ToolTipText.ToString & "\APKOrganize.lib") Then
                     Dim myStreamR As New System.IO.StreamReader(My.Settings.BackupDirectory & "\" & DataGridView1.Item(0, i).ToolTipText.ToString & "\APKOrganize.lib")
                     Dim StramString As String = Nothing
