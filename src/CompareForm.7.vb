@@ -44,7 +44,7 @@ Partial Public Class CompareForm
                         ' as their source, so a file is never moved onto itself.
                         If File2 <> "" And File1.ToLower <> File2.ToLower Then
                             My.Computer.FileSystem.MoveFile(File1, File2, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, FileIO.UICancelOption.DoNothing)
-                            MoveBTN.Tag += 1
+                            If Not My.Computer.FileSystem.FileExists(File1) And My.Computer.FileSystem.FileExists(File2) Then MoveBTN.Tag += 1
                         End If
                     End If
                 Else
@@ -325,6 +325,7 @@ Partial Public Class CompareForm
             e.SuppressKeyPress = True
             ' The search starts after the current selection and does not wrap. Reaching the end
             ' with no match clears the selection, and the next Enter starts again from the top.
+            If ResultList.SelectedIndex = ResultList.Items.Count - 1 Then ResultList.SelectedIndex = -1 : Exit Sub
             For i = ResultList.SelectedIndex + 1 To ResultList.Items.Count - 1
                 ' InStr with CompareMethod.Text ignores case and returns 0 when the text is not
                 ' found.
