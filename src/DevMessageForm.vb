@@ -168,9 +168,11 @@ Public Class DevMessageForm
                                         ' empty but is still added.
                                         If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Message\" & .Name & ".jpg") Then
                                             Try
-                                                Dim myimage As System.IO.FileStream = System.IO.File.OpenRead(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Message\" & .Name & ".jpg")
-                                                .Image = Image.FromStream(myimage)
-                                                myimage.Close()
+                                                Using myimage As System.IO.FileStream = System.IO.File.OpenRead(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Message\" & .Name & ".jpg")
+                                                    Using img As Image = Image.FromStream(myimage)
+                                                        .Image = New Bitmap(img)
+                                                    End Using
+                                                End Using
                                             Catch ex As Exception
                                             End Try
 
