@@ -27,6 +27,7 @@ Public Class DeviceClass
         End With
         Dim processOutput As StreamReader = processKill.StandardOutput
         Dim processInput As StreamWriter = processKill.StandardInput
+        processInput.Close()
         processKill.Close()
         processKill.Start()
         processOutput = processKill.StandardOutput
@@ -74,6 +75,7 @@ Public Class DeviceClass
             End With
             Dim processOutput As StreamReader = processConnect.StandardOutput
             Dim processInput As StreamWriter = processConnect.StandardInput
+            processInput.Close()
             processConnect.Close()
             processConnect.Start()
             processOutput = processConnect.StandardOutput
@@ -113,6 +115,7 @@ Public Class DeviceClass
         End With
         Dim processOutput As StreamReader = processDisconnect.StandardOutput
         Dim processInput As StreamWriter = processDisconnect.StandardInput
+        processInput.Close()
         processDisconnect.Close()
         processDisconnect.Start()
         processOutput = processDisconnect.StandardOutput
@@ -211,6 +214,7 @@ Public Class DeviceClass
         End With
         Dim processOutput As StreamReader = processPush.StandardOutput
         Dim processInput As StreamWriter = processPush.StandardInput
+        processInput.Close()
         Dim mkdir As String = ""
         If targetAddress <> "" Then
             If targetAddress.Contains("/") Then
@@ -248,6 +252,7 @@ Public Class DeviceClass
         End With
         Dim processOutput As StreamReader = processPull.StandardOutput
         Dim processInput As StreamWriter = processPull.StandardInput
+        processInput.Close()
         If Not My.Computer.FileSystem.DirectoryExists((IO.Path.GetDirectoryName(targetAddress))) Then
             Try
                 My.Computer.FileSystem.CreateDirectory(IO.Path.GetDirectoryName(targetAddress))
@@ -326,6 +331,7 @@ Public Class DeviceClass
         End With
         Dim processOutput As StreamReader = processKill.StandardOutput
         Dim processInput As StreamWriter = processKill.StandardInput
+        processInput.Close()
         processKill.Close()
         processKill.Start()
         processOutput = processKill.StandardOutput
@@ -346,7 +352,7 @@ Public Class DeviceClass
             processKill.Start()
             processOutput = processKill.StandardError
             processInput = processKill.StandardInput
-            processInput.WriteLine("adb shell " & Chr(34) & "kill $(ps | grep " & PackageName & " | awk '{ print $2 }')" & Chr(34))
+            processInput.WriteLine("adb -s " & deviceSerial & " shell " & Chr(34) & "kill $(ps | grep " & PackageName & " | awk '{ print $2 }')" & Chr(34))
             processInput.WriteLine("exit")
             Do Until processOutput.EndOfStream
                 Dim output = processOutput.ReadLine()
@@ -370,6 +376,7 @@ Public Class DeviceClass
         End With
         Dim processOutput As StreamReader = processList.StandardOutput
         Dim processInput As StreamWriter = processList.StandardInput
+        processInput.Close()
         folderList.Clear()
         Do
             If Not commandNotFound Then
@@ -448,6 +455,7 @@ Public Class DeviceClass
         End With
         Dim processOutput As StreamReader = processList.StandardOutput
         Dim processInput As StreamWriter = processList.StandardInput
+        processInput.Close()
         folderList.Clear()
         Do
             If Not commandNotFound Then
@@ -479,8 +487,12 @@ Public Class DeviceClass
                                 End If
                             End If
                         Else
-                            If output.StartsWith("- ") Then
-                                folderList.Add(Mid(output, 3))
+                            If Not output.Trim.Length = 0 And Not output.EndsWith("/") Then
+                                If Not output.StartsWith("(c)") And Not output.EndsWith("reserved.") Then
+                                    If Not output.StartsWith("Microsoft Windows") And Not output.EndsWith("]") Then
+                                        folderList.Add(output)
+                                    End If
+                                End If
                             End If
                         End If
                     End If
@@ -569,16 +581,16 @@ Public Class DeviceClass
                 End If
                 If devicePhoneModel <> "" And devicePhoneManufacturer <> "" Then Exit While
             End While
-            If devicePhoneModel = "" And devicePhoneManufacturer = "" Then Return ""
-            deviceName = devicePhoneManufacturer + " " + devicePhoneModel
-            deviceName = LTrim(deviceName)
-            deviceName = RTrim(deviceName)
             read.Close()
             Try
                 My.Computer.FileSystem.DeleteFile(SourceDeviceFullAddress)
             Catch ex As Exception
 
             End Try
+            If devicePhoneModel = "" And devicePhoneManufacturer = "" Then Return ""
+            deviceName = devicePhoneManufacturer + " " + devicePhoneModel
+            deviceName = LTrim(deviceName)
+            deviceName = RTrim(deviceName)
         Else
             Return ""
         End If
@@ -586,7 +598,7 @@ Public Class DeviceClass
     End Function
     Public Shared Function UnInstallAPK(ByVal PackageName As String, ByVal deviceSerial As String)
         Dim status As Boolean = False
-        Dim install As String = "adb uninstall "
+        Dim install As String = If(deviceSerial <> "", "adb -s " & deviceSerial & " uninstall ", "adb uninstall ")
         Dim pro As New Process()
         With pro
             .StartInfo.CreateNoWindow = True
