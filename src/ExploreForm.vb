@@ -207,8 +207,8 @@ Public Class ExploreForm
                 Dim listing1 As New List(Of String)
                 While Not adbnr.EndOfStream
                     Dim dummy As String = adbnr.ReadLine()
-                    ' A device whose ls rejects -p gets the -F listing instead. Each failure
-                    ' switches ls1ok and jumps to the other form.
+                    ' A device whose ls rejects -p gets the -F listing instead. A -p failure
+                    ' switches ls1ok and jumps to the -F form; a -F failure ends the listing.
                     If dummy.StartsWith("ls: Unknown option ") Then
                         ls1ok = True
                         GoTo 1
@@ -242,7 +242,7 @@ Public Class ExploreForm
                         Dim dummy As String = adbnr.ReadLine()
                         If dummy.StartsWith("ls: Unknown option ") Then
                             ls1ok = False
-                            GoTo 2
+                            Exit While
                         Else
                             ' ls -F marks a folder with "d ", a link to a folder with "ld " and a
                             ' file with "- ". "- app.apk" shows as "app".
@@ -370,6 +370,8 @@ Public Class ExploreForm
         psi.Start()
         adbnr = psi.StandardOutput
         adbnw = psi.StandardInput
+        adbnw.WriteLine("exit")
+        psi.WaitForExit()
         ' Uses whichever ls form worked before.
         If ls1ok Then
             GoTo Line1
