@@ -80,6 +80,7 @@ Public Class FavoriteFoldersForm
             ListBox1.Items(previous) = selectedItem
             ListBox1.Items(index) = previousItem
             ListBox1.SelectedIndex = previous
+            If Not Text.StartsWith("*") Then Text = "*" & Text
         Catch ex As Exception
         End Try
     End Sub
@@ -95,6 +96,7 @@ Public Class FavoriteFoldersForm
             ListBox1.Items(next_Renamed) = selectedItem
             ListBox1.Items(index) = nextItem
             ListBox1.SelectedIndex = next_Renamed
+            If Not Text.StartsWith("*") Then Text = "*" & Text
         Catch ex As Exception
         End Try
     End Sub
