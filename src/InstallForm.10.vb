@@ -19,7 +19,7 @@ Partial Public Class InstallForm
                     ' row's full path, which is held in the tooltip, and the text after it becomes
                     ' the shown name. For example, "C:\a.apk,My App" renames that row to "My App".
                     ' Only the first matching line is used for each row.
-                    If DataGridView1.Item(1, i).ToolTipText = Mid(lines(j), 1, InStr(lines(j), ",") - 1) Then
+                    If InStr(lines(j), ",") > 0 AndAlso DataGridView1.Item(1, i).ToolTipText = Mid(lines(j), 1, InStr(lines(j), ",") - 1) Then
                         DataGridView1.Item(1, i).Value = Mid(lines(j), InStr(lines(j), ",") + 1)
                         Exit For
                     End If
