@@ -76,12 +76,13 @@ Partial Public Class InstallForm
 
 
     Private Sub SaveAutoLoadValue(sender As Object, e As EventArgs) Handles AutoLoadInfoToolStripMenuItem.DropDownClosed
-        If IsNumeric(AutoLoadValue.Text) Then
+        Dim iAutoLoad As Integer
+        If IsNumeric(AutoLoadValue.Text) AndAlso Integer.TryParse(AutoLoadValue.Text, iAutoLoad) Then
             ' A negative entry is saved as 0, so "-5" becomes 0.
             If AutoLoadValue.Text < 0 Then AutoLoadValue.Text = 0
             My.Settings.AutoLoadValue = Convert.ToInt32(AutoLoadValue.Text)
         Else
-            ' Non-numeric text is replaced with 0 before saving.
+            ' Text that is not a whole number is replaced with 0 before saving.
             AutoLoadValue.Text = 0
             My.Settings.AutoLoadValue = Convert.ToInt32(AutoLoadValue.Text)
         End If
@@ -305,9 +306,9 @@ Partial Public Class InstallForm
                 ' the package and field 5 as the activity.
                 Dim sInf() = RenameClass.Rename(DataGridView1.SelectedRows(0).Cells(1).ToolTipText).ToString.Split("|")
                 ' Only a package and activity made of letters, digits, dots and underscores reach
-                ' the command line below; anything else, or an empty field 5, is reported as not
-                ' launchable.
-                If sInf(5) = "" OrElse Not Regex.IsMatch(sInf(2) & "/" & sInf(5), "^[A-Za-z0-9._]+/[A-Za-z0-9._]+$") Then
+                ' the command line below; anything else, or an empty or missing field 5, is reported
+                ' as not launchable.
+                If sInf.Length < 6 OrElse sInf(5) = "" OrElse Not Regex.IsMatch(sInf(2) & "/" & sInf(5), "^[A-Za-z0-9._]+/[A-Za-z0-9._]+$") Then
                     ShowMessageDialog(Me.Text, GetLocalizedText("NotLaunchable", "It is not launchable"))
                 Else
                     Dim isInstalled As Boolean = False
@@ -353,6 +354,7 @@ Partial Public Class InstallForm
         Else
             ShowMessageDialog(Me.Text, GetLocalizedText("WaitConnect", "Please wait"))
         End If
+        TheAdb.Dispose()
     End Sub
 
 
@@ -377,6 +379,8 @@ Partial Public Class InstallForm
             Dim inputD As StreamWriter = TheAdb.StandardInput
             ' Errors while starting cmd or writing the command are swallowed by the Catch below.
             inputD.WriteLine("adb kill-server")
+            inputD.WriteLine("exit")
+            inputD.Close()
             TheAdb.Close()
 
         Catch ex As Exception
