@@ -136,6 +136,7 @@ lb:     For i = 1 To 3
         cmdProcess1.StartInfo.RedirectStandardOutput = True
         cmdProcess1.StartInfo.StandardOutputEncoding = Encoding.UTF8
         cmdProcess1.StartInfo.UseShellExecute = False
+        If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk") Then My.Computer.FileSystem.DeleteFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk")
         ' A tooltip starting with "Phone/" marks a file on the device, which is pulled over adb;
         ' other paths are copied locally.
         If DataGridView1(1, GetInfoList.Items.Item(0)).ToolTipText.StartsWith("Phone/") Then
@@ -155,6 +156,7 @@ lb:     For i = 1 To 3
                 strout1.ReadLine()
             End While
             cmdProcess1.WaitForExit()
+            cmdProcess1.Close()
         Else
             If My.Computer.FileSystem.FileExists(DataGridView1(1, GetInfoList.Items.Item(0)).ToolTipText) Then
                 Try
@@ -204,7 +206,7 @@ lb:     For i = 1 To 3
                 End If
                 If InStr(line1, "versionName='") > 0 Then
                     _searchText = Mid(line1, InStr(line1, "versionName='") + 13)
-                    _searchText = Mid(_searchText, 1, _searchText.Length - 1)
+                    _searchText = Mid(_searchText, 1, InStr(_searchText, "'") - 1)
                 End If
 
 
@@ -229,7 +231,7 @@ lb:     For i = 1 To 3
             DataGridView1(2, GetInfoList.Items.Item(0)).Value = _connectedDevice
             DataGridView1(3, GetInfoList.Items.Item(0)).Value = _appLabel
             DataGridView1(4, GetInfoList.Items.Item(0)).Value = _searchText
-            DataGridView1(5, GetInfoList.Items.Item(0)).Value = FormatFileSize(My.Computer.FileSystem.GetFileInfo(DataGridView1(1, GetInfoList.Items.Item(0)).ToolTipText).Length.ToString)
+            DataGridView1(5, GetInfoList.Items.Item(0)).Value = FormatFileSize(My.Computer.FileSystem.GetFileInfo(If(DataGridView1(1, GetInfoList.Items.Item(0)).ToolTipText.StartsWith("Phone/"), Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk", DataGridView1(1, GetInfoList.Items.Item(0)).ToolTipText)).Length.ToString)
             Try
 
                 ' Clearing "res" first stops an icon from an earlier package being shown for this
@@ -247,7 +249,9 @@ lb:     For i = 1 To 3
                     Dim img As Image
 
                     Using vvv As Stream = File.OpenRead(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\" & _iconName)
-                        img = Image.FromStream(vvv)
+                        Using srcImg As Image = Image.FromStream(vvv)
+                            img = New Bitmap(srcImg)
+                        End Using
                     End Using
 
 
