@@ -20,7 +20,7 @@ Partial Public Class InstallForm
         adbTemPullCMD.StartInfo.StandardOutputEncoding = System.Text.Encoding.UTF8 'Output encoding
         adbTemPullCMD.StartInfo.UseShellExecute = False
 
-        Dim installCMD As String = "adb -s " & DeviceClass.deviceSerial & " install "
+        Dim installCMD As String = If(DeviceClass.deviceSerial = "", "adb install ", "adb -s " & DeviceClass.deviceSerial & " install ")
         If ReinstallTheAppKeepingItsDataToolStripMenuItem.Checked = True Then
             installCMD = installCMD & "-r "
         End If
@@ -79,12 +79,14 @@ Partial Public Class InstallForm
                                 Dim adbTemPullReader As System.IO.StreamReader = adbTemPullCMD.StandardOutput
                                 Dim adbTemPullWriter As System.IO.StreamWriter = adbTemPullCMD.StandardInput
                                 successT = 0
+                                deviceTest = "Not Found"
                                 adbTemPullWriter.WriteLine("adb devices")
                                 adbTemPullWriter.WriteLine("exit")
                                 While Not adbTemPullReader.EndOfStream
                                     Dim testP As String = adbTemPullReader.ReadLine()
                                     If testP.EndsWith("device") Then
                                         successT = successT + 1
+                                        deviceTest = testP
                                     End If
                                     If testP.EndsWith("exit") Then Exit While
                                 End While
@@ -111,7 +113,7 @@ Partial Public Class InstallForm
                                     adbCMD.Start()
                                     Dim outputReader As System.IO.StreamReader = adbCMD.StandardOutput
                                     Dim inputWriter As System.IO.StreamWriter = adbCMD.StandardInput
-                                    inputWriter.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & """" & Mid(DataGridView1.Item(1, rowIndex).ToolTipText, 6).Replace("""", "") & """ " & """" & tempDir & """")
+                                    inputWriter.WriteLine(If(DeviceClass.deviceSerial = "", "adb", "adb -s " & DeviceClass.deviceSerial) & " pull " & """" & Mid(DataGridView1.Item(1, rowIndex).ToolTipText, 6).Replace("""", "") & """ " & """" & tempDir & """")
                                     inputWriter.WriteLine("exit")
                                     While Not outputReader.EndOfStream
                                         outputReader.ReadLine()
@@ -152,6 +154,7 @@ Partial Public Class InstallForm
                                         Dim inputWriter As System.IO.StreamWriter = adbTemPullCMD.StandardInput
 
                                         inputWriter.WriteLine("aapt d badging " & """" & tempDir & """") 'info to screen
+                                        inputWriter.WriteLine("exit")
 
                                         outputReader.ReadLine()
                                         outputReader.ReadLine()
@@ -190,7 +193,7 @@ Partial Public Class InstallForm
                                                 appPermission = Mid(outStr, InStr(outStr, ":'", CompareMethod.Binary) + 2)
                                                 appPermission = Mid(appPermission, 1, InStr(appPermission, "'", CompareMethod.Binary) - 1)
                                                 _logEntries.Add(appPermission)
-                                                If installConfirm = False Then
+                                                If installConfirm = False AndAlso Not IsNothing(confirmApp) Then
                                                     For Each v In confirmApp
                                                         If appPermission = v Then installConfirm = True
                                                     Next
