@@ -114,8 +114,12 @@ Partial Public Class InstallForm
                 If My.Settings.FastPushNotif Then
                     Dim ver As String = ""
                     Dim FastPushPath As String = ""
-                    FastPushPath = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\ZENMEVEL\FastPush\", True).GetValue("Path").ToString
-                    ver = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\ZENMEVEL\FastPush\", True).GetValue("Version").ToString
+                    Using FastPushKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\ZENMEVEL\FastPush\", True)
+                        If FastPushKey IsNot Nothing Then
+                            FastPushPath = FastPushKey.GetValue("Path").ToString
+                            ver = FastPushKey.GetValue("Version").ToString
+                        End If
+                    End Using
                     If My.Computer.FileSystem.FileExists(FastPushPath) Then
                         ' The whole argument is one quoted string with fields separated by "|":
                         ' the tag, the title, the APK count and the notice text.
