@@ -36,6 +36,7 @@ Partial Public Class InstallForm
                 ' The marker line comes back through cmd after the adb devices output, so the loop
                 ' below can stop without waiting for the stream to close.
                 oStreamWriter.WriteLine("ZENMEVEL")
+                oStreamWriter.WriteLine("exit")
 
                 While Not oStreamReader.EndOfStream
                     Dim m As String = oStreamReader.ReadLine()
@@ -55,6 +56,7 @@ Partial Public Class InstallForm
             Else
                 ' With a serial already chosen, the device query is skipped and this line just
                 ' passes the "device" check below.
+                oStreamWriter.WriteLine("exit")
                 l = DeviceClass.deviceSerial & " device"
             End If
 
@@ -192,6 +194,8 @@ CheckDeviceCount:
             If count > 1 Then
                 DataGridView1.Tag = "MuchDevice"
             End If
+        Else
+            oStreamWriter.WriteLine("exit")
         End If
         P1.Close()
     End Sub
