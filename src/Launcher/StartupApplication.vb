@@ -23,8 +23,8 @@ Partial Friend Class MyApplication
         Dim MainName As String = MainForm.Name
 
         Try
-            ' Exit For stops at the first listed form found in OpenForms order, so at most one
-            ' flag is set per launch. Reading My.Forms.X.Name uses X's default instance and
+            ' Continue For moves on to the next open form, so every listed form that is open
+            ' sets its flag. Reading My.Forms.X.Name uses X's default instance and
             ' creates it if it does not exist yet.
             For Index = 0 To My.Application.OpenForms.Count - 1
                 If My.Application.OpenForms(Index).Name = My.Forms.InstallForm.Name Then
@@ -32,43 +32,43 @@ Partial Friend Class MyApplication
                     ' Despite its name, FormNotOpen is True when one of the listed forms is
                     ' already open. It stays False only when none of them is open.
                     FormNotOpen = True
-                    Exit For
+                    Continue For
                 End If
 
                 If My.Application.OpenForms(Index).Name = My.Forms.RenameForm.Name Then
                     RenameFormOpen = True
                     FormNotOpen = True
-                    Exit For
+                    Continue For
                 End If
 
                 If My.Application.OpenForms(Index).Name = My.Forms.CompareForm.Name Then
                     CompareFormOpen = True
                     FormNotOpen = True
-                    Exit For
+                    Continue For
                 End If
 
                 If My.Application.OpenForms(Index).Name = My.Forms.SearchForm.Name Then
                     SearchFormOpen = True
                     FormNotOpen = True
-                    Exit For
+                    Continue For
                 End If
 
                 If My.Application.OpenForms(Index).Name = My.Forms.MainForm.Name Then
                     MainFormOpen = True
                     FormNotOpen = True
-                    Exit For
+                    Continue For
                 End If
 
                 If My.Application.OpenForms(Index).Name = My.Forms.BackupForm.Name Then
                     BackupFormOpen = True
                     FormNotOpen = True
-                    Exit For
+                    Continue For
                 End If
 
                 If My.Application.OpenForms(Index).Name = My.Forms.HandleForm.Name Then
                     HandleFormOpen = True
                     FormNotOpen = True
-                    Exit For
+                    Continue For
                 End If
             Next
 
@@ -166,7 +166,7 @@ Partial Friend Class MyApplication
                                     ' A bare .apk path goes to the first open form in this order:
                                     ' install, rename, compare, backup. It is the only case that
                                     ' brings the running window to the front.
-                                    If e.CommandLine(0).EndsWith(".apk") Then
+                                    If e.CommandLine(0).EndsWith(".apk", System.StringComparison.OrdinalIgnoreCase) Then
                                         e.BringToForeground = True
                                         ' Errors in this branch are swallowed here, so the handler
                                         ' still continues to the monitor step at 248.
