@@ -11,14 +11,13 @@ Public Class MacAddressClass
         p.StartInfo.RedirectStandardOutput = True
         p.StartInfo.StandardOutputEncoding = System.Text.Encoding.UTF8
         p.StartInfo.UseShellExecute = False
-        p.Close()
         p.Start()
         Dim sOut As StreamReader = p.StandardOutput
         Dim sIN As StreamWriter = p.StandardInput
 
         ' arp separates MAC bytes with dashes, so colon-separated input is converted before
         ' matching.
-        macAddress = macAddress.Replace(":", "-")
+        macAddress = macAddress.Replace(":", "-").ToLower()
 
         'build commands
         sIN.WriteLine("arp -a")
@@ -38,6 +37,7 @@ Public Class MacAddressClass
             End If
         Loop
         p.WaitForExit()
+        p.Close()
         Return ip
     End Function
 
