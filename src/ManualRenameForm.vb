@@ -151,16 +151,16 @@ Public Class ManualRenameForm
 
             If Not NothingToolStripMenuItem.Text = Nothing And My.Computer.FileSystem.FileExists(NothingToolStripMenuItem.Text) Then
                 DataGridView1.Rows.Clear()
-                Dim str As New System.IO.StreamReader(NothingToolStripMenuItem.Text)
-                While Not str.EndOfStream
-                    Dim RLine As String = str.ReadLine
-                    If Not RLine = Nothing Then
-                        DataGridView1.Rows.Add()
-                        DataGridView1.Item(0, DataGridView1.Rows.Count - 1).Value = Mid(RLine, 1, InStr(RLine, ",") - 1)
-                        DataGridView1.Item(1, DataGridView1.Rows.Count - 1).Value = Mid(RLine, InStr(RLine, ",") + 1)
-                    End If
-                End While
-                str.Close()
+                Using str As New System.IO.StreamReader(NothingToolStripMenuItem.Text)
+                    While Not str.EndOfStream
+                        Dim RLine As String = str.ReadLine
+                        If Not RLine = Nothing AndAlso InStr(RLine, ",") > 0 Then
+                            DataGridView1.Rows.Add()
+                            DataGridView1.Item(0, DataGridView1.Rows.Count - 1).Value = Mid(RLine, 1, InStr(RLine, ",") - 1)
+                            DataGridView1.Item(1, DataGridView1.Rows.Count - 1).Value = Mid(RLine, InStr(RLine, ",") + 1)
+                        End If
+                    End While
+                End Using
                 DataGridView1.Sort(DataGridView1.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
             End If
             Me.Text = Me.Text.Replace("*", "")
@@ -251,16 +251,16 @@ Public Class ManualRenameForm
 
         If OpenFB.ShowDialog = Windows.Forms.DialogResult.OK Then
             DataGridView1.Rows.Clear()
-            Dim str As New System.IO.StreamReader(OpenFB.FileName)
-            While Not str.EndOfStream
-                Dim RLine As String = str.ReadLine
-                If Not RLine = Nothing Then
-                    DataGridView1.Rows.Add()
-                    DataGridView1.Item(0, DataGridView1.Rows.Count - 1).Value = Mid(RLine, 1, InStr(RLine, ",") - 1)
-                    DataGridView1.Item(1, DataGridView1.Rows.Count - 1).Value = Mid(RLine, InStr(RLine, ",") + 1)
-                End If
-            End While
-            str.Close()
+            Using str As New System.IO.StreamReader(OpenFB.FileName)
+                While Not str.EndOfStream
+                    Dim RLine As String = str.ReadLine
+                    If Not RLine = Nothing AndAlso InStr(RLine, ",") > 0 Then
+                        DataGridView1.Rows.Add()
+                        DataGridView1.Item(0, DataGridView1.Rows.Count - 1).Value = Mid(RLine, 1, InStr(RLine, ",") - 1)
+                        DataGridView1.Item(1, DataGridView1.Rows.Count - 1).Value = Mid(RLine, InStr(RLine, ",") + 1)
+                    End If
+                End While
+            End Using
 
             NothingToolStripMenuItem.Text = OpenFB.FileName
 
@@ -326,6 +326,7 @@ Public Class ManualRenameForm
     End Sub
 
     Private Sub DataGridView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DataGridView1.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
         For Each FSc In e.Data.GetData(DataFormats.FileDrop)
             If System.IO.Path.GetExtension(FSc).ToLower = ".apk" Then
                 Dim RenameData() As String = RenameClass.Rename(FSc.ToString).ToString.Split("|")
