@@ -263,7 +263,7 @@ Public Class MonitorForm
                         If InStr(My.Settings.MonitorPattern, "<ManualLabel>") > 0 Then
                             Dim result3 As String = Nothing
                             For i As Integer = 0 To Me.DirectoryFiles.Count - 1
-                                If Mid(Me.DirectoryFiles(i), 1, InStr(Me.DirectoryFiles(i), ",") - 1) = result(2) Then
+                                If InStr(Me.DirectoryFiles(i), ",") > 0 AndAlso Mid(Me.DirectoryFiles(i), 1, InStr(Me.DirectoryFiles(i), ",") - 1) = result(2) Then
                                     result3 = Mid(Me.DirectoryFiles(i), InStr(Me.DirectoryFiles(i), ",") + 1)
                                     Exit For
                                 End If
@@ -298,13 +298,13 @@ Public Class MonitorForm
 
             ElseIf System.IO.Path.GetExtension(DataGridView1.Item(0, 0).Value).ToLower = ".rar" Then 'Extract rar
                 If My.Settings.AutoExtract Then
-                    If My.Settings.ExcludeSize > 0 AndAlso My.Settings.ExcludeSize * 1024 * 1024 < My.Computer.FileSystem.GetFileInfo(DataGridView1.Item(0, 0).Value).Length Then
+                    If Not My.Computer.FileSystem.FileExists(DataGridView1.Item(0, 0).Value) OrElse (My.Settings.ExcludeSize > 0 AndAlso My.Settings.ExcludeSize * 1024 * 1024 < My.Computer.FileSystem.GetFileInfo(DataGridView1.Item(0, 0).Value).Length) Then
                     Else
                         Dim breakextract As Boolean = False
                         Dim cancel As Boolean = True
                         Dim Extracted As Boolean = False
                         Dim MoveFaild As Boolean = False
-                        Dim Afs As FileStream
+                        Dim Afs As FileStream = Nothing
                         Try
                             Afs = File.OpenRead(DataGridView1.Item(0, 0).Value)
                             Dim selectedEntries As List(Of RarArchiveEntry) = New List(Of RarArchiveEntry)()
@@ -346,8 +346,9 @@ Public Class MonitorForm
                                         End If
                                         If My.Settings.OverwriteExtract Then
                                             Try
-                                                If My.Computer.FileSystem.FileExists(My.Settings.MonitoringDirectory + "\" + entry.FilePath) Then
-                                                    My.Computer.FileSystem.DeleteFile(My.Settings.MonitoringDirectory + "\" + entry.FilePath)
+                                                Dim ExistingPath As String = My.Settings.MonitoringDirectory + "\" + If(My.Settings.ExtractWithFolder, entry.FilePath, System.IO.Path.GetFileName(entry.FilePath))
+                                                If My.Computer.FileSystem.FileExists(ExistingPath) Then
+                                                    My.Computer.FileSystem.DeleteFile(ExistingPath)
                                                 End If
                                             Catch ex As Exception
 
@@ -417,6 +418,7 @@ Public Class MonitorForm
                             End If
 
                         Catch ex As Exception
+                            If Afs IsNot Nothing Then Afs.Close()
                         End Try
                     End If
 
@@ -431,7 +433,7 @@ Public Class MonitorForm
                         Dim cancel As Boolean = True
                         Dim Extracted As Boolean = False
                         Dim MoveFaild As Boolean = False
-                        Dim Afs As FileStream
+                        Dim Afs As FileStream = Nothing
                         Try
                             Afs = File.OpenRead(DataGridView1.Item(0, 0).Value)
                             Dim selected As List(Of ZipEntry) = New List(Of ZipEntry)()
@@ -519,6 +521,7 @@ Public Class MonitorForm
                             End If
 
                         Catch ex As Exception
+                            If Afs IsNot Nothing Then Afs.Close()
                         End Try
                     End If
 
