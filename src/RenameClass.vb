@@ -47,7 +47,9 @@ Public Class RenameClass
             End If
             ' The old temp copy is already gone when this returns "".
             If Not My.Computer.FileSystem.FileExists(fileAddress) Then
-
+                p.Close()
+                sOut.Close()
+                sIN.Close()
                 Return ""
             End If
             My.Computer.FileSystem.CopyFile(fileAddress, Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk", True)
@@ -71,6 +73,9 @@ Public Class RenameClass
             ' An empty line right after a line starting with the ADBpath prompt returns just the
             ' temp file name, not the pipe-joined fields.
             If adbfound = True And aaa = Nothing Then
+                p.Close()
+                sOut.Close()
+                sIN.Close()
                 Return Path.GetFileName(fileAddress)
             Else
                 adbfound = False
@@ -87,9 +92,10 @@ Public Class RenameClass
 
             ' get the versionName
             If InStr(aaa, "versionName='") > 0 Then
-                ' Keeps everything after versionName=' to the end of the line. The quotes are then
-                ' removed, e.g. "versionName='1.2'" gives "1.2".
+                ' Keeps the text after versionName=' up to and including its closing quote. The
+                ' quotes are then removed, e.g. "versionName='1.2'" gives "1.2".
                 ver = Mid(aaa, InStr(aaa, "versionName='") + Len("versionName='"))
+                ver = Mid(ver, 1, InStr(ver, "'"))
                 ver = ver.Replace("'", "")
                 ' RemoveStringVersion keeps only digits and dots, e.g. "v1.2-beta" gives "1.2".
                 ' Otherwise vversion drops only a leading v or V.
@@ -206,11 +212,14 @@ Public Class RenameClass
         ' Fields that were never seen are Nothing and compare equal to "". The launch activity is
         ' not part of this check.
         If (appLabel = "") And appLabelEn = "" And packageId = "" And ver = "" And ver_code = "" Then
+            p.Close()
+            sOut.Close()
+            sIN.Close()
             Return ""
         Else
             Dim newName As Object = appLabel & "|" & appLabelEn & "|" & packageId & "|" & ver & "|" & ver_code & "|" & launchActivityName
 
-            ' The process and its streams are closed only on this path.
+            ' The process and its streams are closed on this path too.
             p.Close()
 
             sOut.Close()
