@@ -37,8 +37,10 @@ Partial Public Class RenameForm
             For i As Integer = 0 To DataGridView1.Rows.Count - 1
                 If Not _cancelRequested Then
                     ' Each row gets a fresh cmd shell, because the "exit" written after a pull
-                    ' ends it. Close frees the previous run before Start reuses the same Process
-                    ' object.
+                    ' ends it. Closing the previous streams ends a shell that got no "exit", and
+                    ' Close frees the previous run before Start reuses the same Process object.
+                    If _adbInput IsNot Nothing Then _adbInput.Close()
+                    If _adbOutput IsNot Nothing Then _adbOutput.Close()
                     _adbProcess.Close()
                     _adbProcess.Start()
                     'open a stream for writing/reading
@@ -121,7 +123,7 @@ Partial Public Class RenameForm
                                         ' comma and matched on the package name. The first match
                                         ' wins. For example, "com.example.app,My App" gives "My
                                         ' App".
-                                        If Mid$(_manualLabels(j), 1, InStr(_manualLabels(j), ",") - 1) = SplitResult(2) Then
+                                        If InStr(_manualLabels(j), ",") > 0 AndAlso Mid$(_manualLabels(j), 1, InStr(_manualLabels(j), ",") - 1) = SplitResult(2) Then
                                             ManualLabel = Mid$(_manualLabels(j), InStr(_manualLabels(j), ",") + 1)
                                             Exit For
                                         End If
@@ -152,8 +154,9 @@ End_Label:
                 End If
             Next
             _adbInput.Close()
+            _adbOutput.Close()
         Else
-            previewBTN.Enabled = False
+            Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub() previewBTN.Enabled = False))
             ShowMessage(Me.Text, "aapt.exe not found!")
         End If
     End Sub
@@ -277,7 +280,7 @@ End_Label:
             Me.DataGridView1.Enabled = True
             ADBWirelessToolStripMenuItem.Enabled = True
             Me.RenameBTN.Enabled = True
-            Me.previewBTN.Enabled = True
+            Me.previewBTN.Enabled = My.Computer.FileSystem.FileExists(My.Settings.ADBpath & "\aapt.exe")
             Me.AddApkBTN.Enabled = True
             Me.chooseFolderBTN.Enabled = True
             Me.GoToToolStripMenuItem.Enabled = True
