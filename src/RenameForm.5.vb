@@ -9,20 +9,23 @@ Partial Public Class RenameForm
                 .DataGridView1.Rows.Clear()
                 Dim SR As New StreamReader(LoadToolStripMenuItem.Text)
                 Dim SLine As String
-                While SR.EndOfStream = False
-                    SLine = SR.ReadLine
-                    ' In VB a string compared with Nothing is treated as "", so blank lines add no
-                    ' row.
-                    If SLine <> Nothing Then
-                        .DataGridView1.Rows.Add()
-                        ' Each non-empty line is split at its first comma, so "old,new" becomes
-                        ' "old" and "new", and "a,b,c" becomes "a" and "b,c".
-                        .DataGridView1(0, .DataGridView1.Rows.Count - 1).Value = Mid(SLine, 1, InStr(SLine, ",") - 1)
-                        .DataGridView1(1, .DataGridView1.Rows.Count - 1).Value = Mid(SLine, InStr(SLine, ",") + 1)
-                    End If
+                Try
+                    While SR.EndOfStream = False
+                        SLine = SR.ReadLine
+                        ' In VB a string compared with Nothing is treated as "", so blank lines and
+                        ' lines without a comma add no row.
+                        If SLine <> Nothing AndAlso InStr(SLine, ",") > 0 Then
+                            .DataGridView1.Rows.Add()
+                            ' Each line is split at its first comma, so "old,new" becomes
+                            ' "old" and "new", and "a,b,c" becomes "a" and "b,c".
+                            .DataGridView1(0, .DataGridView1.Rows.Count - 1).Value = Mid(SLine, 1, InStr(SLine, ",") - 1)
+                            .DataGridView1(1, .DataGridView1.Rows.Count - 1).Value = Mid(SLine, InStr(SLine, ",") + 1)
+                        End If
 
-                End While
-                SR.Close()
+                    End While
+                Finally
+                    SR.Close()
+                End Try
                 ' Selected files are appended after the loaded list entries. Both columns start as
                 ' the bare file name, taken from the full path kept in the tooltip.
                 For i As Integer = 0 To DataGridView1.Rows.Count - 1
