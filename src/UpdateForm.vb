@@ -15,9 +15,17 @@ Public Class UpdateForm
     Private buttons() As Button
     Private pictureBoxes() As PictureBox
     Private checkBoxes() As CheckBox
+    Private loadedImages As New List(Of Image)
 
     Private Sub UpdateForm_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
+    End Sub
+
+    Private Sub UpdateForm_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+        For Each img As Image In loadedImages
+            img.Dispose()
+        Next
+        loadedImages.Clear()
     End Sub
     Private Sub UpdateForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Mid(..., 1, 2) keeps the drive part of the Windows folder, so "C:\Windows" gives
@@ -169,8 +177,11 @@ Public Class UpdateForm
                                             Try
 
                                                 ' Image.FromFile keeps the file open until the image
-                                                ' is disposed.
-                                                .Image = Image.FromFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Message\" & .Name & ".jpg")
+                                                ' is disposed, so a copy is shown instead.
+                                                Using img As Image = Image.FromFile(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\Message\" & .Name & ".jpg")
+                                                    .Image = New Bitmap(img)
+                                                End Using
+                                                loadedImages.Add(.Image)
                                             Catch ex As Exception
 
                                             End Try
@@ -181,6 +192,7 @@ Public Class UpdateForm
 
                                 End Try
                         End Select
+                        Exit For
                     Next
                 Next
             Next
@@ -272,9 +284,12 @@ Public Class UpdateForm
     Private Sub CheckBox_CheckChanged(e As Object, o As EventArgs)
         Dim sender As CheckBox = e
         If sender.Checked Then
-            ' Only checking stores anything. Unchecking leaves the stored title in place, and Save
+            ' Checking stores the title, unchecking clears it, and Save
             ' persists it across runs.
             My.Settings.DontUpdate = Tag
+            My.Settings.Save()
+        Else
+            My.Settings.DontUpdate = Nothing
             My.Settings.Save()
         End If
     End Sub
