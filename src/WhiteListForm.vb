@@ -53,7 +53,10 @@ Public Class WhiteListForm
             For Each ctl As Control In Me.Controls
                 If ctl.GetType = GetType(TableLayoutPanel) Then
                     For Each ctl2 As Control In ctl.Controls
-                        ctl2.Text = xmllanguage.DocumentElement.Item(Me.Name).Item(ctl2.Name).InnerText
+                        Try
+                            ctl2.Text = xmllanguage.DocumentElement.Item(Me.Name).Item(ctl2.Name).InnerText
+                        Catch ex As Exception
+                        End Try
                     Next
                 ElseIf ctl.GetType = GetType(MenuStrip) Then
                     ' Translation covers menu items up to four levels deep.
