@@ -202,7 +202,7 @@ Partial Class WirelessForm
         'PortText
         '
         Me.PortText.Location = New System.Drawing.Point(217, 203)
-        Me.PortText.MaxLength = 4
+        Me.PortText.MaxLength = 5
         Me.PortText.Name = "PortText"
         Me.PortText.Size = New System.Drawing.Size(40, 20)
         Me.PortText.TabIndex = 4
