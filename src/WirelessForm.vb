@@ -3,7 +3,7 @@ Imports System.Xml
 
 Public Class WirelessForm
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        On Error Resume Next
+        On Error GoTo ConnectFailed
         Dim IsMacAddress As Boolean = False
         ' Nothing happens, not even a message, unless the chosen mode has non-empty input. In IP
         ' mode only the first octet is checked.
@@ -87,10 +87,14 @@ Public Class WirelessForm
                     Loop
                     UnableConnectProcess.WaitForExit()
                 End If
+                UnableConnectProcess.Close()
             Else
                 ShowMessage(Me.Text, LocalText("ConnectWaitVar", "Please wait"))
             End If
         End If
+        Exit Sub
+ConnectFailed:
+        ShowMessage(Me.Text, LocalText("UnableConnectVar", "Unable to connect!"))
 
     End Sub
 
@@ -153,6 +157,7 @@ Public Class WirelessForm
                 Loop
                 UnableConnectProcess.WaitForExit()
             End If
+            UnableConnectProcess.Close()
 
         Else
             ShowMessage(Me.Text, LocalText("ConnectWaitVar", "Please wait"))
