@@ -197,6 +197,7 @@ Partial Public Class CompareForm
     End Sub
 
     Private Sub OnFormDragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DataGridView1.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
 
         For Each file As Object In e.Data.GetData(DataFormats.FileDrop)
 

@@ -348,6 +348,7 @@ Partial Public Class InstallForm
 
     Private Sub HandleApkDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DragInstallLBL.DragDrop
         DragInstallLBL.Visible = False
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
         Dim Add As Boolean = False
         ' The row count is taken before adding, so only the dropped rows are selected afterwards.
         Dim LastIndex As Integer = DataGridView1.Rows.Count

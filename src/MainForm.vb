@@ -13,6 +13,7 @@ Public Class MainForm
     ''' other value ignores the drop. If no .apk file is dropped, this form stays open.
     ''' </summary>
     Private Sub MainForm_DragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
         If My.Settings.MainDragDrop = 1 Then
             Dim flag As Boolean = False
             For Each file As Object In e.Data.GetData(DataFormats.FileDrop)

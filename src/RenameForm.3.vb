@@ -234,6 +234,7 @@ Failure:
     End Sub
     Private Sub OnApkDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DataGridView1.DragDrop
         DragRenamelLBL.Visible = False
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
         For Each filess In e.Data.GetData(DataFormats.FileDrop)
             If Path.GetExtension(filess).ToLower = ".apk" Then
                 DataGridView1.Rows.Add()

@@ -22,6 +22,7 @@ Partial Public Class RenameForm
     ''' </summary>
     Private Sub HandleFileDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DragRenamelLBL.DragDrop
         DragRenamelLBL.Visible = False
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
         Dim newline As Boolean = False
         ' The row count before adding is the index of the first row this drop adds.
         Dim LastRowIndex As Integer = DataGridView1.Rows.Count

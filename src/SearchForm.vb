@@ -484,6 +484,7 @@ Public Class SearchForm
         End With
     End Sub
     Private Sub lst2_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lst2.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
         For Each f In e.Data.GetData(DataFormats.FileDrop)
             If Path.GetExtension(f).ToLower = ".apk" Then
                 Dim FileName As String = getName(Path.GetFileName(f))
