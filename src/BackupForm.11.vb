@@ -21,11 +21,11 @@ Partial Public Class BackupForm
             My.Settings.Save()
 
             Dim I As Integer
-            ' Recomputes each row's backup date from the folder named by column 0 under the new
-            ' directory.
+            ' Recomputes each row's backup date from the folder named by column 0's package under
+            ' the new directory.
             For I = 0 To DataGridView1.Rows.Count - 1
-                If My.Computer.FileSystem.DirectoryExists(My.Settings.BackupDirectory + "\" + DataGridView1.Item(0, I).Value.ToString) Then
-                    DataGridView1.Item(1, I).Value = My.Computer.FileSystem.GetDirectoryInfo(My.Settings.BackupDirectory + "\" + DataGridView1.Item(0, I).Value.ToString).CreationTime.ToString
+                If My.Computer.FileSystem.DirectoryExists(My.Settings.BackupDirectory + "\" + DataGridView1.Item(0, I).ToolTipText) Then
+                    DataGridView1.Item(1, I).Value = My.Computer.FileSystem.GetDirectoryInfo(My.Settings.BackupDirectory + "\" + DataGridView1.Item(0, I).ToolTipText).CreationTime.ToString
                 Else
                     ' Clears a date left over from the previous directory.
                     DataGridView1.Item(1, I).Value = Nothing
