@@ -423,7 +423,6 @@ Public Class DeviceClass
                 Do Until processOutput.EndOfStream
                     Dim output As String = processOutput.ReadLine()
                     If output.StartsWith("ls: Unknown option ") Then
-                        commandNotFound = False
                         Exit Do
                     ElseIf Not output.StartsWith(Mid(My.Settings.ADBpath, 1, My.Settings.ADBpath.Length - 1)) And output.StartsWith("d ") Then
                         folderList.Add(Mid(output, 3))
@@ -518,7 +517,6 @@ Public Class DeviceClass
                 Do Until processOutput.EndOfStream
                     Dim output As String = processOutput.ReadLine()
                     If output.StartsWith("ls: Unknown option ") Then
-                        commandNotFound = False
                         Exit Do
                     ElseIf Not output.StartsWith(Mid(My.Settings.ADBpath, 1, My.Settings.ADBpath.Length - 1)) And output.StartsWith("- ") Then
                         folderList.Add(Mid(output, 3))
