@@ -177,6 +177,7 @@ lb:     For i = 1 To 3
             Dim strout1 As StreamReader = cmdProcess1.StandardOutput
 
             strin1.WriteLine("aapt d badging """ & Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\temp.apk""")
+            strin1.WriteLine("exit")
 
             ' cmd.exe prints a header before any command output; these three lines are skipped.
             strout1.ReadLine()
