@@ -204,11 +204,10 @@ Public Class HandleForm
                         packagename = Mid(packagename, 1, InStr(packagename, Chr(39)) - 1)
                     End If
                     If InStr(value, "versionName=" & Chr(39)) > 0 Then
-                        ' The + 13 skips "versionName='". The value is taken to the end of the
-                        ' line minus its last character. A later line containing versionName
-                        ' overwrites an earlier one.
+                        ' The + 13 skips "versionName='". The value is taken up to its closing
+                        ' quote. A later line containing versionName overwrites an earlier one.
                         versionName = Mid(value, InStr(value, "versionName=" & Chr(39)) + 13)
-                        versionName = Mid(versionName, 1, versionName.Length - 1)
+                        versionName = Mid(versionName, 1, InStr(versionName, Chr(39)) - 1)
                     End If
                     If value.StartsWith("application-label:" & Chr(39)) Then
                         appLabel = value.Replace("application-label:" & Chr(39), "")

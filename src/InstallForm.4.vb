@@ -182,7 +182,7 @@ Partial Public Class InstallForm
                                             End If
                                             If InStr(outStr, "versionName='", CompareMethod.Binary) > 0 Then
                                                 appVersion = Mid(outStr, InStr(outStr, "versionName='", CompareMethod.Binary) + 13)
-                                                appVersion = Mid(appVersion, 1, appVersion.Length - 1)
+                                                appVersion = Mid(appVersion, 1, InStr(appVersion, "'", CompareMethod.Binary) - 1)
                                             End If
                                             If outStr.StartsWith("application-label:'") Then
                                                 appLabel = outStr.Replace("application-label:'", "")
