@@ -427,7 +427,7 @@ Public Class MonitorForm
 
 
                 If My.Settings.AutoExtract Then
-                    If My.Settings.ExcludeSize > 0 AndAlso My.Settings.ExcludeSize * 1024 * 1024 < My.Computer.FileSystem.GetFileInfo(DataGridView1.Item(0, 0).Value).Length Then
+                    If Not My.Computer.FileSystem.FileExists(DataGridView1.Item(0, 0).Value) OrElse (My.Settings.ExcludeSize > 0 AndAlso My.Settings.ExcludeSize * 1024 * 1024 < My.Computer.FileSystem.GetFileInfo(DataGridView1.Item(0, 0).Value).Length) Then
                     Else
                         Dim breakextract As Boolean = False
                         Dim cancel As Boolean = True
