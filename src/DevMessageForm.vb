@@ -182,6 +182,7 @@ Public Class DevMessageForm
                                 Catch ex As Exception
                                 End Try
                         End Select
+                        Exit For
                     Next
                 Next
             Next
