@@ -89,7 +89,10 @@ Public Class MessageForm
             For Each ctrl As Control In Controls
                 If ctrl.GetType Is GetType(TableLayoutPanel) Then
                     For Each innerCtrl As Control In ctrl.Controls
-                        innerCtrl.Text = doc.DocumentElement.Item(Me.Name).Item(innerCtrl.Name).InnerText
+                        Try
+                            innerCtrl.Text = doc.DocumentElement.Item(Me.Name).Item(innerCtrl.Name).InnerText
+                        Catch ex As Exception
+                        End Try
                     Next
                 ElseIf ctrl.GetType Is GetType(MenuStrip) Then
                     For Each menu As ToolStripMenuItem In Me.MainMenuStrip.Items

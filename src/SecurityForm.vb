@@ -33,7 +33,10 @@ Public Class SecurityForm
             For Each ctrl As Control In Controls
                 If ctrl.GetType Is GetType(TableLayoutPanel) Then
                     For Each sub_ctrl As Control In ctrl.Controls
-                        sub_ctrl.Text = XmlDoc.DocumentElement(Me.Name)(sub_ctrl.Name).InnerText
+                        Try
+                            sub_ctrl.Text = XmlDoc.DocumentElement(Me.Name)(sub_ctrl.Name).InnerText
+                        Catch ex As Exception
+                        End Try
                     Next
                 ElseIf ctrl.GetType Is GetType(MenuStrip) Then
                     ' Menu captions are looked up four levels deep. An item with no matching
