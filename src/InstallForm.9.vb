@@ -292,7 +292,7 @@ PULLDONE:
                             ' comma. For example, "com.example.app,My App" renames the row whose
                             ' tooltip is "com.example.app" to "My App". The first matching line
                             ' wins.
-                            If DataGridView1.Item(1, i).ToolTipText = Mid(Listes(c), 1, InStr(Listes(c), ",") - 1) Then
+                            If InStr(Listes(c), ",") > 0 AndAlso DataGridView1.Item(1, i).ToolTipText = Mid(Listes(c), 1, InStr(Listes(c), ",") - 1) Then
                                 DataGridView1.Item(1, i).Value = Mid(Listes(c), InStr(Listes(c), ",") + 1)
                                 Exit For
                             End If

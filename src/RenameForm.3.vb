@@ -67,7 +67,7 @@ Partial Public Class RenameForm
                                 If InStr(_currentStatus, "<ManualLabel>") > 0 Then
                                     Dim ManualLabel As String = Nothing
                                     For LoopCount As Integer = 0 To _manualLabels.Count - 1
-                                        If Mid(_manualLabels(LoopCount), 1, InStr(_manualLabels(LoopCount), ",") - 1) = title(2) Then
+                                        If InStr(_manualLabels(LoopCount), ",") > 0 AndAlso Mid(_manualLabels(LoopCount), 1, InStr(_manualLabels(LoopCount), ",") - 1) = title(2) Then
                                             ManualLabel = Mid(_manualLabels(LoopCount), InStr(_manualLabels(LoopCount), ",") + 1)
                                             Exit For
                                         End If
