@@ -220,13 +220,18 @@ Public Class InstallFormTests
     <Fact>
     Public Sub LoadInfoFillsPackageLabelVersionAndSize()
         OnUi(Sub()
-                 Dim f = Open(TestApk.Make(NewFolder("info"), "Notes.apk", "org.example.notes", "Notes", "1.0", "1"))
+                 Dim f = Open(TestApk.Make(NewFolder("info"), "Notes.apk", "org.example.notes", "Notes", "1.0", "1"), "Phone/sdcard/Download/Maps.apk")
+                 Dim download = Path.Combine(Environment.GetEnvironmentVariable("PHONE_HOME"), "installphone", "fs", "sdcard", "Download")
+                 Directory.CreateDirectory(download)
+                 TestApk.Make(download, "Maps.apk", "org.example.maps", "Maps", "3.1", "9")
+                 DeviceClass.deviceSerial = "installphone"
                  Try
                      f.LoadInfoToolStripMenuItem.PerformClick()
-                     Assert.True(Pump(Function() f.GetInfoList.Items.Count = 0 AndAlso Not f.InfoLoader.IsBusy, 60))
-                     Assert.Equal({"org.example.notes", "Notes", "1.0"}, {f.DataGridView1.Item(2, 0).Value, f.DataGridView1.Item(3, 0).Value, f.DataGridView1.Item(4, 0).Value})
+                     Assert.Equal({"org.example.notes|Notes|1.0", "org.example.maps|Maps|3.1"}, Infos(f))
                      Assert.EndsWith(" KB", CStr(f.DataGridView1.Item(5, 0).Value))
+                     Assert.EndsWith(" KB", CStr(f.DataGridView1.Item(5, 1).Value))
                  Finally
+                     DeviceClass.deviceSerial = ""
                      f.Close()
                  End Try
              End Sub)

@@ -71,12 +71,14 @@ Public Class RenameFormTests
     Public Sub ManualLabelComesFromTheLoadedList()
         Dim folder = NewFolder("rename-manual")
         Dim list = Path.Combine(folder, "manual.txt")
-        File.WriteAllLines(list, {"org.example.other,Other", "org.example.notes,My Notes"})
+        File.WriteAllLines(list, {"org.example.other,Other", "org.example.old", "org.example.notes,My Notes"})
         OnUi(Sub()
                  Dim f = Open("<ManualLabel>", TestApk.Make(folder, "a.apk", "org.example.notes", "Notes", "1.2", "3"))
                  f.LoadToolStripMenuItem.Text = list
                  Click(f, f.previewBTN)
                  Assert.Equal("My Notes", f.DataGridView1.Item(2, 0).Value)
+                 Click(f, f.RenameBTN)
+                 Assert.Equal({"manual.txt", "My Notes.apk"}, Names(folder))
                  f.Close()
              End Sub)
     End Sub
