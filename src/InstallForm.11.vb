@@ -89,7 +89,7 @@ Partial Public Class InstallForm
         My.Settings.Save()
     End Sub
 
-    Public Sub SaveLogToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveLogToolStripMenuItem.Click
+    Public Sub ShowLogToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveLogToolStripMenuItem.Click
         LogForm.RightToLeft = Me.RightToLeft
         LogForm.Text = GetLocalizedText("LogsTiltle", "Log")
         LogForm.logText.Text = Nothing

@@ -71,7 +71,7 @@ Partial Public Class InstallForm
                 If UnInstallError = 0 Then
                     If Tag = "Install" Or Tag = "InstallTimer" Then StartForm.Close()
                 ElseIf Tag = "Install" Or Tag = "InstallTimer" Then
-                    SaveLogToolStripMenuItem_Click(Nothing, Nothing)
+                    ShowLogToolStripMenuItem_Click(Nothing, Nothing)
                 End If
                 ' Example: 3725 seconds gives h = 1, m = 125, seconds = 5, then m = 2, so the text
                 ' reads "1 hour(s) and 2 minute(s) and 5 second(s)".
@@ -102,7 +102,7 @@ Partial Public Class InstallForm
                     MessageForm.ShowDialog(Me)
                     ' The log opens only if DataGridView1.Tag reads "Yes" after the dialog
                     ' returns.
-                    If DataGridView1.Tag = "Yes" Then SaveLogToolStripMenuItem_Click(Nothing, Nothing)
+                    If DataGridView1.Tag = "Yes" Then ShowLogToolStripMenuItem_Click(Nothing, Nothing)
                 ElseIf My.Settings.ShowFinishMode = 2 And notifOK = True Then
                     NotificationForm.Close()
                     NotificationForm.RightToLeft = RightToLeft

@@ -293,7 +293,7 @@ CheckDeviceCount:
                     ' The grid's Tag is read after the modal dialog returns; "Yes" opens the log
                     ' save.
                     If DataGridView1.Tag = "Yes" Then
-                        SaveLogToolStripMenuItem_Click(Nothing, Nothing)
+                        ShowLogToolStripMenuItem_Click(Nothing, Nothing)
                     End If
                 ElseIf My.Settings.ShowFinishMode = 2 And forcus Then
                     NotificationForm.Close()

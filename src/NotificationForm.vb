@@ -25,7 +25,7 @@ Public Class NotificationForm
             ' FORMS ARE MATCHED BY NAME. ONLY THE INSTALL AND BACKUP FORMS OPEN A LOG, OTHERS ARE
             ' ONLY FOCUSED.
             If SenderForm.Name = My.Forms.InstallForm.Name Then
-                My.Forms.InstallForm.SaveLogToolStripMenuItem_Click(Nothing, Nothing)
+                My.Forms.InstallForm.ShowLogToolStripMenuItem_Click(Nothing, Nothing)
             ElseIf SenderForm.Name = My.Forms.BackupForm.Name Then
                 My.Forms.BackupForm.ShowLogToolStripMenuItem_Click(Nothing, Nothing)
             End If
