@@ -67,8 +67,8 @@ lb:     For i = 1 To 3
                         ' The tooltip keeps the serial even when the cell shows a device name.
                         DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).ToolTipText = device.Serial
                         If My.Settings.showDeviceName Then
-                            Dim næh As String = GetDeviceName(device.Serial)
-                            If næh = "" Then DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = device.Serial Else DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = næh
+                            Dim deviceLabel As String = GetDeviceName(device.Serial)
+                            If deviceLabel = "" Then DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = device.Serial Else DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = deviceLabel
                         Else
                             DeviceSelectForm.DeviceGrid(0, DeviceSelectForm.DeviceGrid.Rows.Count - 1).Value = device.Serial
                         End If
@@ -249,8 +249,8 @@ lb:     For i = 1 To 3
                 If My.Computer.FileSystem.FileExists(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\" & _iconName) Then
                     Dim img As Image
 
-                    Using vvv As Stream = File.OpenRead(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\" & _iconName)
-                        Using srcImg As Image = Image.FromStream(vvv)
+                    Using iconStream As Stream = File.OpenRead(Mid(Environ("Windir"), 1, 2) & "\ProgramData\ZENMEVEL\apkOrganize\" & _iconName)
+                        Using srcImg As Image = Image.FromStream(iconStream)
                             img = New Bitmap(srcImg)
                         End Using
                     End Using

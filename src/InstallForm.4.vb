@@ -176,7 +176,7 @@ Partial Public Class InstallForm
                                                 If Not IsNothing(My.Settings.WhiteList) Then
                                                     Dim processList1() As String = My.Settings.WhiteList.Split(",")
                                                     For processListCounter = 0 To processList1.Length - 1
-                                                        If appName = processList1(processListCounter).ToString Then GoTo hellDie2 '@#@#@#@#@# ATTENTION #@#@#@#@#@# Notice it
+                                                        If appName = processList1(processListCounter).ToString Then GoTo InstallWhiteListed ' a white-listed package is installed without the permission check
                                                     Next
                                                 End If
                                             End If
@@ -211,7 +211,7 @@ Partial Public Class InstallForm
                                     End If
 
                                     If installConfirmBeforeIt = True Then
-hellDie2:
+InstallWhiteListed:
                                         adbTemPullCMD.Close()
                                         adbTemPullCMD.Start()
                                         Dim outputReader As System.IO.StreamReader = adbTemPullCMD.StandardOutput
