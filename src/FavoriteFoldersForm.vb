@@ -89,13 +89,13 @@ Public Class FavoriteFoldersForm
         Try
             ' On the last item, reading index Count throws and the catch leaves the list
             ' unchanged.
-            Dim next_Renamed As Integer = ListBox1.SelectedIndex + 1
+            Dim nextIndex As Integer = ListBox1.SelectedIndex + 1
             Dim index As Integer = ListBox1.SelectedIndex
             Dim selectedItem As String = ListBox1.Items(ListBox1.SelectedIndex)
             Dim nextItem As String = ListBox1.Items(ListBox1.SelectedIndex + 1)
-            ListBox1.Items(next_Renamed) = selectedItem
+            ListBox1.Items(nextIndex) = selectedItem
             ListBox1.Items(index) = nextItem
-            ListBox1.SelectedIndex = next_Renamed
+            ListBox1.SelectedIndex = nextIndex
             If Not Text.StartsWith("*") Then Text = "*" & Text
         Catch ex As Exception
         End Try

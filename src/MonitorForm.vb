@@ -131,7 +131,7 @@ Public Class MonitorForm
                 Me.ADB.StartInfo.RedirectStandardOutput = True
                 Me.ADB.StartInfo.StandardOutputEncoding = System.Text.Encoding.UTF8
                 Me.ADB.StartInfo.UseShellExecute = False
-                If logsText.Text = "" Then logsText.Text += TimeString & "  [" & lGettTex("StartVar", "Service Started") & "]" & vbNewLine
+                If logsText.Text = "" Then logsText.Text += TimeString & "  [" & GetLocalizedText("StartVar", "Service Started") & "]" & vbNewLine
                 If My.Computer.FileSystem.FileExists(My.Settings.ManualList) Then
                     DirectoryFiles.Clear()
                     Dim manual As New StreamReader(My.Settings.ManualList)
@@ -246,20 +246,20 @@ Public Class MonitorForm
             If DataGridView1.Item(0, 0).Value = Nothing Then
             ElseIf System.IO.Path.GetExtension(DataGridView1.Item(0, 0).Value).ToLower = ".apk" Then
 
-                Dim RenameResail As String = RenameClass.Rename(DataGridView1.Item(0, 0).Value).ToString
-                If RenameResail = "" Then
+                Dim RenameResult As String = RenameClass.Rename(DataGridView1.Item(0, 0).Value).ToString
+                If RenameResult = "" Then
                     ExtractError = True
                 Else
-                    Dim result() As String = RenameResail.Split("|")
+                    Dim result() As String = RenameResult.Split("|")
                     If result.Length > 1 Then
 
-                        Dim loge As String = My.Settings.MonitorPattern
+                        Dim NewName As String = My.Settings.MonitorPattern
                         Dim FileName As String
-                        loge = loge.Replace("<Label>", result(0))
-                        loge = loge.Replace("<LabelEn>", result(1))
-                        loge = loge.Replace("<Package>", result(2))
-                        loge = loge.Replace("<Version>", result(3))
-                        loge = loge.Replace("<VersionCode>", result(4))
+                        NewName = NewName.Replace("<Label>", result(0))
+                        NewName = NewName.Replace("<LabelEn>", result(1))
+                        NewName = NewName.Replace("<Package>", result(2))
+                        NewName = NewName.Replace("<Version>", result(3))
+                        NewName = NewName.Replace("<VersionCode>", result(4))
                         If InStr(My.Settings.MonitorPattern, "<ManualLabel>") > 0 Then
                             Dim result3 As String = Nothing
                             For i As Integer = 0 To Me.DirectoryFiles.Count - 1
@@ -271,26 +271,26 @@ Public Class MonitorForm
                             If result3 = Nothing Then
                                 result3 = result(0)
                             End If
-                            loge = loge.Replace("<ManualLabel>", result3)
+                            NewName = NewName.Replace("<ManualLabel>", result3)
                         End If
-                        If loge <> Nothing Then
-                            If System.IO.Path.GetFileNameWithoutExtension(DataGridView1.Item(0, 0).Value) <> loge Then
+                        If NewName <> Nothing Then
+                            If System.IO.Path.GetFileNameWithoutExtension(DataGridView1.Item(0, 0).Value) <> NewName Then
                                 If My.Settings.Overwrite = False Then
                                     Try
-                                        My.Computer.FileSystem.MoveFile(DataGridView1.Item(0, 0).Value, System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & loge & ".apk", True)
+                                        My.Computer.FileSystem.MoveFile(DataGridView1.Item(0, 0).Value, System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & NewName & ".apk", True)
                                     Catch ex As Exception
                                         ExtractError = True
                                     End Try
                                 Else
                                     Try
                                         ' The program asks itself (the shell's question of UIOption.AllDialogs does not come on Mono); No keeps both files.
-                                        If My.Computer.FileSystem.FileExists(System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & loge & ".apk") AndAlso Me.Invoke(New Func(Of MsgBoxResult)(Function() MsgBox(loge & ".apk ?", MsgBoxStyle.YesNo, Text))) = MsgBoxResult.No Then Throw New IOException(loge)
-                                        My.Computer.FileSystem.MoveFile(DataGridView1.Item(0, 0).Value, System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & loge & ".apk", True)
+                                        If My.Computer.FileSystem.FileExists(System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & NewName & ".apk") AndAlso Me.Invoke(New Func(Of MsgBoxResult)(Function() MsgBox(NewName & ".apk ?", MsgBoxStyle.YesNo, Text))) = MsgBoxResult.No Then Throw New IOException(NewName)
+                                        My.Computer.FileSystem.MoveFile(DataGridView1.Item(0, 0).Value, System.IO.Path.GetDirectoryName(DataGridView1.Item(0, 0).Value) & "\" & NewName & ".apk", True)
                                     Catch ex As Exception
                                         ExtractError = True
                                     End Try
                                 End If
-                                If Not ExtractError Then Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileNameWithoutExtension(DataGridView1.Item(0, 0).Value) & "] " & lGettTex("RenamedToVar", "renamed to") & " [" & loge & "]")
+                                If Not ExtractError Then Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileNameWithoutExtension(DataGridView1.Item(0, 0).Value) & "] " & GetLocalizedText("RenamedToVar", "renamed to") & " [" & NewName & "]")
                             End If
                         End If
                     End If
@@ -393,7 +393,7 @@ Public Class MonitorForm
 
                                         End If
                                         If cancel Then
-                                            Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileName(entry.FilePath) & "] " & lGettTex("ExtractedVar", "Extracted"))
+                                            Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileName(entry.FilePath) & "] " & GetLocalizedText("ExtractedVar", "Extracted"))
                                         End If
                                     Next
                                 Catch ex As Exception
@@ -413,7 +413,7 @@ Public Class MonitorForm
                                     Catch ex As Exception
                                         DelCancel = True
                                     End Try
-                                    If DelCancel = False Then Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileName(DataGridView1.Item(0, 0).Value) & "] " & lGettTex("zipRemoved", "Removed"))
+                                    If DelCancel = False Then Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileName(DataGridView1.Item(0, 0).Value) & "] " & GetLocalizedText("zipRemoved", "Removed"))
                                 End If
                             End If
 
@@ -496,7 +496,7 @@ Public Class MonitorForm
                                                 End Try
                                             End If
                                             If cancel Then
-                                                Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileName(entry.FileName) & "] " & lGettTex("ExtractedVar", "Extracted"))
+                                                Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileName(entry.FileName) & "] " & GetLocalizedText("ExtractedVar", "Extracted"))
                                             End If
                                         Next
                                     Catch ex As Exception
@@ -516,7 +516,7 @@ Public Class MonitorForm
                                     Catch ex As Exception
                                         DelCancel = True
                                     End Try
-                                    If DelCancel = False Then Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileName(DataGridView1.Item(0, 0).Value) & "] " & lGettTex("zipRemoved", "Removed"))
+                                    If DelCancel = False Then Me.Invoke(updatelogsDelegate, TimeString & "  [" & System.IO.Path.GetFileName(DataGridView1.Item(0, 0).Value) & "] " & GetLocalizedText("zipRemoved", "Removed"))
                                 End If
                             End If
 
@@ -543,7 +543,7 @@ Public Class MonitorForm
 
         End Try
     End Sub
-    Private Function lGettTex(ByVal varName As String, ByVal defaultText As String) As Object
+    Private Function GetLocalizedText(ByVal varName As String, ByVal defaultText As String) As Object
         For i As Integer = 0 To LocalLanguage.Rows.Count - 1
             If LocalLanguage.Item(0, i).Value = varName Then
                 Return LocalLanguage.Item(1, i).Value

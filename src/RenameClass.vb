@@ -68,11 +68,11 @@ Public Class RenameClass
 
 
         Do Until sOut.EndOfStream
-            Dim aaa As String = sOut.ReadLine
+            Dim outputLine As String = sOut.ReadLine
 
             ' An empty line right after a line starting with the ADBpath prompt returns just the
             ' temp file name, not the pipe-joined fields.
-            If adbfound = True And aaa = Nothing Then
+            If adbfound = True And outputLine = Nothing Then
                 p.Close()
                 sOut.Close()
                 sIN.Close()
@@ -81,20 +81,20 @@ Public Class RenameClass
                 adbfound = False
             End If
 
-            If aaa.StartsWith(My.Settings.ADBpath) Then
+            If outputLine.StartsWith(My.Settings.ADBpath) Then
                 adbfound = True
             End If
             ' A VB string compared to Nothing also matches "", so any other blank line ends
             ' reading.
-            If aaa = Nothing Then
+            If outputLine = Nothing Then
                 Exit Do
             End If
 
             ' get the versionName
-            If InStr(aaa, "versionName='") > 0 Then
+            If InStr(outputLine, "versionName='") > 0 Then
                 ' Keeps the text after versionName=' up to and including its closing quote. The
                 ' quotes are then removed, e.g. "versionName='1.2'" gives "1.2".
-                ver = Mid(aaa, InStr(aaa, "versionName='") + Len("versionName='"))
+                ver = Mid(outputLine, InStr(outputLine, "versionName='") + Len("versionName='"))
                 ver = Mid(ver, 1, InStr(ver, "'"))
                 ver = ver.Replace("'", "")
                 ' RemoveStringVersion keeps only digits and dots, e.g. "v1.2-beta" gives "1.2".
@@ -134,15 +134,15 @@ Public Class RenameClass
 
 
             ' get the launchable-activity name
-            If aaa.StartsWith("launchable-activity: name='") Then
-                launchActivityName = (aaa.Replace("launchable-activity: name='", ""))
+            If outputLine.StartsWith("launchable-activity: name='") Then
+                launchActivityName = (outputLine.Replace("launchable-activity: name='", ""))
                 ' Cuts at the first closing quote, e.g. "com.x.Main' label=''" gives "com.x.Main".
                 launchActivityName = Mid(launchActivityName, 1, InStr(launchActivityName, "'") - 1)
             End If
 
             ' get the versionCode
-            If InStr(aaa, "versionCode='") > 0 Then
-                ver_code = Mid(aaa, InStr(aaa, "versionCode='") + Len("versionCode='"))
+            If InStr(outputLine, "versionCode='") > 0 Then
+                ver_code = Mid(outputLine, InStr(outputLine, "versionCode='") + Len("versionCode='"))
                 ' Keeps the text up to and including the closing quote, e.g. "12' versionName=..."
                 ' gives "12'". The quote is removed next.
                 ver_code = Mid(ver_code, 1, InStr(ver_code, "'"))
@@ -161,8 +161,8 @@ Public Class RenameClass
 
 
             ' get the application-label
-            If aaa.StartsWith("application-label:'") Then
-                appLabel = (aaa.Replace("application-label:'", ""))
+            If outputLine.StartsWith("application-label:'") Then
+                appLabel = (outputLine.Replace("application-label:'", ""))
                 appLabel = appLabel.Replace("\", "")
                 appLabel = appLabel.Replace("/", "")
                 appLabel = appLabel.Replace("'", "")
@@ -176,8 +176,8 @@ Public Class RenameClass
             End If
 
             ' get the package name 
-            If aaa.StartsWith("package: name='") Then
-                packageId = (aaa.Replace("package: name='", ""))
+            If outputLine.StartsWith("package: name='") Then
+                packageId = (outputLine.Replace("package: name='", ""))
                 ' The package line also carries versionCode and versionName, which the checks
                 ' above read from this same line.
                 packageId = Mid(packageId, 1, InStr(packageId, "'") - 1)
@@ -194,8 +194,8 @@ Public Class RenameClass
             End If
 
             ' get the application-label in english
-            If aaa.StartsWith("application-label-en:'") Then
-                appLabelEn = (aaa.Replace("application-label-en:'", ""))
+            If outputLine.StartsWith("application-label-en:'") Then
+                appLabelEn = (outputLine.Replace("application-label-en:'", ""))
                 appLabelEn = appLabelEn.Replace("\", "")
                 appLabelEn = appLabelEn.Replace("/", "")
                 appLabelEn = appLabelEn.Replace("'", "")
