@@ -77,7 +77,7 @@ Partial Public Class InstallForm
 
     Private Sub SaveAutoLoadValue(sender As Object, e As EventArgs) Handles AutoLoadInfoToolStripMenuItem.DropDownClosed
         Dim iAutoLoad As Integer
-        If IsNumeric(AutoLoadValue.Text) AndAlso Integer.TryParse(AutoLoadValue.Text, iAutoLoad) Then
+        If Integer.TryParse(AutoLoadValue.Text, iAutoLoad) Then
             ' A negative entry is saved as 0, so "-5" becomes 0.
             If AutoLoadValue.Text < 0 Then AutoLoadValue.Text = 0
             My.Settings.AutoLoadValue = Convert.ToInt32(AutoLoadValue.Text)
