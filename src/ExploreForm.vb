@@ -367,11 +367,6 @@ Public Class ExploreForm
         psi.StartInfo.RedirectStandardOutput = True
         psi.StartInfo.StandardOutputEncoding = Encoding.UTF8
         psi.StartInfo.UseShellExecute = False
-        psi.Start()
-        adbnr = psi.StandardOutput
-        adbnw = psi.StandardInput
-        adbnw.WriteLine("exit")
-        psi.WaitForExit()
         ' Uses whichever ls form worked before.
         If ls1ok Then
             GoTo Line1
