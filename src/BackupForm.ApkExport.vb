@@ -49,6 +49,8 @@ Partial Public Class BackupForm
         Dim Device As String
         Dim NumberofDevices As Single = 0
         Dim skip As Boolean
+        ' With no serial chosen, the one listed device is addressed without -s.
+        Dim adbCMD As String = If(deviceSerial = "", "adb", "adb -s " + deviceSerial)
         If DataGridView1.Rows.Count > 0 Then
             Invoke(_connectionUpdater, LangV("ConnectingVar", "Connecting..."), "Connecting...")
             If deviceSerial = "" Then
@@ -153,7 +155,7 @@ Partial Public Class BackupForm
                             pToA.Start()
                             SRs = pToA.StandardOutput
                             SWs = pToA.StandardInput
-                            SWs.WriteLine("adb -s " + deviceSerial + " shell pm path " + DataGridView1.Rows(SN).Cells(0).ToolTipText.ToString())
+                            SWs.WriteLine(adbCMD + " shell pm path " + DataGridView1.Rows(SN).Cells(0).ToolTipText.ToString())
                             SWs.WriteLine("exit")
                             While SRs.EndOfStream = False
                                 Dim line0 As String = SRs.ReadLine
@@ -189,7 +191,7 @@ Partial Public Class BackupForm
                         ' output.
                         SRs = pToA.StandardError
                         SWs = pToA.StandardInput
-                        SWs.WriteLine("adb -s " + deviceSerial + " pull """ + subPath + """ """ + _backupTempFilePath + """")
+                        SWs.WriteLine(adbCMD + " pull """ + subPath + """ """ + _backupTempFilePath + """")
                         SWs.WriteLine("exit")
                         While SRs.EndOfStream = False
 

@@ -31,6 +31,8 @@ Partial Public Class BackupForm
 
             TotalCount = 0
             _processedCount = 0
+            ' With no serial chosen, the one listed device is addressed without -s.
+            Dim adbCMD As String = If(DeviceClass.deviceSerial = "", "adb", "adb -s " & DeviceClass.deviceSerial)
 
             _hiddenTextBox.Text += LangV("StartVar", "Started in") & " " _
             & "[" & TimeString & "]" & vbNewLine
@@ -160,7 +162,7 @@ again:
                                     ADBp.Start()
                                     Dim Output As StreamReader = ADBp.StandardOutput
                                     Dim Input As StreamWriter = ADBp.StandardInput
-                                    Input.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell pm path " & DataGridView1.Item(0, row).ToolTipText.ToString)
+                                    Input.WriteLine(adbCMD & " shell pm path " & DataGridView1.Item(0, row).ToolTipText.ToString)
                                     Input.WriteLine("exit")
                                     While Not Output.EndOfStream ' Get APK Directory
                                         Dim line As String = Output.ReadLine()
@@ -207,7 +209,7 @@ again:
                                         ' The package is pulled into a temp file first. It
                                         ' replaces the stored copy only if the pull produced a
                                         ' file.
-                                        Input2.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & Chr(34) & apkDirectory & Chr(34) & " " & Chr(34) & _backupTempFilePath & Chr(34))
+                                        Input2.WriteLine(adbCMD & " pull " & Chr(34) & apkDirectory & Chr(34) & " " & Chr(34) & _backupTempFilePath & Chr(34))
                                         Input2.WriteLine("exit")
                                         While Not Output2.EndOfStream
                                             Dim line As String = Output2.ReadLine()
@@ -241,6 +243,11 @@ again:
                                                 dataFailure = True
                                                 GoTo BackupEnd
                                             End Try
+                                        Else
+                                            ' The pull left no file, so the app was not backed up.
+                                            _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("AppFailureVar", "App : failure !") & " " & vbNewLine
+                                            dataFailure = True
+                                            GoTo BackupEnd
                                         End If
                                     End If
                                     Dim gotShFile As String = Nothing
@@ -252,9 +259,9 @@ again:
                                         ' Each level is created separately because mkdir without
                                         ' -p fails when the parent is missing. Errors for existing
                                         ' folders are discarded with the output.
-                                        Input3.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell mkdir /sdcard/Android/")
-                                        Input3.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell mkdir /sdcard/Android/ARA/")
-                                        Input3.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell mkdir /sdcard/Android/ARA/apkOrganize/")
+                                        Input3.WriteLine(adbCMD & " shell mkdir /sdcard/Android/")
+                                        Input3.WriteLine(adbCMD & " shell mkdir /sdcard/Android/ARA/")
+                                        Input3.WriteLine(adbCMD & " shell mkdir /sdcard/Android/ARA/apkOrganize/")
 
                                         ' Shared preferences only takes precedence over both skip
                                         ' options. The other branches cover the four lib and cache
@@ -263,15 +270,15 @@ again:
                                             ' /data/data is read directly, which depends on the
                                             ' root check above. The archive is staged on /sdcard,
                                             ' where adb pull can fetch it.
-                                            Input3.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell busybox tar -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString & "/shared_prefs")
+                                            Input3.WriteLine(adbCMD & " shell busybox tar -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString & "/shared_prefs")
                                         ElseIf SkipLibFolderToolStripMenuItem.Checked = True And SkipCacheFolderToolStripMenuItem.Checked = True Then
-                                            Input3.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell busybox tar --exclude='lib' --exclude='cache' -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString)
+                                            Input3.WriteLine(adbCMD & " shell busybox tar --exclude='lib' --exclude='cache' -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString)
                                         ElseIf SkipLibFolderToolStripMenuItem.Checked = True And SkipCacheFolderToolStripMenuItem.Checked = False Then
-                                            Input3.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell busybox tar --exclude='lib' -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString)
+                                            Input3.WriteLine(adbCMD & " shell busybox tar --exclude='lib' -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString)
                                         ElseIf SkipLibFolderToolStripMenuItem.Checked = False And SkipCacheFolderToolStripMenuItem.Checked = True Then
-                                            Input3.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell busybox tar --exclude='cache' -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString)
+                                            Input3.WriteLine(adbCMD & " shell busybox tar --exclude='cache' -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString)
                                         Else
-                                            Input3.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell busybox tar -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString)
+                                            Input3.WriteLine(adbCMD & " shell busybox tar -cf /sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar /data/data/" & DataGridView1.Item(0, row).ToolTipText.ToString)
                                         End If
                                         Input3.WriteLine("exit")
                                         ' The output is drained only so the process can finish.
@@ -286,7 +293,7 @@ again:
                                         Dim Output2 As StreamReader = ADBp.StandardError
                                         Dim Input2 As StreamWriter = ADBp.StandardInput
                                         My.Computer.FileSystem.CreateDirectory(extractStore)
-                                        Input2.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull " & Chr(34) & "/sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & Chr(34) & " " & Chr(34) & extractStore & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & Chr(34))
+                                        Input2.WriteLine(adbCMD & " pull " & Chr(34) & "/sdcard/Android/ARA/apkOrganize/" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & Chr(34) & " " & Chr(34) & extractStore & "\" & DataGridView1.Item(0, row).ToolTipText.ToString & ".tar" & Chr(34))
                                         Input2.WriteLine("exit")
                                         While Not Output2.EndOfStream
                                             Dim line As String = Output2.ReadLine()
@@ -319,6 +326,11 @@ again:
                                                 dataFailure = True
                                                 GoTo BackupEnd
                                             End Try
+                                        Else
+                                            ' No archive came to the PC. The staging cleanup below
+                                            ' still runs.
+                                            _hiddenTextBox.Text += "[" & TimeString & "]" & " " & LangV("DataFailureVar", "Data : failure ! : Read help : Check your app data") & " " & vbNewLine
+                                            dataFailure = True
                                         End If
                                     End If
                                     ADBp.Close()
@@ -327,7 +339,7 @@ again:
                                     Dim try55 As StreamWriter = ADBp.StandardInput
                                     ' The whole staging folder is removed after every row, so the
                                     ' mkdir steps above recreate it each time.
-                                    try55.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell rm -r " & Chr(34) & "/sdcard/Android/ARA/apkOrganize" & Chr(34))
+                                    try55.WriteLine(adbCMD & " shell rm -r " & Chr(34) & "/sdcard/Android/ARA/apkOrganize" & Chr(34))
                                     try55.WriteLine("exit")
                                     While Not try5.EndOfStream
                                         Dim Result As String = try5.ReadLine()
@@ -344,7 +356,7 @@ again:
                                         swrsults.WriteLine("" & Date.Today.Year.ToString & "/" & Date.Today.Month.ToString & "/" & Today.Day.ToString & " | " & Hour(TimeOfDay) & ":" & Minute(TimeOfDay) & ":" & Second(TimeOfDay))
                                         swrsults.Close()
                                     End If
-' The delete and move failures above jump here. That skips the rest of the row, including the
+' The delete, move and app pull failures above jump here. That skips the rest of the row, including the
 ' device staging cleanup and the .lib write.
 BackupEnd:
                                     If dataFailure = True Then

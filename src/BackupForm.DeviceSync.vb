@@ -111,6 +111,8 @@ Partial Public Class BackupForm
             Dim errflag As Boolean = False
             If EnsureDeviceConnected(True) = True Then
                 Label1.Text = LangV("WaitStatus", "Please wait...")
+                ' The sync runs on this thread, so the label is painted now, before the wait.
+                Label1.Refresh()
                 Try
                     ' Mid(Windir, 1, 2) keeps the drive, so "C:\Windows" gives
                     ' "C:\ProgramData\...". Old files are removed first so later FileExists checks

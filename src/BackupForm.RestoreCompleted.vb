@@ -171,7 +171,7 @@ Partial Public Class BackupForm
                 ' The serial goes into the command line only when it is empty or made of word
                 ' characters, dots, colons and hyphens.
                 If DeviceClass.deviceSerial = Nothing OrElse Regex.IsMatch(DeviceClass.deviceSerial, "^[\w.:\-]+$") Then
-                    sw.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell pm list packages -f")
+                    sw.WriteLine(If(DeviceClass.deviceSerial = Nothing, "adb", "adb -s " & DeviceClass.deviceSerial) & " shell pm list packages -f")
                 End If
                 ' "exit" ends cmd, so EndOfStream turns true and the read loop stops.
                 sw.WriteLine("exit")

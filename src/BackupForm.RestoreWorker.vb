@@ -33,6 +33,8 @@ Partial Public Class BackupForm
             ProcessADB.StartInfo.UseShellExecute = False
 
             _hiddenTextBox.Text += LangV("StartVar", "Started in") & " " & "[" & TimeString & "]" & vbNewLine
+            ' With no serial chosen, the one listed device is addressed without -s.
+            Dim adbCMD As String = If(DeviceClass.deviceSerial = "", "adb", "adb -s " & DeviceClass.deviceSerial)
             TotalCount = 0
             _processedCount = 0
             Invoke(_connectionUpdater, LangV("ConnectingVar", "Connecting..."), "Connecting...")
@@ -168,7 +170,7 @@ CheckAppOrData:
                                         ProcessADB.Start()
                                         Dim Stream_workappFailure As StreamReader = ProcessADB.StandardOutput
                                         Dim Stream_workINappFailure As StreamWriter = ProcessADB.StandardInput
-                                        Stream_workINappFailure.WriteLine("adb -s " & DeviceClass.deviceSerial & " install -r " & _backupTempFilePath)
+                                        Stream_workINappFailure.WriteLine(adbCMD & " install -r " & _backupTempFilePath)
                                         Stream_workINappFailure.WriteLine("exit")
                                         Dim fliestr As String = Nothing
                                         While Stream_workappFailure.EndOfStream = False
@@ -210,7 +212,7 @@ CheckAppOrData:
                                         ' pm path prints a "package:" line only for an installed
                                         ' package. The data is restored only then, because the
                                         ' ownership step needs the app's uid.
-                                        Stream_Checkin.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell pm path " & DataGridView1(0, x).ToolTipText.ToString)
+                                        Stream_Checkin.WriteLine(adbCMD & " shell pm path " & DataGridView1(0, x).ToolTipText.ToString)
                                         Stream_Checkin.WriteLine("exit")
                                         While Stream_Check.EndOfStream = False
                                             Dim line As String = Stream_Check.ReadLine()
@@ -235,7 +237,7 @@ CheckAppOrData:
                                             ' packages.xml is pulled after this row's install, so an
                                             ' app the restore has just installed is in it with its
                                             ' new uid.
-                                            Stream_workIN2.WriteLine("adb -s " & DeviceClass.deviceSerial & " pull /data/system/packages.xml " & _backupTempPath)
+                                            Stream_workIN2.WriteLine(adbCMD & " pull /data/system/packages.xml " & _backupTempPath)
                                             Stream_workIN2.WriteLine("exit")
                                             Stream_work2.ReadToEnd()
                                             ProcessADB.WaitForExit()
@@ -279,7 +281,7 @@ CheckAppOrData:
 
                                             ' The app is stopped first so it is not running while
                                             ' its data folder is replaced.
-                                            Stream_forcestopIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell am force-stop " & DataGridView1(0, x).ToolTipText.ToString)
+                                            Stream_forcestopIN.WriteLine(adbCMD & " shell am force-stop " & DataGridView1(0, x).ToolTipText.ToString)
                                             Stream_forcestopIN.WriteLine("exit")
                                             Dim ForceStopSupported As Boolean = False
                                             While Stream_forcestopOut.EndOfStream = False
@@ -298,7 +300,7 @@ CheckAppOrData:
                                                 ProcessADB.Start()
                                                 Dim Stream_forcestopOldAndroid As StreamReader = ProcessADB.StandardError
                                                 Dim Stream_forcestopINOldAndroid As StreamWriter = ProcessADB.StandardInput
-                                                Stream_forcestopINOldAndroid.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell " & """" & "kill $(ps | grep " & DataGridView1(0, x).ToolTipText.ToString & " | awk '{ print $2 }')" & """")
+                                                Stream_forcestopINOldAndroid.WriteLine(adbCMD & " shell " & """" & "kill $(ps | grep " & DataGridView1(0, x).ToolTipText.ToString & " | awk '{ print $2 }')" & """")
                                                 Stream_forcestopINOldAndroid.WriteLine("exit")
                                                 While Stream_forcestopOldAndroid.EndOfStream = False
                                                     Stream_forcestopOldAndroid.ReadLine()
@@ -315,12 +317,12 @@ CheckAppOrData:
                                             ' mkdir is issued one level at a time so each parent
                                             ' exists before its child. Errors such as "already
                                             ' exists" go to stderr and are read and discarded.
-                                            Stream_MKDIRin.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell mkdir /sdcard/Android/")
-                                            Stream_MKDIRin.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell mkdir /sdcard/Android/ARA/")
-                                            Stream_MKDIRin.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell mkdir /sdcard/Android/ARA/apkOrganize/")
+                                            Stream_MKDIRin.WriteLine(adbCMD & " shell mkdir /sdcard/Android/")
+                                            Stream_MKDIRin.WriteLine(adbCMD & " shell mkdir /sdcard/Android/ARA/")
+                                            Stream_MKDIRin.WriteLine(adbCMD & " shell mkdir /sdcard/Android/ARA/apkOrganize/")
                                             ' Both paths are quoted because the backup folder on
                                             ' the PC may contain spaces.
-                                            Stream_MKDIRin.WriteLine("adb -s " & DeviceClass.deviceSerial & " push " & """" & My.Settings.BackupDirectory & "" & "\" & DataGridView1(0, x).ToolTipText.ToString & "\" & DataGridView1(0, x).ToolTipText.ToString & ".tar" & """" & " " & """" & "/sdcard/Android/ARA/apkOrganize/" & DataGridView1(0, x).ToolTipText.ToString & ".tar" & """")
+                                            Stream_MKDIRin.WriteLine(adbCMD & " push " & """" & My.Settings.BackupDirectory & "" & "\" & DataGridView1(0, x).ToolTipText.ToString & "\" & DataGridView1(0, x).ToolTipText.ToString & ".tar" & """" & " " & """" & "/sdcard/Android/ARA/apkOrganize/" & DataGridView1(0, x).ToolTipText.ToString & ".tar" & """")
                                             Stream_MKDIRin.WriteLine("exit")
                                             Dim SuccessReturnedValue As Boolean = False
                                             While Stream_MKDIR.EndOfStream = False
@@ -337,7 +339,7 @@ CheckAppOrData:
                                             ' The tar exit code is echoed on its own line; only a
                                             ' line that is exactly "0" counts as a successful
                                             ' extract.
-                                            Stream_untarIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell busybox tar -x -f /sdcard/Android/ARA/apkOrganize/" & DataGridView1(0, x).ToolTipText.ToString & ".tar ; exticode=$? ; echo $exticode")
+                                            Stream_untarIN.WriteLine(adbCMD & " shell busybox tar -x -f /sdcard/Android/ARA/apkOrganize/" & DataGridView1(0, x).ToolTipText.ToString & ".tar ; exticode=$? ; echo $exticode")
                                             Stream_untarIN.WriteLine("exit")
                                             While Stream_untar.EndOfStream = False
                                                 Dim line As String = Stream_untar.ReadLine
@@ -356,7 +358,7 @@ CheckAppOrData:
                                             ' The staging folder is removed before the result is
                                             ' checked, so the pushed archive is deleted even when
                                             ' extraction failed.
-                                            Stream_deletetarfileIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell rm -r " & """" & "/sdcard/Android/ARA/apkOrganize" & """")
+                                            Stream_deletetarfileIN.WriteLine(adbCMD & " shell rm -r " & """" & "/sdcard/Android/ARA/apkOrganize" & """")
                                             Stream_deletetarfileIN.WriteLine("exit")
                                             While Stream_deletetarfile.EndOfStream = False
                                                 Stream_deletetarfile.ReadLine()
@@ -382,26 +384,26 @@ CheckAppOrData:
                                             ' literally by cmd and expanded by the device shell,
                                             ' so every file and directory under the app folder is
                                             ' listed.
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chown " & UserID & ":" & UserID & " $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/ -type d)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chown " & UserID & ":" & UserID & " $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/ -type f)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 771 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/ -type d)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 660 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/ -type f)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chown " & UserID & ":" & UserID & " $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/ -type d)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chown " & UserID & ":" & UserID & " $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/ -type f)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 771 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/ -type d)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 660 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/ -type f)")
                                             ' The general 771/660 modes are applied first and the
                                             ' per-folder lines then override them, e.g. lib ends
                                             ' at 755 and cache files at 600, so this order
                                             ' matters.
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 755 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/lib/ -type d)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 755 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/lib/ -type f)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 771 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/shared_prefs/ -type d)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 660 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/shared_prefs/ -type f)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 771 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/databases/ -type d)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 660 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/databases/ -type f)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 771 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/cache/ -type d)")
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 600 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/cache/ -type f)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 755 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/lib/ -type d)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 755 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/lib/ -type f)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 771 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/shared_prefs/ -type d)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 660 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/shared_prefs/ -type f)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 771 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/databases/ -type d)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 660 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/databases/ -type f)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 771 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/cache/ -type d)")
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 600 $(find /data/data/" & DataGridView1(0, x).ToolTipText.ToString & "/cache/ -type f)")
                                             ' The app's top-level data folder is set last so the
                                             ' recursive directory pass above does not leave it at
                                             ' 771.
-                                            Stream_VoicermissionIN.WriteLine("adb -s " & DeviceClass.deviceSerial & " shell chmod 751 /data/data/" & DataGridView1(0, x).ToolTipText.ToString)
+                                            Stream_VoicermissionIN.WriteLine(adbCMD & " shell chmod 751 /data/data/" & DataGridView1(0, x).ToolTipText.ToString)
                                             Stream_VoicermissionIN.WriteLine("exit")
                                             Stream_Voicermission.ReadToEnd()
                                             ProcessADB.WaitForExit()

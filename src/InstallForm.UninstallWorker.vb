@@ -26,7 +26,7 @@ Partial Public Class InstallForm
         Dim oStreamReader As StreamReader = P1.StandardOutput
         Dim oStreamWriter As StreamWriter = P1.StandardInput
 
-        Dim data As String = "adb -s " & DeviceClass.deviceSerial & " uninstall "
+        Dim data As String = If(DeviceClass.deviceSerial = "", "adb uninstall ", "adb -s " & DeviceClass.deviceSerial & " uninstall ")
         If DataGridView1.Rows.Count > 0 Then
             DataGridView1.SelectedRows(0).Cells(6).Value = Nothing
             Dim count As Single = 0
