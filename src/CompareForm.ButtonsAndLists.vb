@@ -65,9 +65,10 @@ Partial Public Class CompareForm
             ToolStripStatusLabel1.Text = ""
             ToolStripStatusLabel1.Visible = True
 
-            ' Grid, lists, menus and action buttons are disabled before the worker starts, so
-            ' their contents cannot be changed by the user mid-run.
-            OptionsToolStripMenuItem.Enabled = False : GoToToolStripMenuItem.Enabled = False : searchLST2.Enabled = False : PathCheckButton.Enabled = False : History2BTN.Enabled = False : ResultList.Enabled = False : addAPK.Enabled = False : AddFolder.Enabled = False : History1BTN.Enabled = False : DataGridView1.Enabled = False : ScanButton.Enabled = False : DeleteButton.Enabled = False : CopyBTN.Enabled = False : MoveBTN.Enabled = False
+            ' Grid, lists, menus and the other action buttons are disabled before the worker
+            ' starts, so their contents cannot be changed by the user mid-run. This button stays
+            ' enabled as Cancel.
+            OptionsToolStripMenuItem.Enabled = False : GoToToolStripMenuItem.Enabled = False : searchLST2.Enabled = False : PathCheckButton.Enabled = False : History2BTN.Enabled = False : ResultList.Enabled = False : addAPK.Enabled = False : AddFolder.Enabled = False : History1BTN.Enabled = False : DataGridView1.Enabled = False : ScanButton.Enabled = False : CopyBTN.Enabled = False : MoveBTN.Enabled = False
 
             BackBTN.Enabled = False
 
@@ -105,7 +106,7 @@ Partial Public Class CompareForm
             ToolStripStatusLabel1.Text = ""
             ToolStripStatusLabel1.Visible = True
 
-            OptionsToolStripMenuItem.Enabled = False : GoToToolStripMenuItem.Enabled = False : searchLST2.Enabled = False : PathCheckButton.Enabled = False : History2BTN.Enabled = False : ResultList.Enabled = False : addAPK.Enabled = False : AddFolder.Enabled = False : History1BTN.Enabled = False : DataGridView1.Enabled = False : ScanButton.Enabled = False : DeleteButton.Enabled = False : CopyBTN.Enabled = False : MoveBTN.Enabled = False
+            OptionsToolStripMenuItem.Enabled = False : GoToToolStripMenuItem.Enabled = False : searchLST2.Enabled = False : PathCheckButton.Enabled = False : History2BTN.Enabled = False : ResultList.Enabled = False : addAPK.Enabled = False : AddFolder.Enabled = False : History1BTN.Enabled = False : DataGridView1.Enabled = False : ScanButton.Enabled = False : DeleteButton.Enabled = False : MoveBTN.Enabled = False
 
             BackBTN.Enabled = False
 
@@ -134,7 +135,7 @@ Partial Public Class CompareForm
             ToolStripStatusLabel1.Visible = True
 
 
-            OptionsToolStripMenuItem.Enabled = False : GoToToolStripMenuItem.Enabled = False : searchLST2.Enabled = False : PathCheckButton.Enabled = False : History2BTN.Enabled = False : ResultList.Enabled = False : addAPK.Enabled = False : AddFolder.Enabled = False : History1BTN.Enabled = False : DataGridView1.Enabled = False : ScanButton.Enabled = False : DeleteButton.Enabled = False : CopyBTN.Enabled = False : MoveBTN.Enabled = False
+            OptionsToolStripMenuItem.Enabled = False : GoToToolStripMenuItem.Enabled = False : searchLST2.Enabled = False : PathCheckButton.Enabled = False : History2BTN.Enabled = False : ResultList.Enabled = False : addAPK.Enabled = False : AddFolder.Enabled = False : History1BTN.Enabled = False : DataGridView1.Enabled = False : ScanButton.Enabled = False : DeleteButton.Enabled = False : CopyBTN.Enabled = False
 
             BackBTN.Enabled = False
 
@@ -270,6 +271,8 @@ Partial Public Class CompareForm
     ''' path in _fileNameList.
     ''' </summary>
     Private Sub RefreshApkList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
+        ' With a missing or empty path there is nothing to list, and both lists are kept.
+        If Not My.Computer.FileSystem.DirectoryExists(PathTextBox.Text) Then Exit Sub
 
         ResultList.Items.Clear()
         _fileNameList.Items.Clear()
@@ -281,19 +284,21 @@ Partial Public Class CompareForm
         Next
 
         ' After that, every subfolder at any depth adds its files with the folder path relative to
-        ' the root.
-        For Each foundDir As String In My.Computer.FileSystem.GetDirectories(PathTextBox.Text, FileIO.SearchOption.SearchAllSubDirectories)
-            For Each foundFile As FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDir).GetFiles("*.apk", SearchOption.TopDirectoryOnly)
-                Dim NameCombine As String = foundDir.ToString.Replace(PathTextBox.Text & "\", "") & "\" & foundFile.ToString
-                _fileNameList.Items.Add(foundDir.ToString.Replace(PathTextBox.Text & IO.Path.DirectorySeparatorChar, "") & "\" & Path.GetFileNameWithoutExtension(foundDir.ToString & "\" & foundFile.ToString))
+        ' the root. An unreadable subfolder, as under a drive root, ends this pass there; the files
+        ' found so far stay listed.
+        Try
+            For Each foundDir As String In My.Computer.FileSystem.GetDirectories(PathTextBox.Text, FileIO.SearchOption.SearchAllSubDirectories)
+                For Each foundFile As FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDir).GetFiles("*.apk", SearchOption.TopDirectoryOnly)
+                    Dim NameCombine As String = foundDir.ToString.Replace(PathTextBox.Text & "\", "") & "\" & foundFile.ToString
+                    _fileNameList.Items.Add(foundDir.ToString.Replace(PathTextBox.Text & IO.Path.DirectorySeparatorChar, "") & "\" & Path.GetFileNameWithoutExtension(foundDir.ToString & "\" & foundFile.ToString))
 
-                ResultList.Items.Add(Path.GetFileNameWithoutExtension(foundDir.ToString & "\" & foundFile.ToString))
+                    ResultList.Items.Add(Path.GetFileNameWithoutExtension(foundDir.ToString & "\" & foundFile.ToString))
+
+                Next
 
             Next
-
-        Next
-        ' LastPath is saved only if the listing finished without throwing, for example when the
-        ' folder exists.
+        Catch ex As Exception
+        End Try
         My.Settings.LastPath = PathTextBox.Text
 
         ScanButton.Text = DataGridView1.Rows.Count.ToString & " " & Translate("ScanVarBTN", "< Scan >") & " " & ResultList.Items.Count.ToString
@@ -304,6 +309,7 @@ Partial Public Class CompareForm
 
             DeleteButton.Enabled = True
             DeleteButton.Text = Translate("DeleteVarBTN", "&Delete") & " " & DataGridView1.Rows.Count.ToString & " " & Translate("FilesVar", " file(s)")
+            CopyBTN.Enabled = True
             CopyBTN.Text = Translate("CopyVarBTN", " &Copy") & " " & DataGridView1.Rows.Count.ToString & " " & Translate("FilesVar", " file(s)")
             MoveBTN.Text = Translate("MoveVarBTN", "&Move") & " " & DataGridView1.Rows.Count.ToString & " " & Translate("FilesVar", " file(s)")
 

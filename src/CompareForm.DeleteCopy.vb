@@ -41,6 +41,7 @@ Partial Public Class CompareForm
                 If DataGridView1.Rows.Count > 0 Then
                     DeleteButton.Enabled = True
                     DeleteButton.Text = Translate("DeleteVarBTN", "&Delete") & " " & DataGridView1.Rows.Count.ToString & " " & Translate("FilesVar", " file(s)")
+                    CopyBTN.Enabled = True
                     CopyBTN.Text = Translate("CopyVarBTN", " &Copy") & " " & DataGridView1.Rows.Count.ToString & " " & Translate("FilesVar", " file(s)")
                     MoveBTN.Text = Translate("MoveVarBTN", "&Move") & " " & DataGridView1.Rows.Count.ToString & " " & Translate("FilesVar", " file(s)")
                 Else

@@ -239,12 +239,17 @@ Partial Public Class CompareForm
                 _fileNameList.Items.Add(IO.Path.GetFileNameWithoutExtension(n.ToString))
                 ResultList.Items.Add(IO.Path.GetFileNameWithoutExtension(n.ToString))
             Next
-            For Each i As String In My.Computer.FileSystem.GetDirectories(PathTextBox.Text, FileIO.SearchOption.SearchAllSubDirectories)
-                For Each n As IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(i).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                    _fileNameList.Items.Add(i.ToString.Replace(PathTextBox.Text & IO.Path.DirectorySeparatorChar, "") & "\" & IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
-                    ResultList.Items.Add(IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
+            ' An unreadable subfolder, as under a drive root, ends the listing there; the files
+            ' found so far stay listed.
+            Try
+                For Each i As String In My.Computer.FileSystem.GetDirectories(PathTextBox.Text, FileIO.SearchOption.SearchAllSubDirectories)
+                    For Each n As IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(i).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
+                        _fileNameList.Items.Add(i.ToString.Replace(PathTextBox.Text & IO.Path.DirectorySeparatorChar, "") & "\" & IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
+                        ResultList.Items.Add(IO.Path.GetFileNameWithoutExtension(i.ToString & "\" & n.ToString))
+                    Next
                 Next
-            Next
+            Catch ex As Exception
+            End Try
             My.Settings.LastPath = PathTextBox.Text
             ScanButton.Text = DataGridView1.Rows.Count.ToString & " " & Translate("ScanVarBTN", "< Scan >") & " " & ResultList.Items.Count.ToString
             ScanButton.Enabled = Not DataGridView1.Rows.Count = 0 And Not ResultList.Items.Count = 0

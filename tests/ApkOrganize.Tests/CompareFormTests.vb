@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 Public Class CompareFormTests
-    Private Shared _answering As Timer
+    Friend Shared _answering As Timer
 
     ''' <summary>From now on answers the program's modal dialogs on the UI thread: MessageForm with Yes
     ''' (else OK), any other dialog (start-up news, not-found log) is closed.</summary>
@@ -46,6 +46,8 @@ Public Class CompareFormTests
 
     Private Shared Sub Run(button As Button, worker As ComponentModel.BackgroundWorker)
         button.PerformClick()
+        ' While the worker runs, the button reads Cancel and can be clicked.
+        Assert.True(button.Enabled)
         Assert.True(Pump(Function() Not worker.IsBusy))
     End Sub
 
@@ -106,6 +108,24 @@ Public Class CompareFormTests
     End Sub
 
     <Fact>
+    Public Sub RefreshKeepsTheListsForAMissingFolderAndOffersCopyForTheListedFiles()
+        Dim target = NewFolder("compare-target-refresh"), incoming = NewFolder("compare-new-refresh")
+        Touch(target, "Notes v1.0.apk")
+        OnUi(Sub()
+                 Dim f = OpenCompare(target, 0, "", Touch(incoming, "Notes v1.1.apk"))
+                 f.PathTextBox.Text = Path.Combine(target, "gone")
+                 f.ToolStripMenuItem4.PerformClick()
+                 Assert.Equal({"Notes v1.0"}, f.ResultList.Items.Cast(Of String).ToArray())
+                 ' Copy is off, as a run leaves it when the target folder is missing.
+                 f.CopyBTN.Enabled = False
+                 f.PathTextBox.Text = target
+                 f.ToolStripMenuItem4.PerformClick()
+                 Assert.True(f.CopyBTN.Enabled AndAlso f.MoveBTN.Enabled)
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CategoryCheckFilesTheApkUnderItsCategoryFolder()
         Dim target = NewFolder("compare-target-cat"), incoming = NewFolder("compare-new-cat")
         Dim tools = TestApk.Make(incoming, "Tools v1.0.apk", "com.example.tools", "Tools", "1.0", "1")
@@ -117,6 +137,11 @@ Public Class CompareFormTests
                  Assert.Equal("Applications\Tools", f.DataGridView1.Item(2, 0).Value)
                  Run(f.CopyBTN, f.copyWorker)
                  Assert.True(File.Exists(Path.Combine(target, "Applications", "Tools", "Tools v1.0.apk")))
+                 File.Delete(Path.Combine(target, "Applications", "Tools", "Tools v1.0.apk"))
+                 f.DataGridView1.SelectAll()
+                 Run(f.MoveBTN, f.moveWorker)
+                 Assert.True(File.Exists(Path.Combine(target, "Applications", "Tools", "Tools v1.0.apk")))
+                 Assert.False(File.Exists(tools))
                  f.Close()
              End Sub)
     End Sub
