@@ -285,12 +285,17 @@ Public Class SearchForm
                 pathList.Items.Add(pth1.Text & "\" & foundFile.Name)
                 lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
             Next
-            For Each foundDirectory As String In My.Computer.FileSystem.GetDirectories(pth1.Text, FileIO.SearchOption.SearchAllSubDirectories)
-                For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDirectory).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
-                    pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.Name)
-                    lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
+            ' An unreadable subfolder, as under a drive root, ends the listing there; the files
+            ' found so far stay listed.
+            Try
+                For Each foundDirectory As String In My.Computer.FileSystem.GetDirectories(pth1.Text, FileIO.SearchOption.SearchAllSubDirectories)
+                    For Each foundFile As System.IO.FileInfo In My.Computer.FileSystem.GetDirectoryInfo(foundDirectory).GetFiles("*.apk", IO.SearchOption.TopDirectoryOnly)
+                        pathList.Items.Add(foundDirectory.ToString & "\" & foundFile.Name)
+                        lst1.Items.Add(Path.GetFileNameWithoutExtension(foundFile.ToString))
+                    Next
                 Next
-            Next
+            Catch ex As Exception
+            End Try
             My.Settings.LastPath = pth1.Text
             ScanBTN.Text = lst1.Items.Count.ToString & " " & GetLangText("ScanVarBTN", "< &Scan >") & " " & lst2.Items.Count.ToString
         End If
@@ -634,10 +639,9 @@ Public Class SearchForm
                 Dim FOUND As Boolean = False
                 If Not Me.cancelWork Then
                     For i4 As Integer = 0 To pathList.Items.Count - 1
-                        ' lst1 and pathList are filled side by side, so index i4 in lst1 names the
-                        ' file whose full path sits at i4 in pathList. This holds only while lst1
-                        ' stays unsorted and nothing is removed from one list without the other.
-                        Dim Nme As String = getName(Path.GetFileName(pth1.Text & "\" & lst1.Items(i4).ToString))
+                        ' getName is given the file name from the full path in pathList, with its
+                        ' extension, as it expects. lst1 holds names without it.
+                        Dim Nme As String = getName(Path.GetFileName(pathList.Items(i4).ToString))
                         If Nme.ToLower & " v" = searchList.Items(i).ToString.ToLower Then
                             lst3.Items.Add(pathList.Items(i4).ToString)
                             FOUND = True
@@ -722,6 +726,16 @@ Public Class SearchForm
                 CopyBTN.Tag = f.SelectedPath
                 CopyBTN.Text = GetLangText("CancelBTN", "Cancel")
                 Me.cancelWork = False
+                ' The other buttons wait for the run, so that no scan or second run changes lst3
+                ' while the worker goes through it.
+                ChoosePathBTN.Enabled = False
+                AddBTN.Enabled = False
+                SelectListBTN.Enabled = False
+                SaveListBTN.Enabled = False
+                ScanBTN.Enabled = False
+                MoveBTN.Enabled = False
+                BackupBTN.Enabled = False
+                InstallBTN.Enabled = False
                 CopyWorker.RunWorkerAsync()
             End If
         End If
@@ -743,6 +757,16 @@ Public Class SearchForm
                 MoveBTN.Tag = f.SelectedPath
                 MoveBTN.Text = GetLangText("CancelBTN", "Cancel")
                 Me.cancelWork = False
+                ' The other buttons wait for the run, so that no scan or second run changes lst3
+                ' while the worker goes through it.
+                ChoosePathBTN.Enabled = False
+                AddBTN.Enabled = False
+                SelectListBTN.Enabled = False
+                SaveListBTN.Enabled = False
+                ScanBTN.Enabled = False
+                CopyBTN.Enabled = False
+                BackupBTN.Enabled = False
+                InstallBTN.Enabled = False
                 MoveWorker.RunWorkerAsync()
             End If
         End If

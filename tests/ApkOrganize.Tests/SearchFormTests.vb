@@ -3,11 +3,11 @@ Public Class SearchFormTests
     Public Sub ListFileScanFindsListedNamesLogsTheMissingAndCopiesTheFound()
         Dim folder = NewFolder("search-folder"), lists = NewFolder("search-list"), dest = NewFolder("search-copy")
         Directory.CreateDirectory(Path.Combine(folder, "games"))
-        For Each name In {"Notes v1.0.apk", "Maps v2.0.apk", Path.Combine("games", "Racer v3.1.apk")}
+        For Each name In {"Notes v1.0.apk", "Maps v2.0.apk", "Clock v12.apk", Path.Combine("games", "Racer v3.1.apk")}
             File.WriteAllText(Path.Combine(folder, name), name)
         Next
         Dim list = Path.Combine(lists, "wanted.txt")
-        File.WriteAllLines(list, {"Notes", "Racer", "Calc"})
+        File.WriteAllLines(list, {"Notes", "Racer", "Calc", "Clock"})
         OnUi(Sub()
                  CompareFormTests.AnswerDialogs()
                  StartProgram()
@@ -16,12 +16,20 @@ Public Class SearchFormTests
                  Dim f = AppForms.SearchForm
                  f.Tag = list
                  f.Show()
-                 Assert.Equal({"Notes v1.0.apk", "Racer v3.1.apk"}, f.lst3.Items.Cast(Of String).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(x) x).ToArray())
+                 Assert.Equal({"Clock v12.apk", "Notes v1.0.apk", "Racer v3.1.apk"}, f.lst3.Items.Cast(Of String).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(x) x).ToArray())
                  Assert.Equal("Calc Not found !", AppForms.LogForm.logText.Text.Trim())
-                 f.CopyBTN.Tag = dest
-                 f.CopyWorker.RunWorkerAsync()
+                 ' The folder dialog is answered here, and not closed by the dialog answerer.
+                 CompareFormTests._answering.Stop()
+                 Using tm As New Timer With {.Interval = 50}
+                     AddHandler tm.Tick, Sub() AnswerFolderDialog(dest)
+                     tm.Start()
+                     f.CopyBTN.PerformClick()
+                 End Using
+                 CompareFormTests._answering.Start()
+                 ' While the copy runs, Scan and Move wait.
+                 Assert.False(f.ScanBTN.Enabled OrElse f.MoveBTN.Enabled)
                  Assert.True(Pump(Function() Not f.CopyWorker.IsBusy))
-                 Assert.Equal({"Notes v1.0.apk", "Racer v3.1.apk"}, Directory.GetFiles(dest).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray())
+                 Assert.Equal({"Clock v12.apk", "Notes v1.0.apk", "Racer v3.1.apk"}, Directory.GetFiles(dest).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray())
                  f.Close()
              End Sub)
     End Sub
