@@ -213,12 +213,13 @@ Public Class HandleForm
                         appLabel = value.Replace("application-label:" & Chr(39), "")
                         appLabel = Mid(appLabel, 1, appLabel.Length - 1)
                     End If
-                    If value.StartsWith("uses-") Then
+                    If value.StartsWith("uses-permission") Then
                         Try
-                            ' Expects lines shaped like "uses-permission:'X'" and takes the text
-                            ' between ":'" and the next quote. When no closing quote is found, Mid
-                            ' gets a negative length and throws, so that line is skipped.
-                            apkInstaller = Mid(value, InStr(value, ":" & Chr(39)) + 2)
+                            ' Takes the text between the first two quotes, so both
+                            ' "uses-permission:'X'" and "uses-permission: name='X'" give X. Feature
+                            ' and library lines are no permissions. When no closing quote is found,
+                            ' Mid gets a negative length and throws, so that line is skipped.
+                            apkInstaller = Mid(value, InStr(value, Chr(39)) + 1)
                             apkInstaller = Mid(apkInstaller, 1, InStr(apkInstaller, Chr(39)) - 1)
                             ApkPerm.Add(apkInstaller)
                         Catch ex As Exception

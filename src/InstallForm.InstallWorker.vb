@@ -189,8 +189,8 @@ Partial Public Class InstallForm
                                                 appLabel = Mid(appLabel, 1, appLabel.Length - 1)
                                             End If
 
-                                            If outStr.StartsWith("uses-") Then
-                                                appPermission = Mid(outStr, InStr(outStr, ":'", CompareMethod.Binary) + 2)
+                                            If outStr.StartsWith("uses-permission") Then
+                                                appPermission = Mid(outStr, InStr(outStr, "'", CompareMethod.Binary) + 1)
                                                 appPermission = Mid(appPermission, 1, InStr(appPermission, "'", CompareMethod.Binary) - 1)
                                                 _logEntries.Add(appPermission)
                                                 If installConfirm = False AndAlso Not IsNothing(confirmApp) Then
