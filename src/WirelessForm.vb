@@ -137,9 +137,10 @@ ConnectFailed:
                 Loop
                 UnableConnectProcess.WaitForExit()
             Else
-                ' Every mode other than host name, MAC included, disconnects using the IP boxes.
-                Dim ipAddress As String = IpText1.Text & "." & IpText2.Text & "." & IpText3.Text & "." & IpText4.Text
-                Dim PortAddress As String = PortText.Text
+                ' MAC mode disconnects the address MacConnect finds, on port 5555, as Connect does;
+                ' IP mode uses the IP boxes.
+                Dim ipAddress As String = If(MacRadio.Checked, MacAddressClass.MacConnect(MacText.Text), IpText1.Text & "." & IpText2.Text & "." & IpText3.Text & "." & IpText4.Text)
+                Dim PortAddress As String = If(MacRadio.Checked, "5555", PortText.Text)
                 PortAddress = PortAddress.Replace(" ", "")
                 UnableConnectSW.WriteLine("adb disconnect " & SafeArg(ipAddress) & ":" & SafeArg(PortAddress))
                 UnableConnectSW.WriteLine("exit")

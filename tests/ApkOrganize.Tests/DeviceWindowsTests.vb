@@ -59,6 +59,10 @@ Public Class DeviceWindowsTests
                  form.MacText.Text = "aa:bb:cc:dd:ee:01"
                  Assert.Equal("Connected", Answer(AddressOf form.Button1.PerformClick))
                  Assert.Equal({"127.0.0.1:5555/wifi"}, Serials())
+                 ' In MAC mode Disconnect drops the device found by its MAC, not the IP boxes' address.
+                 Assert.Equal("Disconnected", Answer(AddressOf form.Button3.PerformClick))
+                 Assert.Empty(Serials())
+                 Assert.Equal("Connected", Answer(AddressOf form.Button1.PerformClick))
                  form.Button2.PerformClick()
                  ' Reopened twice: values restored by one opening must be saved again by its closing.
                  For i = 1 To 2
